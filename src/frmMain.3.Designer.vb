@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents _chkResShowCols_0 As System.Windows.Forms.CheckBox
+    Public WithEvents chkResShowAllExt As System.Windows.Forms.CheckBox
+    Public WithEvents _lblRESOpt_4 As System.Windows.Forms.Label
+    Public WithEvents _lblRESOpt_3 As System.Windows.Forms.Label
+    Public WithEvents _lblRESOpt_0 As System.Windows.Forms.Label
+    Public WithEvents _lblRESOpt_2 As System.Windows.Forms.Label
+    Public WithEvents _lblRESOpt_1 As System.Windows.Forms.Label
+    Friend WithEvents grdResNET As System.Windows.Forms.DataGridView
+    Friend WithEvents prnPrintDocument As System.Drawing.Printing.PrintDocument
+    Friend WithEvents dlgPrintPreviewDialog As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents tbarSpecObjSize As System.Windows.Forms.TrackBar
+    Friend WithEvents lblProjDesigner As System.Windows.Forms.Label
+    Friend WithEvents txtProjDesigner As System.Windows.Forms.TextBox
+    Friend WithEvents comCameraData As System.Windows.Forms.Button
+    Friend WithEvents tlbbuNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbbuViewParts As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbarSpecCongVal As System.Windows.Forms.TrackBar
+    Friend WithEvents tlbsplOpen As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tslabelSystems As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents lblNoGoodResults As System.Windows.Forms.Label
+    Friend WithEvents butSendEmail As System.Windows.Forms.Button
+    Friend WithEvents grdCostCol0 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents grdCostCol1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents grdCostCol2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents grdCostCol3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents grdCostCol4 As System.Windows.Forms.DataGridViewLinkColumn
+    Friend WithEvents chkSummaryShow As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbSummarySolidModel As System.Windows.Forms.ComboBox
+    Friend WithEvents butEmailRFQ As System.Windows.Forms.Button
+    Friend WithEvents tlbbuQuote As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblResOptMagScale As System.Windows.Forms.Label
+    Public WithEvents chkResLensFlag_Redundant As System.Windows.Forms.CheckBox
+    Public WithEvents chkResLensFlag_Prism As System.Windows.Forms.CheckBox
+    Public WithEvents chkResLensFlag_NIR As System.Windows.Forms.CheckBox
+    Public WithEvents chkResLensFlag_Standard As System.Windows.Forms.CheckBox
+    Public WithEvents lblResLensTypes As System.Windows.Forms.Label
+    Friend WithEvents tmrOnTop As System.Windows.Forms.Timer
+    Public WithEvents tlbbuUpdate As System.Windows.Forms.ToolStripButton
+    Public WithEvents chkResFocusTypeFlag_FocusUnit As System.Windows.Forms.CheckBox
+    Public WithEvents lblResFocusTypes As System.Windows.Forms.Label
+    Friend WithEvents hlpProvider As System.Windows.Forms.HelpProvider
+    Friend WithEvents tlbLblLogo As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tlsSep8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlbdropbuSystemMagX As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlbdropbuSystemMivanex As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents tlsSep4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tlsSep5 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmMivanexConfiguration
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tlbTools As System.Windows.Forms.ToolStrip
+    Friend WithEvents tlbbuSort As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents DefaultSortOrderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SortByNameToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SortByEFLToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SortByFNosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SortByImageSizeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tlbbuViewPDF As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlbbuPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlbbuClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents hlpProv As System.Windows.Forms.HelpProvider
+    Friend WithEvents tlbbuUndo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents splitLeft As System.Windows.Forms.SplitContainer
+    Friend WithEvents tabOptions As System.Windows.Forms.TabControl
+    Friend WithEvents tabOptionsLvl1CA As System.Windows.Forms.TabPage
+    Friend WithEvents tabOptionsLvl2CT As System.Windows.Forms.TabPage
+    Friend WithEvents tabOptionsLvl3ZM As System.Windows.Forms.TabPage
+    Friend WithEvents tabOptionsLvl4LF As System.Windows.Forms.TabPage
+    Friend WithEvents tabOptionsLvl5LL As System.Windows.Forms.TabPage
+    Friend WithEvents tabOptionsSysLightCoax As System.Windows.Forms.TabPage
+    Friend WithEvents tabOptionsSysCtrl As System.Windows.Forms.TabPage
+    Friend WithEvents tabOptionsSysMisc As System.Windows.Forms.TabPage
+    Friend WithEvents tabLayPnlLvl1CA As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lstLvl1CA_TypesBr1 As System.Windows.Forms.ListBox
+    Friend WithEvents lstLvl1CA_TypesBr2 As System.Windows.Forms.ListBox
+    Friend WithEvents lblLvl1CA_CaptionBr1 As System.Windows.Forms.Label
+    Friend WithEvents lblLvl1CA_CaptionBr2 As System.Windows.Forms.Label
+    Friend WithEvents tabLayPnlLvl2CT As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblLvl2CT_CaptionBr2 As System.Windows.Forms.Label
+    Friend WithEvents lstLvl2CT_TypesBr2 As System.Windows.Forms.ListBox
+    Friend WithEvents lblLvl2CT_CaptionBr1 As System.Windows.Forms.Label
+    Friend WithEvents tabLayPnlLvl3ZM As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblLvl3ZM_CaptionBr2 As System.Windows.Forms.Label
+    Friend WithEvents lstConfigTypeZM_Br1 As System.Windows.Forms.ListBox
+    Friend WithEvents lstConfigTypeZM_Br2 As System.Windows.Forms.ListBox
+    Friend WithEvents lblLvl3ZM_CaptionBr1 As System.Windows.Forms.Label
+    Friend WithEvents lstLvl3ZM_TypesBr2 As System.Windows.Forms.ListBox
+    Friend WithEvents lstLvl3ZM_TypesBr1 As System.Windows.Forms.ListBox
+    Friend WithEvents lblLvl2CT_AccessBr1 As System.Windows.Forms.Label
+    Friend WithEvents lblLvl2CT_AccessBr2 As System.Windows.Forms.Label
+    Friend WithEvents lblLvl2CT_AccessSplitter As System.Windows.Forms.Label
+    Friend WithEvents lblLvl2CT_AccessBrJoint As System.Windows.Forms.Label
+    Friend WithEvents lblLvl3ZM_AccessBr1 As System.Windows.Forms.Label
+    Friend WithEvents lblLvl3ZM_AccessBr2 As System.Windows.Forms.Label
+    Friend WithEvents lblLvl3ZM_AccessSplitter As System.Windows.Forms.Label
+    Friend WithEvents lblLvl3ZM_AccessBrJoint As System.Windows.Forms.Label
+    Friend WithEvents chkLvl2CT_ClampBr2 As System.Windows.Forms.CheckBox
+End Class

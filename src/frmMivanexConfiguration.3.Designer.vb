@@ -1,0 +1,52 @@
+Partial Class frmMivanexConfiguration
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkLvl2CT_ClampBr1 As System.Windows.Forms.CheckBox
+    Friend WithEvents tabLayPnlLvl4LF As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lstLvl4LF_Types As System.Windows.Forms.ListBox
+    Friend WithEvents lblLvl4LF_Caption As System.Windows.Forms.Label
+    Friend WithEvents lblLvl4LF_Access As System.Windows.Forms.Label
+    Friend WithEvents chkLvl4LF_RingLight As System.Windows.Forms.CheckBox
+    Friend WithEvents tabLayPnlLvl5LL As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents chkLvl5LL_RingLight As System.Windows.Forms.CheckBox
+    Friend WithEvents lstLvl5LL_Types As System.Windows.Forms.ListBox
+    Friend WithEvents lblLvl5LL_Caption As System.Windows.Forms.Label
+    Friend WithEvents lblLvl5LL_Access As System.Windows.Forms.Label
+    Friend WithEvents tabLayPnlSysLightCoax As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tlbbuRedo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lstLvl2CT_TypesBr1 As System.Windows.Forms.ListBox
+    Friend WithEvents tabResults As System.Windows.Forms.TabControl
+    Friend WithEvents tabResultsDrg As System.Windows.Forms.TabPage
+    Friend WithEvents tabResultsCompList As System.Windows.Forms.TabPage
+    Friend WithEvents picDrawing As System.Windows.Forms.PictureBox
+    Friend WithEvents grdPartsList As System.Windows.Forms.DataGridView
+    Friend WithEvents tabLayPnlSelSystem As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblSelSystemOverallBr1 As System.Windows.Forms.Label
+    Friend WithEvents lblSelSystemBr2 As System.Windows.Forms.Label
+    Friend WithEvents lblSelSystemOverallBr2 As System.Windows.Forms.Label
+    Friend WithEvents lblSelSystemBr1 As System.Windows.Forms.Label
+    Friend WithEvents tabLayPnlMain As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lstConfigTypeLighting As System.Windows.Forms.ListBox
+    Friend WithEvents lstConfigTypeLayout As System.Windows.Forms.ListBox
+    Friend WithEvents lstConfigTypeAnalysis As System.Windows.Forms.ListBox
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents grdCostCol0 As DataGridViewTextBoxColumn
+    Friend WithEvents grdCostCol1 As DataGridViewTextBoxColumn
+    Friend WithEvents grdCostCol2 As DataGridViewTextBoxColumn
+    Friend WithEvents grdCostCol3 As DataGridViewTextBoxColumn
+    Friend WithEvents grdCostCol4 As DataGridViewTextBoxColumn
+    Friend WithEvents chkLvl3ZM_AccessMirrorCubeLR As CheckBox
+    Friend WithEvents chkLvl2CT_AccessMirrorCubeLR As CheckBox
+    Friend WithEvents chkLvl5LL_MirrorCube As CheckBox
+    Friend WithEvents lblSelSystemImageRevBr2 As Label
+    Friend WithEvents lblSysLight_NoteCoax As Label
+    Friend WithEvents tabLayPnlSysCtrl As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblSysCtrlCaption_Zoom As System.Windows.Forms.Label
+    Friend WithEvents lstSysCtrlUnit As System.Windows.Forms.ListBox
+    Friend WithEvents lstSysCtrlUnit_Zoom As System.Windows.Forms.ListBox
+    Friend WithEvents lblSysCtrlCaption As System.Windows.Forms.Label
+    Friend WithEvents lstSysCtrlPowerCord As System.Windows.Forms.ListBox
+    Friend WithEvents lstSysCtrlPowerCord_Zoom As System.Windows.Forms.ListBox
+    Friend WithEvents lblSysCtrlStandard As System.Windows.Forms.Label
+    Friend WithEvents tabLayPnlSysMisc As TableLayoutPanel
+End Class
