@@ -1,8 +1,4 @@
 Module CameraData
-    Private Declare Function ShellExecute Lib "shell32.dll" Alias _
-    "ShellExecuteA" (ByVal hwnd As Integer, ByVal lpOperation As String, _
-      ByVal lpFile As String, ByVal lpParameters As String, _
-      ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 
     ' PURPOSE: Stores data about cameras used in the Camera-Lens graphic
     Public Const CAMERA_DATA_MANUAL As Integer = 0
@@ -52,9 +48,8 @@ Module CameraData
         If Right(szFolder, 1) <> "\" Then
             szFolder &= "\"
         End If
-        ' Only the file name is passed on, not the full path.
         For Each szApplnCamera In My.Computer.FileSystem.GetFiles(szFolder, FileIO.SearchOption.SearchTopLevelOnly, CAMERA_FILE_WILDCARD)
-            CameraDataReadFileOne(My.Computer.FileSystem.GetName(szApplnCamera), nFreeFile, mbHasDataSheets)
+            CameraDataReadFileOne(szApplnCamera, nFreeFile, mbHasDataSheets)
         Next
         mbDataCheckedFor = True
     End Sub
@@ -615,7 +610,7 @@ Module CameraData
     End Sub
 
     Public Sub Camera3DModelFile(ByVal nPart As Short, ByRef szModel As String, ByRef szRemotePath As String)
-        szRemotePath = Models3DMultiple.Model3DFilePathRemoteCameraSYSALIO()
+        szRemotePath = Models3DMultiple.Model3DFilePathRemoteCameraPCO()
         szModel = Models3DSingle.Model3DFileName(Trim(GetCamera(nPart).ThreeDModel))
     End Sub
 

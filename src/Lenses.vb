@@ -192,10 +192,6 @@ Module Lenses
     Private mtLensData() As LensData
     Private mnLenses As Short
 
-    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" _
-    (ByVal hwnd As Integer, ByVal lpOperation As String, _
-      ByVal lpFile As String, ByVal lpParameters As String, _
-      ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 
     ''' <summary>
     ''' This maps a trimmed part number to its array index. Visual Basic Collection keys compare
@@ -317,6 +313,13 @@ Module Lenses
     ''' LensDisplayTypeStd value it selects. Outside debug mode the last two names (ALL_NO_MACRO and
     ''' SPECIALS) are cut off, so they cannot be chosen there.
     ''' </summary>
+    ''' <summary>
+    ''' The lens list's number format: one or two decimals.
+    ''' </summary>
+    Public Function FMT() As String
+        Return "0.0#"
+    End Function
+
     Public Sub FillDisplayTypeStd(ByVal tlbCmbLensTypesStd As System.Windows.Forms.ToolStripComboBox)
         Dim nLensType As Integer
         Dim szTemp As String
@@ -480,7 +483,7 @@ Module Lenses
 
     ''' <summary>
     ''' Columns and rows are rebuilt from scratch on every call. The column loop starts at 1, so
-    ''' enLDC_Row never becomes a column.
+    ''' enLDC_Row never becomes a column, and item n of LensDataCols is grid column n - 1.
     ''' </summary>
     Public Sub LensesDisplay(ByVal bDuringLoad As Boolean, _
                        ByVal grdLensesNET As System.Windows.Forms.DataGridView)
@@ -605,6 +608,9 @@ Module Lenses
                             If bPicturesToDisplay Then
                                 .Add(DataGridViewRoutines.DGV_CreatColGraphics( _
                                     LensGridHeader(nCol), m_nWidth, m_nFloatPt, bIsVisible))
+                            Else
+                                .Add(DataGridViewRoutines.DGV_CreateCol( _
+                                    LensGridHeader(nCol), m_szFormat, m_nWidth, m_nAlignment, m_nFloatPt, bIsVisible, szFontName, nFontsize, eFontStyle))
                             End If
                         Case Else
                             .Add(DataGridViewRoutines.DGV_CreateCol( _
@@ -632,13 +638,13 @@ Module Lenses
                     bShowAfocal = True
                     bShowDefault = True
             End Select
-            .Columns(LensDataCols.enLDC_PartCodeRalvefen).Visible = bCustLensPartNo
-            .Columns(LensDataCols.enLDC_FNos).Visible = bShowImperial
-            .Columns(LensDataCols.enLDC_FWDRange).Visible = bShowAfocal
-            .Columns(LensDataCols.enLDC_ImageCirc).Visible = bShowDefault
+            .Columns(LensDataCols.enLDC_PartCodeRalvefen - 1).Visible = bCustLensPartNo
+            .Columns(LensDataCols.enLDC_FNos - 1).Visible = bShowImperial
+            .Columns(LensDataCols.enLDC_FWDRange - 1).Visible = bShowAfocal
+            .Columns(LensDataCols.enLDC_ImageCirc - 1).Visible = bShowDefault
 
             If bContentAsWrapText Then
-                .Columns(LensDataCols.enLDC_Notes).DefaultCellStyle.WrapMode = DataGridViewTriState.True
+                .Columns(LensDataCols.enLDC_Notes - 1).DefaultCellStyle.WrapMode = DataGridViewTriState.True
             End If
 
             nLensNoGrid = 0
@@ -683,18 +689,18 @@ Module Lenses
                         For nLensGridCol = 1 To nCols
                             nCol = nLensGridCol - 1
                             Select Case nLensGridCol
-                                Case LensDataCols.enLDC_GraphicName + 1
+                                Case LensDataCols.enLDC_PartCode
                                     szCodeShrt = LensGridContent(nLensNoGrid, nLensNos, nLensGridCol)
                                     szCode = Customisation.CustomPartNos_UIOnly(szCodeShrt)
-                                    szCurrSymb = LensGridContent(nLensNoGrid, nLensNos, LensDataCols.enLDC_Price + 1)
-                                    sCost = LensGridContentNum(nLensNos, LensDataCols.enLDC_Price + 1)
+                                    szCurrSymb = LensGridContent(nLensNoGrid, nLensNos, LensDataCols.enLDC_Price)
+                                    sCost = LensGridContentNum(nLensNos, LensDataCols.enLDC_Price)
                                     bHasPrice = Not (sCost = 0)
                                     lensContent(nCol) = LensCodeDotted(szCode)
-                                Case LensDataCols.enLDC_PartCodeRalvefen + 1
+                                Case LensDataCols.enLDC_PartCodeRalvefen
                                     lensContent(nCol) = LensCodeDotted(LensGridContent(nLensNoGrid, nLensNos, nLensGridCol))
-                                Case LensDataCols.enLDC_Row + 1, LensDataCols.enLDC_SysNos + 1, LensDataCols.enLDC_EFL + 1, LensDataCols.enLDC_EFL + 2, _
-                                    LensDataCols.enLDC_HdashMagInfin + 1, LensDataCols.enLDC_HdashMagOptimal + 1, LensDataCols.enLDC_HHdash + 1, LensDataCols.enLDC_H + 1, _
-                                     LensDataCols.enLDC_MagMid + 1, LensDataCols.enLDC_MagRange + 1
+                                Case LensDataCols.enLDC_EFL, LensDataCols.enLDC_FWD, _
+                                    LensDataCols.enLDC_HdashMagInfin, LensDataCols.enLDC_HdashMagOptimal, LensDataCols.enLDC_HHdash, LensDataCols.enLDC_H, _
+                                     LensDataCols.enLDC_MagMid
                                     lensContent(nCol) = LensGridContentNum(nLensNos, nLensGridCol)
                                 Case LensDataCols.enLDC_ZGraphic + 1 ' or 23
                                     If bPicturesToDisplay Then
@@ -914,13 +920,13 @@ Module Lenses
             szStatus = "OLD"
         End If
         Select Case tSystem.dFineHR
-            Case v5_3notes.dFineHRModule.AREA_STANDALONE
+            Case v5_3notes.dFineHRModule.dFM_1AS
                 If (szStatus = "") Then
                     szStatus = "Area"
                 Else
                     szStatus = szStatus & ", Area"
                 End If
-            Case v5_3notes.dFineHRModule.PRISM_STANDALONE
+            Case v5_3notes.dFineHRModule.dFM_2PR
                 If (szStatus = "") Then
                     szStatus = "Prism"
                 Else

@@ -83,20 +83,20 @@ Module Models3DMultiple
 
 
     Public Function Model3DFilePathRemoteStandard() As String
-        Return Models3DSingle.WEB_URL_3D_MODELS_STANDARD
+        Return Models3DSingle.WebServerUrl(Models3DSingle.WEB_URL_3D_MODELS_STANDARD)
     End Function
 
     Public Function Model3DFilePathRemoteMivanex() As String
-        Return Models3DSingle.WEB_URL_3D_MODELS_MIVANEX
+        Return Models3DSingle.WebServerUrl(Models3DSingle.WEB_URL_3D_MODELS_MIVANEX)
     End Function
 
     Public Function Model3DFilePathRemoteMagX() As String
-        Return Models3DSingle.WEB_URL_3D_MODELS_MAGX
+        Return Models3DSingle.WebServerUrl(Models3DSingle.WEB_URL_3D_MODELS_MAGX)
     End Function
 
 
     Public Function Model3DFilePathRemoteCameraPCO() As String
-        Return Models3DSingle.WEB_URL_3D_MODELS_CAMERA_PCO
+        Return Models3DSingle.WebServerUrl(Models3DSingle.WEB_URL_3D_MODELS_CAMERA_PCO)
     End Function
 
     ''' <summary>

@@ -35,7 +35,6 @@ Module Models3DSingle
         enM3D_Parasolid
     End Enum
 
-    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 
     Private mnModelType3D As Integer = 0
     Private mnModelType3DMagX As Integer = 0
@@ -166,6 +165,22 @@ Module Models3DSingle
     ''' The proxy is given the logged-on Windows user's credentials so that an authenticating proxy
     ''' lets the request through.
     ''' </summary>
+    ''' <summary>
+    ''' The download server's root is a setting (section "web", key "ServerRoot" of the program's
+    ''' settings file) whose default is WEB_SERVER_ROOT. A remote address below the product's folder
+    ''' is moved onto that root; with the default every address stays as the code names it.
+    ''' </summary>
+    Public Function WebServerUrl(ByVal szUrl As String) As String
+        Dim szRoot As String = INICode.ReadFromINIString(INI_SECT_WEB, INI_KEY_SERVER_ROOT, WEB_SERVER_ROOT)
+        Dim nPos As Integer = InStr(szUrl, SERVER_FOLDER_PRODUCT)
+
+        If szRoot = WEB_SERVER_ROOT Or nPos = 0 Then Return szUrl
+        Return szRoot & Mid(szUrl, nPos + Len(SERVER_FOLDER_PRODUCT))
+    End Function
+    Private Const INI_SECT_WEB As String = "web"
+    Private Const INI_KEY_SERVER_ROOT As String = "ServerRoot"
+    Private Const SERVER_FOLDER_PRODUCT As String = "cad/valtelix/"
+
     Public Function getWebClientWithCredentials() As System.Net.WebClient
         Dim client As WebClient = New System.Net.WebClient()
         client.Proxy.Credentials = CredentialCache.DefaultCredentials

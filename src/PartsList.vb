@@ -190,7 +190,6 @@ Module PartsList
 #End Region
 
 #Region "Public Methods"
-    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 #End Region
 
 #Region "Public Functions"
@@ -251,9 +250,9 @@ Module PartsList
         Try
             With mtPartList(nPartNos)
                 Select Case Models3DSingle.ModelType3D
-                    Case Models3DSingle.e3DModelType.e3DModel_Step
+                    Case Models3DSingle.Model3DType.enM3D_Step
                         Return (.sz3DModelStep)
-                    Case Models3DSingle.e3DModelType.e3DModel_Parasolid
+                    Case Models3DSingle.Model3DType.enM3D_Parasolid
                         Return .sz3DModelPara
                     Case Else
                         Return ""
@@ -278,9 +277,9 @@ Module PartsList
         Try
             With mtPartList(nPartNos)
                 Select Case Models3DSingle.ModelType3DMagX
-                    Case Models3DSingle.e3DModelType.e3DModel_Step
+                    Case Models3DSingle.Model3DType.enM3D_Step
                         Return (.sz3DModelStep)
-                    Case Models3DSingle.e3DModelType.e3DModel_Parasolid
+                    Case Models3DSingle.Model3DType.enM3D_Parasolid
                         Return .sz3DModelPara
                     Case Else
                         Return ""

@@ -736,7 +736,7 @@ Module PrintData
         '@--------------------------------------------------------------------------------
 
         '@ ALT --------------------------------------------------------------------------
-        If ReqsGetSpecCongType() = SpecCongType.enSC_PPD Then
+        If ReqsGetSpecCongType() = SpecCong.enSC_FrontWD Then
             ' The label text depends on which spec type is selected.
             szFormUp = "F.W.D"
         Else
@@ -832,7 +832,7 @@ Module PrintData
         getSensorDims(sSizeDisp, sBodyPad)
 
         '@ Sensor
-        If ReqsGetSpecImgSizeType() <> SpecImgSizeType.enSIS_Custom Then
+        If ReqsGetSpecImgSizeType() <> SpecImgSize.enSIS_a_Cust Then
 
             '@ CHOICE 1a:  sensor
             PrintText(objGraphics, _
@@ -1486,7 +1486,7 @@ Module PrintData
                              ByVal nReqsGetSpecImgSizeType As Integer, _
                              ByVal bReqsGetSpecImgSizeLineSensor As Boolean)
 
-        If nReqsGetSpecImgSizeType <> SpecImgSizeType.enSIS_Custom Then
+        If nReqsGetSpecImgSizeType <> SpecImgSize.enSIS_a_Cust Then
             '@ get standard size here:  the actual one proposed by GetSysDataSensList etc is not relevant - only the actual proposed lens focal length is relevant
             sDim = Calcs.CnvHalfHeightToDispSize(Requirements.GetSpecImgSizeStandardForDisplay(nReqsGetSpecImgSizeType, _
                                                                                      ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfDiag))
@@ -1511,7 +1511,7 @@ Module PrintData
     Public Sub getSensorDims(ByRef sDim As Single, _
                              ByRef sDim2 As Single)
 
-        If ReqsGetSpecImgSizeType() <> SpecImgSizeType.enSIS_Custom Then
+        If ReqsGetSpecImgSizeType() <> SpecImgSize.enSIS_a_Cust Then
             '@ get standard size here:  the actual one proposed by GetSysDataSensList etc is not relevant - only the actual proposed lens focal length is relevant
             sDim = Calcs.CnvHalfHeightToDispSize(Requirements.GetSpecImgSizeStandardForDisplay(ReqsGetSpecImgSizeType(), _
                                                                                      ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfDiag))

@@ -422,7 +422,7 @@ NoPricingFile:
         SplitCost(nRow, grdCostsNet, szCost, sz3DModel, szPath3DRemote)
 
         '       paths to dir on remote server
-        szPath3DRemote = Models3DMultiple.Model3DFilePathRemoteCameraSYSALIO()
+        szPath3DRemote = Models3DMultiple.Model3DFilePathRemoteCameraPCO()
 
         '       camera 
         GetCostCamera_MV54(lSystem, szCost, sz3DModel)
@@ -488,7 +488,7 @@ NoPricingFile:
         GridGetCostExtTubes(lSystem, nRow, grdCostsNet)
 
         '       paths to dir on remote server
-        szPath3DRemote = Models3DMultiple.Model3DFilePathRemoteCameraSYSALIO()
+        szPath3DRemote = Models3DMultiple.Model3DFilePathRemoteCameraPCO()
 
         '       camera always last
         GetCostCamera_MV54(lSystem, szCost, sz3DModel)
@@ -547,7 +547,7 @@ NoPricingFile:
         SplitCost(nRow, grdCostsNet, szCost, sz3DModel, szPath3DRemote)
 
         '       paths to dir on remote server
-        szPath3DRemote = Models3DMultiple.Model3DFilePathRemoteCameraSYSALIO()
+        szPath3DRemote = Models3DMultiple.Model3DFilePathRemoteCameraPCO()
 
         '       camera 
         GetCostCamera_MV54(lSystem, szCost, sz3DModel)
@@ -628,7 +628,7 @@ NoPricingFile:
         End If
 
         '       paths to dir on remote server
-        szPath3DRemote = Models3DMultiple.Model3DFilePathRemoteCameraSYSALIO()
+        szPath3DRemote = Models3DMultiple.Model3DFilePathRemoteCameraPCO()
 
         '       camera always last
         GetCostCamera_MV54(lSystem, szCost, sz3DModel)
@@ -1041,7 +1041,7 @@ NoPricingFile:
         adapter = Systems.GetSysDataCameraAdaptType(lSystem)
         Dim szLensPartNos As String = Systems.GetSysDataLensPartNos(lSystem)
         '           redirect cost if user has custom optics
-        If Requirements.ReqsUseZALTANOCameraAdapt_MV52imf(lens, ftype, adapter, szLensPartNos) Then
+        If Requirements.ReqsUseLINOCameraAdapt_MV52imf(lens, ftype, adapter, szLensPartNos) Then
             szPartNos = ValteLixConsts.GetCameraAdapterPartNos(lSystem, lens, adapter, ftype)
             '           remove all fs1s part no
             szDescActualPartNos = Customisation.CustomPartNos_UIOnly(szPartNos)
@@ -1080,7 +1080,7 @@ NoPricingFile:
         adapter = Systems.GetSysDataCameraAdaptType(lSystem)
         hasCamAdaptAdaptor = Systems.GetSysDataHasCustomCameraAdaptorAdaptor(lSystem)
         '           redirect cost if user has custom optics
-        If Requirements.ReqsUseZALTANOCameraAdaptAdapter(lens, hasCamAdaptAdaptor, adapter, ftype) Then
+        If Requirements.ReqsUseLINOCameraAdaptAdapter(lens, hasCamAdaptAdaptor, adapter, ftype) Then
             szPartNos = ValteLixConsts.GetCameraAdapterAdapterPartNos(lens, hasCamAdaptAdaptor, adapter, ftype)
             If Not hasCamAdaptAdaptor Then
                 szSysCaptionType = "Camera Adapter Adapter"
@@ -1134,7 +1134,7 @@ NoPricingFile:
         lens = Systems.GetSysDataLensFamily(lSystem)
         ftype = Systems.GetSysDataFocusType(lSystem)
         '           redirect cost if user has custom optics
-        If Requirements.ReqsUseZALTANOCounterRing(lens, ftype) Then
+        If Requirements.ReqsUseLINOCounterRing(lens, ftype) Then
             szPartNos = ValteLixConsts.GetCounterRingPartNos(lens, ftype)
             '           remove all fs1s part no
             szDescActualPartNos = Customisation.CustomPartNos_UIOnly(szPartNos)
@@ -1205,7 +1205,7 @@ NoPricingFile:
         ftype = Systems.GetSysDataFocusType(lSystem)
         Dim szLensPartNos As String = Systems.GetSysDataLensPartNos(lSystem)
         '           redirect cost if user has custom optics
-        If Requirements.ReqsUseZALTANOFocuser_MV52imf(lens, ftype, szLensPartNos) Then
+        If Requirements.ReqsUseLINOFocuser_MV52imf(lens, ftype, szLensPartNos) Then
             ' Caption and part number come back through the ByRef arguments. Only the part number
             ' is used here.
             Systems.SysCaptionFocuserPartNos(lSystem, lens, ftype, szSysCaption, szPartNos)
@@ -1241,8 +1241,8 @@ NoPricingFile:
         Dim szDescActualPartNos As String = ""
 
         '           retro adapter
-        sSysDataDiameter = Systems.GetDataActual(lSystem, Calculations.HelpCalc_MV52imf.enK02_RETRO_ADAPTER_OD)
-        sSysDataLength = Systems.GetDataActual(lSystem, Calculations.HelpCalc_MV52imf.enK28_RETRO_ADAPTER_LEN)
+        sSysDataDiameter = Systems.GetDataActual(lSystem, Systems.SysResCols.enSR_LensName)
+        sSysDataLength = Systems.GetDataActual(lSystem, Systems.SysResCols.enSR_PartCode)
 
         lens = Systems.GetSysDataLensFamily(lSystem)
         ftype = Systems.GetSysDataFocusType(lSystem)
@@ -1250,7 +1250,7 @@ NoPricingFile:
         ' priced.
         bHasMount = Systems.IsSystemReversed(lSystem)
         '           redirect cost if user has custom optics
-        If Requirements.ReqsUseZALTANOLensAdapt_MV52imf(lens, ftype, sSysDataDiameter, sSysDataLength, bHasMount) Then
+        If Requirements.ReqsUseLINOLensAdapt_MV52imf(lens, ftype, sSysDataDiameter, sSysDataLength, bHasMount) Then
             szPartNos = Systems.SysCaptionLensAdapterPartNos(lSystem)
             '           remove all fs1s part no
             szDescActualPartNos = Customisation.CustomPartNos_UIOnly(szPartNos)

@@ -3,26 +3,24 @@ Option Explicit On
 
 Imports System
 
+Namespace My.Resources
+
 '''<summary>
 '''  A strongly-typed resource class, for looking up localized strings, etc.
 '''</summary>
 <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "2.0.0.0"),  _
  Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-Friend Class Resources
+Friend Module Resources
 
-    Private Shared resourceMan As Global.System.Resources.ResourceManager
+    Private resourceMan As Global.System.Resources.ResourceManager
 
-    Private Shared resourceCulture As Global.System.Globalization.CultureInfo
-
-    Friend Sub New()
-        MyBase.New()
-    End Sub
+    Private resourceCulture As Global.System.Globalization.CultureInfo
 
     '''<summary>
     '''  Returns the cached ResourceManager instance used by this class.
     '''</summary>
     <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-    Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+    Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
         Get
             If Object.ReferenceEquals(resourceMan, Nothing) Then
                 Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("ValteLix.Resources", GetType(Resources).Assembly)
@@ -37,7 +35,7 @@ Friend Class Resources
     '''  resource lookups using this strongly typed resource class.
     '''</summary>
     <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-    Friend Shared Property Culture() As Global.System.Globalization.CultureInfo
+    Friend Property Culture() As Global.System.Globalization.CultureInfo
         Get
             Return resourceCulture
         End Get
@@ -49,7 +47,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_adapter_custom() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_adapter_custom() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_adapter_custom", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -59,7 +57,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_adapter_custom_var() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_adapter_custom_var() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_adapter_custom_var", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -69,7 +67,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_camera_c_mount() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_camera_c_mount() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_camera_c_mount", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -79,7 +77,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_camera_f_mount() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_camera_f_mount() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_camera_f_mount", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -89,7 +87,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_camera_m35TFL() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_camera_m35TFL() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_camera_m35TFL", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -99,7 +97,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_camera_m48() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_camera_m48() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_camera_m48", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -109,7 +107,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_camera_m58() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_camera_m58() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_camera_m58", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -119,7 +117,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_camera_m72() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_camera_m72() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_camera_m72", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -129,7 +127,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_camera_magx_generic() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_camera_magx_generic() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_camera_magx_generic", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -139,7 +137,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_camera_magx_m42() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_camera_magx_m42() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_camera_magx_m42", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -149,7 +147,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_camera_magx_m72() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_camera_magx_m72() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_camera_magx_m72", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -159,7 +157,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_camera_magx_m95() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_camera_magx_m95() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_camera_magx_m95", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -169,7 +167,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_camera_SLR() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_camera_SLR() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_camera_SLR", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -179,7 +177,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_lens() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_lens() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_lens", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -189,7 +187,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_lens_float120() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_lens_float120() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_lens_float120", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -199,7 +197,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_lens_HRM() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_lens_HRM() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_lens_HRM", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -209,7 +207,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_lens_vgroove() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_lens_vgroove() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_lens_vgroove", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -219,7 +217,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_lens_vgrooveHRM() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_lens_vgrooveHRM() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_lens_vgrooveHRM", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -229,7 +227,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_prism() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_prism() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_prism", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -239,7 +237,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_prism_dfine_hr() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_prism_dfine_hr() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_prism_dfine_hr", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -249,7 +247,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property adapter_prism_dfine_hr_alt() As System.Drawing.Bitmap
+    Friend ReadOnly Property adapter_prism_dfine_hr_alt() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("adapter_prism_dfine_hr_alt", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -259,7 +257,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property CamGeneric() As System.Drawing.Bitmap
+    Friend ReadOnly Property CamGeneric() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("CamGeneric", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -269,7 +267,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property CamPCO_dicamC1() As System.Drawing.Bitmap
+    Friend ReadOnly Property CamPCO_dicamC1() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("CamPCO_dicamC1", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -279,7 +277,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property CamPCO_dicamC4() As System.Drawing.Bitmap
+    Friend ReadOnly Property CamPCO_dicamC4() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("CamPCO_dicamC4", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -289,7 +287,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property CamPCO_dicamC8() As System.Drawing.Bitmap
+    Friend ReadOnly Property CamPCO_dicamC8() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("CamPCO_dicamC8", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -299,7 +297,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property CamPCO_dimaxcs() As System.Drawing.Bitmap
+    Friend ReadOnly Property CamPCO_dimaxcs() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("CamPCO_dimaxcs", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -309,7 +307,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property CamPCO_edge() As System.Drawing.Bitmap
+    Friend ReadOnly Property CamPCO_edge() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("CamPCO_edge", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -319,7 +317,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property CamPCO_flim() As System.Drawing.Bitmap
+    Friend ReadOnly Property CamPCO_flim() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("CamPCO_flim", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -329,7 +327,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property CamPCO_panda() As System.Drawing.Bitmap
+    Friend ReadOnly Property CamPCO_panda() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("CamPCO_panda", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -339,7 +337,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property CamPCO_pixelflySWIR() As System.Drawing.Bitmap
+    Friend ReadOnly Property CamPCO_pixelflySWIR() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("CamPCO_pixelflySWIR", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -349,7 +347,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_m72() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_m72() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_m72", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -359,7 +357,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_mod_focus_25mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_mod_focus_25mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_mod_focus_25mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -369,7 +367,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_mod_focus_60mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_mod_focus_60mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_mod_focus_60mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -379,7 +377,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_mod_focus_87_5mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_mod_focus_87_5mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_mod_focus_87_5mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -389,7 +387,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_pentax_0_5mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_pentax_0_5mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_pentax_0_5mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -399,7 +397,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_pentax_10mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_pentax_10mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_pentax_10mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -409,7 +407,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_pentax_1mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_pentax_1mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_pentax_1mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -419,7 +417,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_pentax_20mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_pentax_20mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_pentax_20mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -429,7 +427,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_pentax_40mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_pentax_40mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_pentax_40mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -439,7 +437,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_pentax_5mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_pentax_5mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_pentax_5mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -449,7 +447,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_smart_focus_120mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_smart_focus_120mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_smart_focus_120mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -459,7 +457,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_smart_focus_12mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_smart_focus_12mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_smart_focus_12mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -469,7 +467,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_smart_focus_24mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_smart_focus_24mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_smart_focus_24mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -479,7 +477,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_smart_focus_48mm() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_smart_focus_48mm() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_smart_focus_48mm", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -489,7 +487,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ext_tube_sml() As System.Drawing.Bitmap
+    Friend ReadOnly Property ext_tube_sml() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ext_tube_sml", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -499,7 +497,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property ExUI_Logo164x47() As System.Drawing.Bitmap
+    Friend ReadOnly Property ExUI_Logo164x47() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("ExUI_Logo164x47", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -509,7 +507,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fas_2408_005_103() As System.Drawing.Bitmap
+    Friend ReadOnly Property fas_2408_005_103() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fas_2408_005_103", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -519,7 +517,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fas_adapter_adapter_104() As System.Drawing.Bitmap
+    Friend ReadOnly Property fas_adapter_adapter_104() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fas_adapter_adapter_104", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -529,7 +527,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fas_adapter_camera_105() As System.Drawing.Bitmap
+    Friend ReadOnly Property fas_adapter_camera_105() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fas_adapter_camera_105", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -539,7 +537,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fas_adapter_lens_101() As System.Drawing.Bitmap
+    Friend ReadOnly Property fas_adapter_lens_101() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fas_adapter_lens_101", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -549,7 +547,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fas_counter_ring_102() As System.Drawing.Bitmap
+    Friend ReadOnly Property fas_counter_ring_102() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fas_counter_ring_102", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -559,7 +557,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fas_ext_tube_106() As System.Drawing.Bitmap
+    Friend ReadOnly Property fas_ext_tube_106() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fas_ext_tube_106", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -569,7 +567,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fclamp_adaptor_adaptor_102() As System.Drawing.Bitmap
+    Friend ReadOnly Property fclamp_adaptor_adaptor_102() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fclamp_adaptor_adaptor_102", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -579,7 +577,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fclamp_ext_tube_103() As System.Drawing.Bitmap
+    Friend ReadOnly Property fclamp_ext_tube_103() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fclamp_ext_tube_103", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -589,7 +587,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fclamp_focuser_820() As System.Drawing.Bitmap
+    Friend ReadOnly Property fclamp_focuser_820() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fclamp_focuser_820", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -599,7 +597,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property focus_focustube() As System.Drawing.Bitmap
+    Friend ReadOnly Property focus_focustube() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("focus_focustube", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -609,7 +607,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property focus_focustube_dfine() As System.Drawing.Bitmap
+    Friend ReadOnly Property focus_focustube_dfine() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("focus_focustube_dfine", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -619,7 +617,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property focus_focustube_orig() As System.Drawing.Bitmap
+    Friend ReadOnly Property focus_focustube_orig() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("focus_focustube_orig", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -629,7 +627,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property focus_focusunit() As System.Drawing.Bitmap
+    Friend ReadOnly Property focus_focusunit() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("focus_focusunit", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -639,7 +637,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property focus_modular() As System.Drawing.Bitmap
+    Friend ReadOnly Property focus_modular() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("focus_modular", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -649,7 +647,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property focus_smart() As System.Drawing.Bitmap
+    Friend ReadOnly Property focus_smart() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("focus_smart", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -659,7 +657,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fUnitHR_CA_M58_117() As System.Drawing.Bitmap
+    Friend ReadOnly Property fUnitHR_CA_M58_117() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fUnitHR_CA_M58_117", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -669,7 +667,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fUnitHR_CA_M72_111() As System.Drawing.Bitmap
+    Friend ReadOnly Property fUnitHR_CA_M72_111() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fUnitHR_CA_M72_111", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -679,7 +677,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fUnitHR_CA_M90_113() As System.Drawing.Bitmap
+    Friend ReadOnly Property fUnitHR_CA_M90_113() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fUnitHR_CA_M90_113", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -689,7 +687,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fUnitHR_CA_M95_115() As System.Drawing.Bitmap
+    Friend ReadOnly Property fUnitHR_CA_M95_115() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fUnitHR_CA_M95_115", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -699,7 +697,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fUnitHR_ext_tube_106() As System.Drawing.Bitmap
+    Friend ReadOnly Property fUnitHR_ext_tube_106() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fUnitHR_ext_tube_106", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -709,7 +707,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fUnitHR_ext_tube_107() As System.Drawing.Bitmap
+    Friend ReadOnly Property fUnitHR_ext_tube_107() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fUnitHR_ext_tube_107", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -719,7 +717,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fUnitHR_ext_tube_108() As System.Drawing.Bitmap
+    Friend ReadOnly Property fUnitHR_ext_tube_108() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fUnitHR_ext_tube_108", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -729,7 +727,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fUnitHR_ext_tube_109() As System.Drawing.Bitmap
+    Friend ReadOnly Property fUnitHR_ext_tube_109() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fUnitHR_ext_tube_109", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -739,7 +737,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property fUnitHR_focuser() As System.Drawing.Bitmap
+    Friend ReadOnly Property fUnitHR_focuser() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("fUnitHR_focuser", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -749,7 +747,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Ladapter_prism() As System.Drawing.Bitmap
+    Friend ReadOnly Property Ladapter_prism() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Ladapter_prism", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -759,7 +757,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Ladapter_prism_dfine_hr() As System.Drawing.Bitmap
+    Friend ReadOnly Property Ladapter_prism_dfine_hr() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Ladapter_prism_dfine_hr", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -769,7 +767,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Ladapter_prism_dfine_hr_alt() As System.Drawing.Bitmap
+    Friend ReadOnly Property Ladapter_prism_dfine_hr_alt() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Ladapter_prism_dfine_hr_alt", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -779,7 +777,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_apo_rodagon_hr_05x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_apo_rodagon_hr_05x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_apo_rodagon_hr_05x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -789,7 +787,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_dfine_hr_f2p4_128_3p33x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_dfine_hr_f2p4_128_3p33x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_dfine_hr_f2p4_128_3p33x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -799,7 +797,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_dfine_hr_f2p6_50() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_dfine_hr_f2p6_50() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_dfine_hr_f2p6_50", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -809,7 +807,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_dfine_hr_f2p8_80() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_dfine_hr_f2p8_80() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_dfine_hr_f2p8_80", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -819,7 +817,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_inspec_xL_f4() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_inspec_xL_f4() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_inspec_xL_f4", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -829,7 +827,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_inspec_xL_f4_100() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_inspec_xL_f4_100() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_inspec_xL_f4_100", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -839,7 +837,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_inspec_xL_f4_100_175() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_inspec_xL_f4_100_175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_inspec_xL_f4_100_175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -849,7 +847,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_inspec_xL_f4_105_3p5x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_inspec_xL_f4_105_3p5x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_inspec_xL_f4_105_3p5x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -859,7 +857,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_inspec_xL_f4_60_175() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_inspec_xL_f4_60_175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_inspec_xL_f4_60_175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -869,7 +867,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_inspec_xL_f41() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_inspec_xL_f41() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_inspec_xL_f41", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -879,7 +877,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_inspec_xL_f5_6() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_inspec_xL_f5_6() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_inspec_xL_f5_6", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -889,7 +887,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_inspec_xM_f1_4() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_inspec_xM_f1_4() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_inspec_xM_f1_4", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -899,7 +897,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_inspec_xM_f2_8() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_inspec_xM_f2_8() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_inspec_xM_f2_8", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -909,7 +907,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_lformat_rodagon() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_lformat_rodagon() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_lformat_rodagon", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -919,7 +917,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_lformat_rodagon_28() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_lformat_rodagon_28() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_lformat_rodagon_28", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -929,7 +927,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_macro_ccd_mag0_14x_1_0x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_macro_ccd_mag0_14x_1_0x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_macro_ccd_mag0_14x_1_0x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -939,7 +937,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_macro_ccd_mag2_0x_8_0x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_macro_ccd_mag2_0x_8_0x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_macro_ccd_mag2_0x_8_0x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -949,7 +947,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_magx_11x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_magx_11x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_magx_11x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -959,7 +957,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_magx_13_8x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_magx_13_8x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_magx_13_8x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -969,7 +967,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_magx_18x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_magx_18x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_magx_18x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -979,7 +977,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_magx_2x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_magx_2x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_magx_2x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -989,7 +987,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_magx_3_5x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_magx_3_5x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_magx_3_5x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -999,7 +997,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_magx_4_5x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_magx_4_5x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_magx_4_5x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1009,7 +1007,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_magx_5x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_magx_5x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_magx_5x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1019,7 +1017,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_magx_8_7x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_magx_8_7x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_magx_8_7x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1029,7 +1027,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_magx_8x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_magx_8x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_magx_8x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1039,7 +1037,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_MeVis_C() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_MeVis_C() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_MeVis_C", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1049,7 +1047,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_MeVis_CF() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_MeVis_CF() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_MeVis_CF", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1059,7 +1057,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_mivanex() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_mivanex() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_mivanex", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1069,7 +1067,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_rodagon_f() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_rodagon_f() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_rodagon_f", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1079,7 +1077,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_rodagon_M42() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_rodagon_M42() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_rodagon_M42", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1089,7 +1087,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_special_flo_x() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_special_flo_x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_special_flo_x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1099,7 +1097,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property lens_special_inspec_l_float() As System.Drawing.Bitmap
+    Friend ReadOnly Property lens_special_inspec_l_float() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("lens_special_inspec_l_float", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1109,7 +1107,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_apo_rodagon_hr_05x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_apo_rodagon_hr_05x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_apo_rodagon_hr_05x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1119,7 +1117,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_apo_rodagon_hr_05x1() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_apo_rodagon_hr_05x1() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_apo_rodagon_hr_05x1", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1129,7 +1127,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_dfine_hr_f2p4_128_3p33x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_dfine_hr_f2p4_128_3p33x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_dfine_hr_f2p4_128_3p33x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1139,7 +1137,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_dfine_hr_f2p6_50() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_dfine_hr_f2p6_50() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_dfine_hr_f2p6_50", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1149,7 +1147,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_dfine_hr_f2p8_80() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_dfine_hr_f2p8_80() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_dfine_hr_f2p8_80", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1159,7 +1157,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_inspec_xL_f4() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_inspec_xL_f4() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_inspec_xL_f4", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1169,7 +1167,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_inspec_xL_f4_100() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_inspec_xL_f4_100() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_inspec_xL_f4_100", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1179,7 +1177,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_inspec_xL_f4_100_175() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_inspec_xL_f4_100_175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_inspec_xL_f4_100_175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1189,7 +1187,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_inspec_xL_f4_105_3p5x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_inspec_xL_f4_105_3p5x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_inspec_xL_f4_105_3p5x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1199,7 +1197,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_inspec_xL_f4_60_175() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_inspec_xL_f4_60_175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_inspec_xL_f4_60_175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1209,7 +1207,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_inspec_xL_f4_old() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_inspec_xL_f4_old() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_inspec_xL_f4_old", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1219,7 +1217,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_inspec_xL_f5_6() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_inspec_xL_f5_6() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_inspec_xL_f5_6", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1229,7 +1227,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_inspec_xM_f1_4() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_inspec_xM_f1_4() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_inspec_xM_f1_4", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1239,7 +1237,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_inspec_xM_f2_8() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_inspec_xM_f2_8() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_inspec_xM_f2_8", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1249,7 +1247,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_lformat_rodagon() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_lformat_rodagon() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_lformat_rodagon", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1259,7 +1257,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_lformat_rodagon_28() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_lformat_rodagon_28() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_lformat_rodagon_28", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1269,7 +1267,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_macro_ccd_mag0_14x_1_0x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_macro_ccd_mag0_14x_1_0x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_macro_ccd_mag0_14x_1_0x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1279,7 +1277,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_macro_ccd_mag2_0x_8_0x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_macro_ccd_mag2_0x_8_0x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_macro_ccd_mag2_0x_8_0x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1289,7 +1287,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_magx_11x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_magx_11x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_magx_11x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1299,7 +1297,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_magx_13_8x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_magx_13_8x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_magx_13_8x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1309,7 +1307,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_magx_18x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_magx_18x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_magx_18x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1319,7 +1317,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_magx_2x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_magx_2x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_magx_2x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1329,7 +1327,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_magx_3_5x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_magx_3_5x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_magx_3_5x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1339,7 +1337,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_magx_4_5x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_magx_4_5x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_magx_4_5x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1349,7 +1347,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_magx_5x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_magx_5x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_magx_5x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1359,7 +1357,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_magx_8_7x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_magx_8_7x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_magx_8_7x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1369,7 +1367,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_magx_8x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_magx_8x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_magx_8x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1379,7 +1377,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_MeVis_C() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_MeVis_C() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_MeVis_C", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1389,7 +1387,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_MeVis_CF() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_MeVis_CF() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_MeVis_CF", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1399,7 +1397,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_mivanex() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_mivanex() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_mivanex", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1409,7 +1407,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_rodagon_f() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_rodagon_f() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_rodagon_f", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1419,7 +1417,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_rodagon_M42() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_rodagon_M42() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_rodagon_M42", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1429,7 +1427,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_special_flo_x() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_special_flo_x() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_special_flo_x", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1439,7 +1437,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property Llens_special_inspec_l_float() As System.Drawing.Bitmap
+    Friend ReadOnly Property Llens_special_inspec_l_float() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("Llens_special_inspec_l_float", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1449,7 +1447,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p0x_2408_009_175_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p0x_2408_009_175_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p0x_2408_009_175_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1459,7 +1457,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p0x_4401_535_844_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p0x_4401_535_844_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p0x_4401_535_844_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1469,7 +1467,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p0x_G192_073_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p0x_G192_073_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p0x_G192_073_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1479,7 +1477,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p0x_G192_087_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p0x_G192_087_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p0x_G192_087_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1489,7 +1487,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p0x_G192_091_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p0x_G192_091_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p0x_G192_091_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1499,7 +1497,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p0x_G192_094_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p0x_G192_094_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p0x_G192_094_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1509,7 +1507,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p0x_G192_103_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p0x_G192_103_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p0x_G192_103_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1519,7 +1517,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p7x_4401_535_825_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p7x_4401_535_825_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p7x_4401_535_825_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1529,7 +1527,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p7x_G192_078_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p7x_G192_078_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p7x_G192_078_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1539,7 +1537,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p7x_G192_079_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p7x_G192_079_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p7x_G192_079_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1549,7 +1547,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p7x_G192_086_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p7x_G192_086_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p7x_G192_086_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1559,7 +1557,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p7x_G192_093_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p7x_G192_093_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p7x_G192_093_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1569,7 +1567,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p7x_G192_096_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p7x_G192_096_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p7x_G192_096_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1579,7 +1577,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p7x_G192_098_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p7x_G192_098_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p7x_G192_098_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1589,7 +1587,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_1p7x_G192_100_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_1p7x_G192_100_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_1p7x_G192_100_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1599,7 +1597,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_4401_535_824_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_4401_535_824_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_4401_535_824_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1609,7 +1607,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_4401_535_843_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_4401_535_843_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_4401_535_843_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1619,7 +1617,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_4401_535_844_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_4401_535_844_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_4401_535_844_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1629,7 +1627,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_G192_071_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_G192_071_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_G192_071_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1639,7 +1637,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_G192_074_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_G192_074_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_G192_074_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1649,7 +1647,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_G192_077_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_G192_077_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_G192_077_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1659,7 +1657,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_G192_088_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_G192_088_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_G192_088_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1669,7 +1667,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_G192_090_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_G192_090_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_G192_090_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1679,7 +1677,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_G192_092_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_G192_092_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_G192_092_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1689,7 +1687,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_G192_095_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_G192_095_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_G192_095_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1699,7 +1697,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_G192_099_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_G192_099_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_G192_099_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1709,7 +1707,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_G192_101_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_G192_101_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_G192_101_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1719,7 +1717,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_2p2x_G192_102_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_2p2x_G192_102_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_2p2x_G192_102_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1729,7 +1727,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_custom() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_custom() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_custom", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1739,7 +1737,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_CA_generic() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_CA_generic() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_CA_generic", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1749,7 +1747,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_DefaultPic() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_DefaultPic() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_DefaultPic", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1759,7 +1757,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr0_4401_552_830_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr0_4401_552_830_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr0_4401_552_830_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1769,7 +1767,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr0_G192_011_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr0_G192_011_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr0_G192_011_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1779,7 +1777,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr0_G192_012_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr0_G192_012_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr0_G192_012_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1789,7 +1787,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr0_G192_031_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr0_G192_031_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr0_G192_031_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1799,7 +1797,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr0_G192_032_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr0_G192_032_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr0_G192_032_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1809,7 +1807,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr0_G192_034_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr0_G192_034_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr0_G192_034_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1819,7 +1817,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr1_empty() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr1_empty() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr1_empty", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1829,7 +1827,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr1_G192_009_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr1_G192_009_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr1_G192_009_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1839,7 +1837,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr1_G192_080_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr1_G192_080_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr1_G192_080_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1849,7 +1847,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr1_G192_080_906() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr1_G192_080_906() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr1_G192_080_906", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1859,7 +1857,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr1_G192_081_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr1_G192_081_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr1_G192_081_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1869,7 +1867,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr1_G192_082_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr1_G192_082_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr1_G192_082_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1879,7 +1877,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr1_G192_083_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr1_G192_083_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr1_G192_083_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1889,7 +1887,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr1_G192_089_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr1_G192_089_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr1_G192_089_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1899,7 +1897,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr2_010_00340R805_00039() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr2_010_00340R805_00039() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr2_010_00340R805_00039", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1909,7 +1907,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr2_G192_035_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr2_G192_035_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr2_G192_035_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1919,7 +1917,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr2_G192_043_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr2_G192_043_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr2_G192_043_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1929,7 +1927,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr2_G192_045_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr2_G192_045_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr2_G192_045_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1939,7 +1937,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr2_G192_080_905() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr2_G192_080_905() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr2_G192_080_905", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1949,7 +1947,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr2_G405_524_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr2_G405_524_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr2_G405_524_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1959,7 +1957,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr3_empty() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr3_empty() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr3_empty", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1969,7 +1967,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr3_G192_080_082() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr3_G192_080_082() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr3_G192_080_082", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1979,7 +1977,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr3_G192_080_919() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr3_G192_080_919() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr3_G192_080_919", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1989,7 +1987,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr4_2421_004_274_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr4_2421_004_274_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr4_2421_004_274_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -1999,7 +1997,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr4_2421_004_364_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr4_2421_004_364_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr4_2421_004_364_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2009,7 +2007,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr4_2421_004_809_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr4_2421_004_809_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr4_2421_004_809_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2019,7 +2017,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr4_2421_004_889_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr4_2421_004_889_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr4_2421_004_889_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2029,7 +2027,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr4_4401_535_822_01() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr4_4401_535_822_01() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr4_4401_535_822_01", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2039,7 +2037,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr6_4401_535_138_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr6_4401_535_138_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr6_4401_535_138_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2049,7 +2047,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr6_G192_080_911() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr6_G192_080_911() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr6_G192_080_911", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2059,7 +2057,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr6_G192_080_912() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr6_G192_080_912() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr6_G192_080_912", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2069,7 +2067,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr6_G612_436_901() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr6_G612_436_901() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr6_G612_436_901", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2079,7 +2077,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr7_4401_574_823_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr7_4401_574_823_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr7_4401_574_823_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2089,7 +2087,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr7_4401_574_824_00() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr7_4401_574_824_00() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr7_4401_574_824_00", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2099,7 +2097,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property magX_Gr7_G192_044_901() As System.Drawing.Bitmap
+    Friend ReadOnly Property magX_Gr7_G192_044_901() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("magX_Gr7_G192_044_901", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2109,7 +2107,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Access_35_07_11_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Access_35_07_11_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Access_35_07_11_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2119,7 +2117,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Access_35_07_20_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Access_35_07_20_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Access_35_07_20_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2129,7 +2127,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Access_35_07_21_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Access_35_07_21_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Access_35_07_21_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2139,7 +2137,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Access_35_07_25_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Access_35_07_25_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Access_35_07_25_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2149,7 +2147,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr1_25_60_23_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr1_25_60_23_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr1_25_60_23_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2159,7 +2157,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr1_25_60_24_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr1_25_60_24_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr1_25_60_24_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2169,7 +2167,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr1_25_60_26_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr1_25_60_26_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr1_25_60_26_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2179,7 +2177,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr1_25_60_27_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr1_25_60_27_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr1_25_60_27_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2189,7 +2187,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr1_25_60_28_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr1_25_60_28_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr1_25_60_28_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2199,7 +2197,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr1_25_60_29_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr1_25_60_29_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr1_25_60_29_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2209,7 +2207,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr1_35_08_70_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr1_35_08_70_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr1_35_08_70_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2219,7 +2217,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr2_35_08_00_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr2_35_08_00_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr2_35_08_00_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2229,7 +2227,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr2_35_08_01_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr2_35_08_01_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr2_35_08_01_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2239,7 +2237,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr2_35_08_02_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr2_35_08_02_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr2_35_08_02_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2249,7 +2247,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr2_35_08_04_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr2_35_08_04_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr2_35_08_04_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2259,7 +2257,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr2_35_08_06_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr2_35_08_06_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr2_35_08_06_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2269,7 +2267,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr2_Mini_35_08_11_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr2_Mini_35_08_11_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr2_Mini_35_08_11_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2279,7 +2277,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr2_Mini_35_08_12_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr2_Mini_35_08_12_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr2_Mini_35_08_12_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2289,7 +2287,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr2_Mini_35_08_13_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr2_Mini_35_08_13_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr2_Mini_35_08_13_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2299,7 +2297,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr2_Mini_35_08_14_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr2_Mini_35_08_14_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr2_Mini_35_08_14_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2309,7 +2307,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr2_Mini_35_08_15_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr2_Mini_35_08_15_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr2_Mini_35_08_15_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2319,7 +2317,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr2_Mini_35_08_16_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr2_Mini_35_08_16_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr2_Mini_35_08_16_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2329,7 +2327,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr3_35_07_20_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr3_35_07_20_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr3_35_07_20_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2339,7 +2337,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr3_35_31_10_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr3_35_31_10_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr3_35_31_10_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2349,7 +2347,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr3_35_31_40_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr3_35_31_40_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr3_35_31_40_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2359,7 +2357,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr3_35_31_60_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr3_35_31_60_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr3_35_31_60_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2369,7 +2367,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr3_35_41_10_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr3_35_41_10_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr3_35_41_10_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2379,7 +2377,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr3_35_41_40_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr3_35_41_40_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr3_35_41_40_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2389,7 +2387,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr3_35_41_60_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr3_35_41_60_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr3_35_41_60_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2399,7 +2397,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr3_4401_592_000_22() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr3_4401_592_000_22() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr3_4401_592_000_22", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2409,7 +2407,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_01_00_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_01_00_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_01_00_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2419,7 +2417,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_03_10_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_03_10_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_03_10_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2429,7 +2427,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_03_30_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_03_30_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_03_30_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2439,7 +2437,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_03_50_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_03_50_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_03_50_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2449,7 +2447,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_04_00_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_04_00_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_04_00_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2459,7 +2457,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_04_03_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_04_03_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_04_03_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2469,7 +2467,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_04_10_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_04_10_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_04_10_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2479,7 +2477,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_04_13_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_04_13_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_04_13_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2489,7 +2487,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_04_30_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_04_30_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_04_30_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2499,7 +2497,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_04_33_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_04_33_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_04_33_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2509,7 +2507,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_07_03_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_07_03_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_07_03_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2519,7 +2517,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr4_35_07_04_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr4_35_07_04_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr4_35_07_04_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2529,7 +2527,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_35_00_01_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_35_00_01_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_35_00_01_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2539,7 +2537,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_35_00_02_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_35_00_02_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_35_00_02_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2549,7 +2547,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_35_00_03_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_35_00_03_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_35_00_03_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2559,7 +2557,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_35_00_04_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_35_00_04_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_35_00_04_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2569,7 +2567,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_35_00_05_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_35_00_05_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_35_00_05_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2579,7 +2577,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_35_00_06_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_35_00_06_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_35_00_06_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2589,7 +2587,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_35_00_08_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_35_00_08_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_35_00_08_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2599,7 +2597,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_35_00_09_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_35_00_09_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_35_00_09_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2609,7 +2607,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_35_00_10_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_35_00_10_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_35_00_10_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2619,7 +2617,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_35_00_11_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_35_00_11_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_35_00_11_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2629,7 +2627,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_APO_28_21_02_001() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_APO_28_21_02_001() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_APO_28_21_02_001", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2639,7 +2637,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_APO_28_21_05_001() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_APO_28_21_05_001() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_APO_28_21_05_001", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2649,7 +2647,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_APO_28_21_10_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_APO_28_21_10_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_APO_28_21_10_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2659,7 +2657,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_APO_28_21_11_001() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_APO_28_21_11_001() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_APO_28_21_11_001", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2669,7 +2667,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_APO_28_21_50_001() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_APO_28_21_50_001() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_APO_28_21_50_001", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2679,7 +2677,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_HIRES_28_20_44_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_HIRES_28_20_44_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_HIRES_28_20_44_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2689,7 +2687,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_HIRES_28_20_45_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_HIRES_28_20_45_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_HIRES_28_20_45_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2699,7 +2697,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_HIRES_28_20_46_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_HIRES_28_20_46_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_HIRES_28_20_46_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2709,7 +2707,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property mivanex_Gr5_ObjAdp_30_17_03_000() As System.Drawing.Bitmap
+    Friend ReadOnly Property mivanex_Gr5_ObjAdp_30_17_03_000() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("mivanex_Gr5_ObjAdp_30_17_03_000", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2719,7 +2717,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property retro_ring() As System.Drawing.Bitmap
+    Friend ReadOnly Property retro_ring() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("retro_ring", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2729,7 +2727,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t01_CamAdapter175() As System.Drawing.Bitmap
+    Friend ReadOnly Property t01_CamAdapter175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t01_CamAdapter175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2739,7 +2737,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t02_CamTube175() As System.Drawing.Bitmap
+    Friend ReadOnly Property t02_CamTube175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t02_CamTube175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2749,7 +2747,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t03_Zoom175() As System.Drawing.Bitmap
+    Friend ReadOnly Property t03_Zoom175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t03_Zoom175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2759,7 +2757,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t04_LowerMod175() As System.Drawing.Bitmap
+    Friend ReadOnly Property t04_LowerMod175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t04_LowerMod175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2769,7 +2767,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t05_LowerLens175() As System.Drawing.Bitmap
+    Friend ReadOnly Property t05_LowerLens175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t05_LowerLens175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2779,7 +2777,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t10_BeamSplit175() As System.Drawing.Bitmap
+    Friend ReadOnly Property t10_BeamSplit175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t10_BeamSplit175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2789,7 +2787,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t10b_MirrorCube175() As System.Drawing.Bitmap
+    Friend ReadOnly Property t10b_MirrorCube175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t10b_MirrorCube175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2799,7 +2797,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t10c_MirrorCubeCust175() As System.Drawing.Bitmap
+    Friend ReadOnly Property t10c_MirrorCubeCust175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t10c_MirrorCubeCust175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2809,7 +2807,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t10z_MirrorCubeAdapt175() As System.Drawing.Bitmap
+    Friend ReadOnly Property t10z_MirrorCubeAdapt175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t10z_MirrorCubeAdapt175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2819,7 +2817,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t11_Mount() As System.Drawing.Bitmap
+    Friend ReadOnly Property t11_Mount() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t11_Mount", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2829,7 +2827,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t12_ApertureSet() As System.Drawing.Bitmap
+    Friend ReadOnly Property t12_ApertureSet() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t12_ApertureSet", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2839,7 +2837,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t13_Iris() As System.Drawing.Bitmap
+    Friend ReadOnly Property t13_Iris() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t13_Iris", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2849,7 +2847,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t20_LightSource() As System.Drawing.Bitmap
+    Friend ReadOnly Property t20_LightSource() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t20_LightSource", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2859,7 +2857,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t30_ControlUnit() As System.Drawing.Bitmap
+    Friend ReadOnly Property t30_ControlUnit() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t30_ControlUnit", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2869,7 +2867,7 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t31_ControlUnitFocus() As System.Drawing.Bitmap
+    Friend ReadOnly Property t31_ControlUnitFocus() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t31_ControlUnitFocus", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
@@ -2879,10 +2877,11 @@ Friend Class Resources
     '''<summary>
     '''  Looks up a localized resource of type System.Drawing.Bitmap.
     '''</summary>
-    Friend Shared ReadOnly Property t99_NoPic175() As System.Drawing.Bitmap
+    Friend ReadOnly Property t99_NoPic175() As System.Drawing.Bitmap
         Get
             Dim obj As Object = ResourceManager.GetObject("t99_NoPic175", resourceCulture)
             Return CType(obj,System.Drawing.Bitmap)
         End Get
     End Property
-End Class
+End Module
+End Namespace

@@ -4,6 +4,9 @@ Module StateMachine
 
     Public Const STATE_GROUND As Short = 0
     Public Const STATE_CHANGING As Short = 1
+    ' The controls' handlers test these two names: an update in progress is the changing state, and ready is ground.
+    Public Const STATE_UPDATE As Short = STATE_CHANGING
+    Public Const STATEREADY As Short = STATE_GROUND
 
     Private mnState As Short
 

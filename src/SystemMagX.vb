@@ -53,7 +53,7 @@ Public Module SystemMagX
         If ReqsGetCD_ActivateCameraDataOptions() Then
             ' mode 'M' only tests lens/camera adaptor, smartlens tests lens with current camera mount custom (not implemented now)
             ' 1) cam/lens
-            If ReqsGetZALTANOCameraAdapter() <> nCameraAdapter Then
+            If ReqsGetLINOCameraAdapter() <> nCameraAdapter Then
                 ' Camera adapter different
                 szFail = "This camera uses a different camera adapter to your mag.x setup choice." & vbCrLf _
                             & "You will need to change one of them." & vbCrLf _
@@ -66,7 +66,7 @@ Public Module SystemMagX
         Else
             ' Mode 'N' or 'O' and smartlens change option
             ' Only test smartlens holds when sensor is custom
-            If ReqsGetSpecImgSizeType() <> SpecifiedImgSize.DefaultSensor Then
+            If ReqsGetSpecImgSizeType() <> SpecImgSize.enSIS_a_Cust Then
                 ' Mode 'N' and custom sensor size, may not be smartlens solution due to sensor changes
                 bTestCamera = True
             End If
@@ -129,7 +129,7 @@ Public Module SystemMagX
         ' Set new cam adaptor choice (which will set new custom flange value)
         ' NB turns camera data mode on, but this is not used/applied for mag.x functionality
         '    (where info is interrogated in part code based data
-        ReqsSetZALTANOCameraAdapter(nCameraAdapter)
+        ReqsSetLINOCameraAdapter(nCameraAdapter)
 
         ' Set custom cam adaptor if not set (to get tube lengths)
         sSensorH = GetCameraBodyCustLen()
@@ -392,7 +392,7 @@ Public Module SystemMagX
         For i0 = 0 To nCount
             tLens = LensGet(i0)
 
-            If tLens.n_LensFamily = LensFamily.MagX Then
+            If tLens.n_LensFamily = CyneTiaLensType.enLT_MagX Then
 
                 nLens = nLens + 1
                 mcolDisplayOrderToLens.Add(i0, CStr(nLens))    'We add an item with a key.

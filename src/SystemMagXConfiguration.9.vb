@@ -4,26 +4,9 @@ Partial Module SystemMagXConfiguration
 #Region "MAGX - Private - Global Constants"
 #End Region '===================================================================================================
 #Region "MAGX - Private - Global Variables"
-    ''' <summary>
-    ''' Part key used in place of any part whose drawing resource is missing.
-    ''' </summary>
-    Private Const MAGX_DEFAULT_PIC = "DefaultPic"
-    ''' <summary>
-    ''' Marker a discontinued filter lookup gives when that slot has no filter. It is compared
-    ''' against both the long and short part numbers.
-    ''' </summary>
-    Private Const MAGX_FILTER_EMPTY_DISCONT = ".."
 
 #End Region '===================================================================================================
 #Region "MAGX - Private - Enums"
-    ''' <summary>
-    ''' Drawn in the light chain whenever RuleBaseUnitNeedsAdapterATFKit holds.
-    ''' </summary>
-    Private Const MAGX_BASE_UNIT_ROT_ATF_KIT = "2421-004-889-00"
-    ''' <summary>
-    ''' Drawn in the mount items only when the base unit allows it and Gr6MountX95Carrier is set.
-    ''' </summary>
-    Private Const MAGX_MOUNT_X95_CARRIER = "G192-080-912"
 #End Region '===================================================================================================
 #Region "MagX - Private - User Types"
     '______________________________________________________________MX_DrawGr2LightChain()______________________________________________________________________________

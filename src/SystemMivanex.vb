@@ -1084,7 +1084,7 @@ eh:
         If bCurrentSensor Then
             ' Non-custom sensors show their standard name. A custom sensor shows the camera name
             ' when camera data is in use.
-            If Requirements.ReqsGetSpecImgSizeType() <> SpecImgSizeType.enSI_StandardC Then
+            If Requirements.ReqsGetSpecImgSizeType() <> SpecImgSize.enSIS_a_Cust Then
                 szKeyInformation = "FOV: " & GetNameSpecImgSize(Requirements.ReqsGetSpecImgSizeType()) & vbCrLf
                 If Not Requirements.ReqsGetSpecImgIsLineScan Then
                     szKeyInformation = szKeyInformation & "sensor size: " & formatLength(sSensorHeight, "x") & formatLength(sSensorWidth, "mm")

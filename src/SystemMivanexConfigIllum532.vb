@@ -7,6 +7,10 @@ Module SystemMivanexConfigIllum532
         C532a_LED = 0
         C532b_FIBER
         C532c_CUSTOM
+        ' Names the coax tab uses; the value is the row of lstSysLight_FormatCoax532.
+        LASER_5MW = C532a_LED
+        LASER_STD_FIBRE_ADVANCED = C532b_FIBER
+        COAXIAL_MODULE_SOURCE_INCLUDED = C532c_CUSTOM
     End Enum
 
     Public Const INI_MIVANEX_SYS_LIGHT_COAX_532 As String = "mivanexSysLightCoax532"

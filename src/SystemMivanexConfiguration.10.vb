@@ -97,7 +97,7 @@ Partial Module SystemMivanexConfiguration
         End If
         'Accessories in Config Level 4 LOWER
         'list of selected Accessories
-        listAccess = get_AccessoryList(0, MIVANEX_ACCESS_LIST.LVL4LW)
+        listAccess = AccessoryList(0, MIVANEX_ACCESS_LIST.LVL4LW)
         ' Lower accessories always come from the branch 0 list and are added as branch 0, because
         ' they sit below the splitter.
         MX_Model1Setup_PartAddAccessories(0, tListDrawItems, listAccess, tDirn, tPointRef, tDrawMinMax, bShowLower, bFirstItem, lColour)
@@ -122,7 +122,7 @@ Partial Module SystemMivanexConfiguration
         If (ConfigTypeLayout = MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_DUAL_IN_LVL3ZM) Then
             'Add accessories below splitter in dual head for any branch if a Zoom is used
             'Show this extra Splitter Below
-            listAccess = get_AccessoryList(0, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_BELOW)
+            listAccess = AccessoryList(0, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_BELOW)
             MX_Model1Setup_PartAddAccessories(0, tListDrawItems, listAccess, tDirn, tPointRef, tDrawMinMax, bShowLower, bFirstItem, lColour)
 
             MX_Model1Setup_PartAddSplitterAndMirror(nBranch, tListDrawItems, tDirn, tPointRef, tDrawMinMax, bShowLower, bFirstItem)
@@ -133,12 +133,12 @@ Partial Module SystemMivanexConfiguration
 
         'Top ON: is ON for Objective and Branch1 if BR1 is only selected, i.e. In top section the first branch is on the top.
         If (nBranch = 0) Or (nBranch = 1 And ConfigTypeLayout = MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_DUAL_IN_LVL2CT) Then
-            listAccess = get_AccessoryList(0, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_ABOVE)
+            listAccess = AccessoryList(0, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_ABOVE)
             MX_Model1Setup_PartAddAccessories(nBranch, tListDrawItems, listAccess, tDirn, tPointRef, tDrawMinMax, bShowLower, bFirstItem, lColour)
         ElseIf (nBranch = 1 And ConfigTypeLayout = MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_DUAL_IN_LVL3ZM) Then
             ' In the Level 3 dual layout, branch 1 has its own above-splitter list. In the Level 2
             ' dual layout it shares branch 0's list.
-            listAccess = get_AccessoryList(nBranch, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_ABOVE)
+            listAccess = AccessoryList(nBranch, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_ABOVE)
             MX_Model1Setup_PartAddAccessories(nBranch, tListDrawItems, listAccess, tDirn, tPointRef, tDrawMinMax, bShowLower, bFirstItem, lColour)
         End If
 
@@ -154,7 +154,7 @@ Partial Module SystemMivanexConfiguration
         'In Col1Layout: Add the Mirror above if BR1 is selected
         '------------------------------------------------------
         If (ConfigTypeLayout = MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_DUAL_IN_LVL2CT) Then
-            listAccess = get_AccessoryList(0, MIVANEX_ACCESS_LIST.LVL2CT_SPL_BELOW)
+            listAccess = AccessoryList(0, MIVANEX_ACCESS_LIST.LVL2CT_SPL_BELOW)
             MX_Model1Setup_PartAddAccessories(0, tListDrawItems, listAccess, tDirn, tPointRef, tDrawMinMax, bShowLower, bFirstItem, lColour)
 
             ' This is the same splitter step as the Level 3 one, placed above the zoom for this
@@ -165,7 +165,7 @@ Partial Module SystemMivanexConfiguration
 
         'Top ON: is ON for Objective and Branch1 if BR1 is only selected, i.e. In top section the first branch is on the top.
         If (nBranch = 0) Or (nBranch = 1 And ConfigTypeLayout = MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_DUAL_IN_LVL2CT) Or (nBranch = 1 And ConfigTypeLayout = MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_DUAL_IN_LVL3ZM) Then
-            listAccess = get_AccessoryList(nBranch, MIVANEX_ACCESS_LIST.LVL2CT_SPL_ABOVE)
+            listAccess = AccessoryList(nBranch, MIVANEX_ACCESS_LIST.LVL2CT_SPL_ABOVE)
             MX_Model1Setup_PartAddAccessories(nBranch, tListDrawItems, listAccess, tDirn, tPointRef, tDrawMinMax, bShowLower, bFirstItem, lColour)
         End If
 
@@ -173,7 +173,7 @@ Partial Module SystemMivanexConfiguration
         'Level 2: Link Module
         '--------------------
         'Must use the nBranch to get the board and show type for when in Single, RH is shown and no ZM
-        If (get_CameraTubeClamp(nBranch)) Then
+        If (CameraTubeClamp(nBranch)) Then
             MX_Model1Setup_PartAdd(nBranch, tListDrawItems, OPTM_GR2_CAMTUBE_CLAMP, "", tDirn, tPointRef, tDrawMinMax, bShowLower, bFirstItem, lColour)
         End If
 

@@ -33,22 +33,22 @@ Partial Module SystemMivanexConfiguration
       Return True
    End Function
    ''' <summary>
-   ''' COAX_WL counts as coax lighting here and as ring lighting in HasSysGotLightingRing.
+   ''' COAX_AND_RINGLIGHT counts as coax lighting here and as ring lighting in HasSysGotLightingRing.
    ''' </summary>
    Function HasSysGotLightingCoax() As Boolean
       Select Case ConfigTypeLighting
-         Case MIVANEX_CONFIG_TYPE_LIGHTING.COAX_LED
+         Case MIVANEX_CONFIG_TYPE_LIGHTING.COAX
             Return True
-         Case MIVANEX_CONFIG_TYPE_LIGHTING.COAX_WL
+         Case MIVANEX_CONFIG_TYPE_LIGHTING.COAX_AND_RINGLIGHT
             Return True
       End Select
       Return False
    End Function
    Function HasSysGotLightingRing() As Boolean
       Select Case ConfigTypeLighting
-         Case MIVANEX_CONFIG_TYPE_LIGHTING.OBLIQ_RING_LED
+         Case MIVANEX_CONFIG_TYPE_LIGHTING.RINGLIGHT
             Return True
-         Case MIVANEX_CONFIG_TYPE_LIGHTING.COAX_WL
+         Case MIVANEX_CONFIG_TYPE_LIGHTING.COAX_AND_RINGLIGHT
             Return True
       End Select
       Return False
@@ -336,8 +336,12 @@ Partial Module SystemMivanexConfiguration
    End Sub
 #End Region
 #Region "Functions for vector drawing"
+   ''' <summary>
+   ''' Sets the ratio of the second axis scale to the first for an oversized diagram. At 1 both
+   ''' axes shrink by the same factor, so the diagram keeps its proportions.
+   ''' </summary>
    Sub AlterSFExtra()
-
+      msSF_ExtrA = 1
    End Sub
 
 #Region "Offset the coordinates for PPC300 to make them work as screen coordinates"

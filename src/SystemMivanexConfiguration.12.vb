@@ -40,6 +40,15 @@ Partial Module SystemMivanexConfiguration
         LVL4_LOWER_MODULE
         LVL5_LOWER_LENS
         LVL6_MACRO
+        ' Other names the code uses for the same levels.
+        MIVANEX_1_GR1_CAMADAPT = LVL1_CAMERA_ADAPTER
+        MIVANEX_2_GR2_CAMTUBE = LVL2_CAMERA_TUBE
+        MIVANEX_3_GR3_ZOOM_DETENT = LVL3_ZOOM_MODULE
+        LVL3_ZOOM_BODY = LVL3_ZOOM_MODULE
+        MIVANEX_4_GR4_LOW_FUNC_MOD = LVL4_LOWER_MODULE
+        LVL4_LENS_FORMER = LVL4_LOWER_MODULE
+        LVL4_LENS_FOCUS = LVL4_LOWER_MODULE
+        MIVANEX_5_GR_5_ZOOMLEVEL_OR_MAG_OR_LWDAPO = LVL5_LOWER_LENS
     End Enum
 
     Public Enum MIVANEX_ACCESS_LIST
@@ -49,11 +58,22 @@ Partial Module SystemMivanexConfiguration
         LVL3ZM_SPL_BELOW
         LVL4LW
         LVL5LL
+        ' Other names the code uses for the same lists.
+        CtList = LVL2CT_SPL_ABOVE
+        CtList_Joint = LVL2CT_SPL_BELOW
+        SmcList = LVL3ZM_SPL_ABOVE
+        SmcList_Joint = LVL3ZM_SPL_BELOW
+        LFMList = LVL4LW
+        LlList = LVL5LL
+        LVL5_BOTTOMLENS = LVL5LL
     End Enum
     Public Enum MIVANEX_ACCESS_HANDEDNESS
         NONE
         CLOCKWISE
         ANTICLOCKWISE
+        ' DrawChangeDir turns one step forward for RightHandedReverse and back for LeftHandedReverse.
+        RightHandedReverse = CLOCKWISE
+        LeftHandedReverse = ANTICLOCKWISE
     End Enum
     Public Structure MivanexAccessory
         Public szPartCode As String
@@ -103,6 +123,9 @@ Partial Module SystemMivanexConfiguration
         NONE
         LED
         HALOGEN_FIBER
+        ' The ring format list rows: 0 LED, 1 fiber (lstSysLightRing_Type_SelectedIndexChanged).
+        LIGHTING_RING = LED
+        LIGHTING_RING_FRONTLIGHT = HALOGEN_FIBER
     End Enum
     Public Enum MIVANEX_SYS_LIGHT_HALO_POWER
         V110
@@ -118,11 +141,24 @@ Partial Module SystemMivanexConfiguration
         INC_POWER
         OEM
         CUST_CTRL
+        ' The separate unit comes with power supply and cord; the combined one adds no parts.
+        MIVANEX_ZOOM_SEPARATE = INC_POWER
+        COMBINED_AA = CUST_CTRL
     End Enum
     Public Enum MIVANEX_SYS_CTRL_CORD
         USA
         EU
         UK
+        USE = USA
+    End Enum
+
+    ''' <summary>
+    ''' Index of a sensor's FOV column in the printed Mivanex table (rectTableFOVTextPosn): 0 is the
+    ''' title column, 1 branch 1, 2 branch 2 and 3 the selected sensor.
+    ''' </summary>
+    Public Enum LiveFOVField
+        FOV = 1
+        FOV2 = 2
     End Enum
 
 #End Region

@@ -14,6 +14,9 @@ Partial Module SystemMivanexConfiguration
 		FULL
 		DESC_ONLY
 		CODE_ONLY
+		ALL = FULL
+		TITLE = DESC_ONLY
+		PART_NO = CODE_ONLY
 	End Enum
 	''' <summary>
 	''' NONE is the first member, so it is zero, which is the value a new variable of this type
@@ -26,6 +29,13 @@ Partial Module SystemMivanexConfiguration
 		RINGLIGHT_LED
 		RINGLIGHT_FIBER
 		RINGLIGHT_FIBER_OBJ
+		' Ring subsets under the names the ring tab uses (UpdateCtrlVisSysLightRing).
+		RING_ONLY = NONE
+		RING_AND_FRONT_ONLY = RINGLIGHT_LED
+		RING_AND_FRONT_AND_INTERFACE = RINGLIGHT_LED
+		RING_AND_FIBER_ONLY = RINGLIGHT_FIBER
+		RING_AND_FIBER_AND_INTERFACE = RINGLIGHT_FIBER
+		RING_AND_COAX_CUBE_ONLY = RINGLIGHT_FIBER_OBJ
 	End Enum
     ''' <summary>
     ''' Array fields of a new MivanexConfig start as Nothing, so each must be sized with ReDim
@@ -57,6 +67,25 @@ Partial Module SystemMivanexConfiguration
         Public nSysCtrlUnit As SystemMivanexConfiguration.MIVANEX_SYS_CTRL_UNIT
         Public nSysCtrlPowerCoord As SystemMivanexConfiguration.MIVANEX_SYS_CTRL_CORD
         Public bSysMisc95Stand As Boolean
+        Public Sub New(ByVal bDef As Boolean)
+            Dim nLight As MIVANEX_SYS_LIGHT
+            ' Two branches, indexed by MIVANEX_BRANCH_1 and MIVANEX_BRANCH_2, each with its own lists.
+            ReDim tBranch(1)
+            tBranch(0) = New MivanexConfigBranch(True)
+            tBranch(1) = New MivanexConfigBranch(True)
+            ' One slot per light, indexed by MIVANEX_SYS_LIGHT.
+            ReDim nSysLightFormat(MIVANEX_SYS_LIGHT.RING)
+            ReDim tListSysLightPartsStandard(MIVANEX_SYS_LIGHT.RING)
+            ReDim bSysLightFiberIllum220V(MIVANEX_SYS_LIGHT.RING)
+            ReDim nSysLightFibreSource(MIVANEX_SYS_LIGHT.RING)
+            ReDim bSysLightUserSuppliedKit(MIVANEX_SYS_LIGHT.RING)
+            For nLight = MIVANEX_SYS_LIGHT.COAXIAL To MIVANEX_SYS_LIGHT.RING
+                tListSysLightPartsStandard(nLight) = New List(Of String)
+            Next
+            ' Schemes 0..2 (MIVANEX_SYS_LIGHT_SOURCE_FORMAT_COAX_532) by items 0..5, the longest
+            ' chain (fiber) in SystemMivanexConfigIllum532.vectorSizeForScheme.
+            ReDim nSysLightCoax532ItemChoices(2, 5)
+        End Sub
     End Structure
 
 End Module

@@ -6,7 +6,6 @@ Partial Module SystemMivanexConfiguration
 
     '   part specifier guide for Mivanex - used to override tags
 
-    Private Const DRAW_ITEM_Y_OFFSET As Int32 = 10
 
     ''' <summary>
     ''' Builds the line read by INIDataDecodeAccessories. An empty list gives "0", and two entries
@@ -221,14 +220,14 @@ Partial Module SystemMivanexConfiguration
             ' Places the 50/50 cube on branch 0, either at level 2 or at level 3, never both.
             ' Layout values not listed leave both fields as they were.
             Select Case Value
-                Case MIVANEX_CONFIG_TYPE_LAYOUT.PORTLEFT
+                Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_DUAL_IN_LVL2CT
                     mtSysConfig.tBranch(0).szBeamSplitLvl2CT = OPTM_ACCESSORY_50_50_CUBE
                     mtSysConfig.tBranch(0).szBeamSplitLvl3ZM = ""
-                Case MIVANEX_CONFIG_TYPE_LAYOUT.PORTRIGHT
+                Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_DUAL_IN_LVL3ZM
                     mtSysConfig.tBranch(0).szBeamSplitLvl2CT = ""
                     mtSysConfig.tBranch(0).szBeamSplitLvl3ZM = OPTM_ACCESSORY_50_50_CUBE
 
-                Case MIVANEX_CONFIG_TYPE_LAYOUT.NONE
+                Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT0_SINGLE
                     mtSysConfig.tBranch(0).szBeamSplitLvl2CT = ""
                     mtSysConfig.tBranch(0).szBeamSplitLvl3ZM = ""
             End Select
@@ -419,8 +418,8 @@ Partial Module SystemMivanexConfiguration
             ' NONE.
             Select Case ConfigTypeLighting
 
-                Case MIVANEX_CONFIG_TYPE_LIGHTING.LIH_ONLY,
-                     MIVANEX_CONFIG_TYPE_LIGHTING.VALVITO_LIH
+                Case MIVANEX_CONFIG_TYPE_LIGHTING.COAX,
+                     MIVANEX_CONFIG_TYPE_LIGHTING.COAX_AND_RINGLIGHT
                     If SysLightFormat(nLight) = MIVANEX_SYS_LIGHT_SOURCE_FORMAT.HALOGEN_FIBER Then
                         Return MIVANEX_SYS_LIGHT_SUBSET.COAX_FIBER
                     Else
@@ -432,8 +431,8 @@ Partial Module SystemMivanexConfiguration
         Else
 
             Select Case ConfigTypeLighting
-                Case MIVANEX_CONFIG_TYPE_LIGHTING.VALVITO_LIH,
-                     MIVANEX_CONFIG_TYPE_LIGHTING.VALVITO_ONLY
+                Case MIVANEX_CONFIG_TYPE_LIGHTING.COAX_AND_RINGLIGHT,
+                     MIVANEX_CONFIG_TYPE_LIGHTING.RINGLIGHT
                     ' The Xor True inverts the check. Lower lenses without objective ring light
                     ' support take the fibre or LED ring light, chosen by format. Lenses with
                     ' support take the objective fibre ring.

@@ -20,8 +20,8 @@ Partial Module SystemMivanexConfiguration
     ''' </summary>
     Public Sub SysOpticOptionsCVarsInit(ByRef tConfig As SystemMivanexConfiguration.MivanexConfig)
         mtSysConfig = tConfig
-        mtSysConfig.tBranch(0) = New SystemMivanexConfiguration.MivanexConfig.MivanexConfigBranch
-        mtSysConfig.tBranch(1) = New SystemMivanexConfiguration.MivanexConfig.MivanexConfigBranch
+        mtSysConfig.tBranch(0) = New SystemMivanexConfiguration.MivanexConfigBranch
+        mtSysConfig.tBranch(1) = New SystemMivanexConfiguration.MivanexConfigBranch
     End Sub
 
 #End Region
@@ -34,7 +34,7 @@ Partial Module SystemMivanexConfiguration
     ''' Only a level-2 selection clears anything. Level 3 and every other level leave the accessory
     ''' lists as they are.
     ''' </summary>
-    Public Sub SysOptoMechPartsBuild(ByVal nBranch As Integer, ByVal nSelectedLevel As SystemMivanex.MIVANEX_MECH_LEVELS)
+    Public Sub SysOptoMechPartsBuild(ByVal nBranch As Integer, ByVal nSelectedLevel As MIVANEX_LEVEL)
 
         Select Case nSelectedLevel
             Case 2
@@ -436,11 +436,11 @@ Partial Module SystemMivanexConfiguration
     ''' Whatever the level, this clears the level-4 list of the given branch. Printing and mirror
     ''' counting read level-4 accessories from branch 0 only.
     ''' </summary>
-    Public Sub SysOptoMechPartsRemoveAllInChangeOfLevel(ByVal nBranch As Integer, ByVal nSelectedLevel As SystemMivanex.MIVANEX_MECH_LEVELS)
+    Public Sub SysOptoMechPartsRemoveAllInChangeOfLevel(ByVal nBranch As Integer, ByVal nSelectedLevel As MIVANEX_LEVEL)
         Select Case nSelectedLevel
 
             Case Else
-                AccessoryListRemoveAll(nBranch, MIVANEX_ACCESS_LIST.LVL4LW)
+                AccessoryList(nBranch, MIVANEX_ACCESS_LIST.LVL4LW).Clear()
                 '--- side note: filter assembly may need disassembly when the level 3 parts are mounted
 
         End Select

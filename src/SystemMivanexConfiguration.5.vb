@@ -13,8 +13,8 @@ Partial Module SystemMivanexConfiguration
         tConfigDest.bMirrorCubeBrLVL5Tip = tConfigSrc.bMirrorCubeBrLVL5Tip
         ' This calls the branch overload, so each branch gets fresh accessory lists. Edits to the
         ' clone's lists never reach the source.
-        tConfigDest.tBranch(BRANCH_1I) = OClone(tConfigSrc.tBranch(BRANCH_1I))
-        tConfigDest.tBranch(BRANCH_2I) = OClone(tConfigSrc.tBranch(BRANCH_2I))
+        tConfigDest.tBranch(MIVANEX_BRANCH_1) = OClone(tConfigSrc.tBranch(MIVANEX_BRANCH_1))
+        tConfigDest.tBranch(MIVANEX_BRANCH_2) = OClone(tConfigSrc.tBranch(MIVANEX_BRANCH_2))
         tConfigDest.bTunableLensFocusModule = tConfigSrc.bTunableLensFocusModule
         tConfigDest.nSysLightFormat = tConfigSrc.nSysLightFormat
         tConfigDest.bSysLightCoaxLEDPrism90 = tConfigSrc.bSysLightCoaxLEDPrism90
@@ -119,7 +119,7 @@ Partial Module SystemMivanexConfiguration
         Dim szData, szPart, szPartDetail As String
         Dim tAccessory As MivanexAccessory
         Dim tData As List(Of MivanexAccessory)
-        tData = get_AccessoryList(nBranch, nLevelAccess)
+        tData = AccessoryList(nBranch, nLevelAccess)
         nAccCount = tData.Count
         nIdx = nAccCount - 1
         szData = ""
@@ -168,7 +168,7 @@ Partial Module SystemMivanexConfiguration
     End Sub
 
     Public Function AccessoryCount(ByVal nBranch As Integer, ByVal nLevel As MIVANEX_ACCESS_LIST) As Integer
-        AccessoryCount = get_AccessoryList(nBranch, nLevel).Count
+        AccessoryCount = AccessoryList(nBranch, nLevel).Count
     End Function
 
     ''' <summary>
@@ -177,18 +177,18 @@ Partial Module SystemMivanexConfiguration
     ''' </summary>
     Public Function AccessoryCountAll() As Integer
         Dim nCount As Integer
-        nCount = AccessoryCount(BRANCH_1I, MIVANEX_ACCESS_LIST.LVL2CT_SPL_ABOVE)
-        nCount += AccessoryCount(BRANCH_1I, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_ABOVE)
-        nCount += AccessoryCount(BRANCH_1I, MIVANEX_ACCESS_LIST.LVL4LW)
-        nCount += AccessoryCount(BRANCH_1I, MIVANEX_ACCESS_LIST.LVL5LL)
+        nCount = AccessoryCount(MIVANEX_BRANCH_1, MIVANEX_ACCESS_LIST.LVL2CT_SPL_ABOVE)
+        nCount += AccessoryCount(MIVANEX_BRANCH_1, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_ABOVE)
+        nCount += AccessoryCount(MIVANEX_BRANCH_1, MIVANEX_ACCESS_LIST.LVL4LW)
+        nCount += AccessoryCount(MIVANEX_BRANCH_1, MIVANEX_ACCESS_LIST.LVL5LL)
         Select Case ConfigTypeLayout
-            Case MIVANEX_CONFIG_TYPE_LAYOUT.BENCH_2_BRANCH
-                nCount += AccessoryCount(BRANCH_2I, MIVANEX_ACCESS_LIST.LVL2CT_SPL_ABOVE)
-                nCount += AccessoryCount(BRANCH_1I, MIVANEX_ACCESS_LIST.LVL2CT_SPL_BELOW)
-            Case MIVANEX_CONFIG_TYPE_LAYOUT.BENCH_2_BRANCH_ZOOM
-                nCount += AccessoryCount(BRANCH_2I, MIVANEX_ACCESS_LIST.LVL2CT_SPL_ABOVE)
-                nCount += AccessoryCount(BRANCH_1I, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_BELOW)
-                nCount += AccessoryCount(BRANCH_2I, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_ABOVE)
+            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_DUAL_IN_LVL2CT
+                nCount += AccessoryCount(MIVANEX_BRANCH_2, MIVANEX_ACCESS_LIST.LVL2CT_SPL_ABOVE)
+                nCount += AccessoryCount(MIVANEX_BRANCH_1, MIVANEX_ACCESS_LIST.LVL2CT_SPL_BELOW)
+            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_DUAL_IN_LVL3ZM
+                nCount += AccessoryCount(MIVANEX_BRANCH_2, MIVANEX_ACCESS_LIST.LVL2CT_SPL_ABOVE)
+                nCount += AccessoryCount(MIVANEX_BRANCH_1, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_BELOW)
+                nCount += AccessoryCount(MIVANEX_BRANCH_2, MIVANEX_ACCESS_LIST.LVL3ZM_SPL_ABOVE)
         End Select
         AccessoryCountAll = nCount
     End Function
@@ -351,8 +351,8 @@ Partial Module SystemMivanexConfiguration
         Call Lvl2CTSetupTypesCol(mcolPartsLvl2CT, bOverRide)
         ' Each branch has its own zoom collection, because the choices follow that branch's zoom
         ' type.
-        Call Lvl3ZMSetupTypesCol(BRANCH_1I, bOverRide)
-        Call Lvl3ZMSetupTypesCol(BRANCH_2I, bOverRide)
+        Call Lvl3ZMSetupTypesCol(MIVANEX_BRANCH_1, bOverRide)
+        Call Lvl3ZMSetupTypesCol(MIVANEX_BRANCH_2, bOverRide)
         Call Lvl4LFSetupTypesCol(bOverRide)
         Call Lvl5LLSetupTypesCol(mcolPartsLvl5LL, bOverRide)
     End Sub
@@ -393,26 +393,26 @@ Partial Module SystemMivanexConfiguration
         If (colZM.Count = 0) Or bOverRide Then
             colZM.Clear()
             ' This reads the branch's current zoom type, so that type must be set before the call.
-            ' A zoom type other than 7:1 or 12:1 gets the single dummy entry.
-            Select Case get_ConfigTypeZoom(nBranch)
-                Case MIVANEX_CONFIG_TYPE_ZOOM.ZM_7_1
+            ' A zoom type other than 7:1 or 12:1 gets the single entry, the fixed-zoom aperture set.
+            Select Case ConfigTypeZoom(nBranch)
+                Case MIVANEX_CONFIG_TYPE_ZOOM.ZOOM7
                     ColItemAdd(colZM, OPTM_GR3_ZOOMMOD_7_1_MANUAL)
                     ColItemAdd(colZM, OPTM_GR3_ZOOMMOD_7_1_MANUAL_DETENT)
                     ColItemAdd(colZM, OPTM_GR3_ZOOMMOD_7_1_STEPPER)
-                Case MIVANEX_CONFIG_TYPE_ZOOM.ZM_12_1
+                Case MIVANEX_CONFIG_TYPE_ZOOM.ZOOM12
                     ColItemAdd(colZM, OPTM_GR3_ZOOMMOD_12_1_MANUAL)
                     ColItemAdd(colZM, OPTM_GR3_ZOOMMOD_12_1_MANUAL_DETENT)
                     ColItemAdd(colZM, OPTM_GR3_ZOOMMOD_12_1_STEPPER)
                     ColItemAdd(colZM, OPTM_GR3_ZOOMMOD_12_1_FETURA)
                 Case Else
-                    ColItemAdd(colZM, OPTM_GR3_ZOOMMOD_12_1_DUMMY)
+                    ColItemAdd(colZM, OPTM_GR3_ZOOMMOD_APERTURE_SET)
             End Select
         End If
     End Sub
 
     Private Function Lvl3ZM_TypesCollection(ByVal nBranch As Integer) As Collection
-        ' Any branch value other than BRANCH_1I selects the branch 2 collection.
-        If nBranch = BRANCH_1I Then
+        ' Any branch value other than MIVANEX_BRANCH_1 selects the branch 2 collection.
+        If nBranch = MIVANEX_BRANCH_1 Then
             Lvl3ZM_TypesCollection = mcolPartsLvl3ZMBr1
         Else
             Lvl3ZM_TypesCollection = mcolPartsLvl3ZMBr2
@@ -428,16 +428,16 @@ Partial Module SystemMivanexConfiguration
                 ColItemAdd(mcolPartsLvl4LF, OPTM_GR4_LFMOD_BASIC)
             Else
                 Select Case ConfigTypeLighting
-                    Case MIVANEX_CONFIG_TYPE_LIGHTING.LED, MIVANEX_CONFIG_TYPE_LIGHTING.LL
-                        ' With LED or LL lighting and an analysis type other than polarised or
+                    Case MIVANEX_CONFIG_TYPE_LIGHTING.COAX, MIVANEX_CONFIG_TYPE_LIGHTING.COAX_AND_RINGLIGHT
+                        ' With coax lighting and an analysis type other than polarised or
                         ' standard, nothing is added. The collection stays empty and is filled
                         ' again on the next call even without bOverRide.
                         Select Case ConfigTypeAnalysis
-                            Case MIVANEX_CONFIG_TYPE_ANALYSIS.POLARISED_LIGHT
+                            Case MIVANEX_CONFIG_TYPE_ANALYSIS.POLARISATION
                                 ColItemAdd(mcolPartsLvl4LF, OPTM_GR4_LFMOD_COAXILLUM_ANALYZER)
                                 ColItemAdd(mcolPartsLvl4LF, OPTM_GR4_LFMOD_COAXILLUM_ANALYZER_5MMFOCUS_MANUAL)
                                 ColItemAdd(mcolPartsLvl4LF, OPTM_GR4_LFMOD_COAXILLUM_ANALYZER_5MMFOCUS_STEPPER)
-                            Case MIVANEX_CONFIG_TYPE_ANALYSIS.STANDARD_SPL
+                            Case MIVANEX_CONFIG_TYPE_ANALYSIS.STANDARD
                                 ColItemAdd(mcolPartsLvl4LF, OPTM_GR4_LFMOD_COAXILLUM)
                                 ColItemAdd(mcolPartsLvl4LF, OPTM_GR4_LFMOD_COAXILLUM_5MMFOCUS_MANUAL)
                                 ColItemAdd(mcolPartsLvl4LF, OPTM_GR4_LFMOD_COAXILLUM_5MMFOCUS_STEPPER)
@@ -492,16 +492,16 @@ Partial Module SystemMivanexConfiguration
         ' The lens part number must be split before the defaults below use the lower and upper
         ' parts.
         Call SystemMivanex.LensComboPartNosSplit(szPartNo, szLensLower, szLensUpper)
-        Call Lvl1CAPartNosSetDef(BRANCH_1I)
-        Call Lvl1CAPartNosSetDef(BRANCH_2I)
+        Call Lvl1CAPartNosSetDef(MIVANEX_BRANCH_1)
+        Call Lvl1CAPartNosSetDef(MIVANEX_BRANCH_2)
         ' Both branches take their level-2 default from the same upper part number.
-        Call Lvl2CTPartNosSetDef(BRANCH_1I, szLensUpper)
-        Call Lvl2CTPartNosSetDef(BRANCH_2I, szLensUpper)
-        Call Lvl3ZMPartNosSetDef(BRANCH_1I)
-        Call Lvl3ZMPartNosSetDef(BRANCH_2I)
+        Call Lvl2CTPartNosSetDef(MIVANEX_BRANCH_1, szLensUpper)
+        Call Lvl2CTPartNosSetDef(MIVANEX_BRANCH_2, szLensUpper)
+        Call Lvl3ZMPartNosSetDef(MIVANEX_BRANCH_1)
+        Call Lvl3ZMPartNosSetDef(MIVANEX_BRANCH_2)
         Call Lvl4LFPartNosSetDef()
         ' The lower lens default is set for branch 1 only.
-        Call LvlPartNosSet(BRANCH_1I, MIVANEX_LEVEL.LVL5_LOWER_LENS, szLensLower)
+        Call LvlPartNosSet(MIVANEX_BRANCH_1, MIVANEX_LEVEL.LVL5_LOWER_LENS, szLensLower)
 
     End Sub
 

@@ -21,11 +21,11 @@ Partial Module SystemMivanexConfiguration
         szSysPartNos = Systems.GetSysDataLensPartNos(lSystem)
         szSysPartNos_LL = "#" : sztempLowerLens = "#"
         sztempCamTubeBr1 = "#" : sztempCamTubeBr2 = "#"
-        sztempLowerLens = get_LvlPartNosZ(0, MIVANEX_LEVEL.LVL5_LOWER_LENS)
+        sztempLowerLens = LvlPartNosZ(0, MIVANEX_LEVEL.LVL5_LOWER_LENS)
         ' Camera tubes are read separately for branch 0 and branch 1. The lower lens is read from
         ' branch 0 only. The final flag is False for the first tube and True for the second.
-        sztempCamTubeBr1 = get_LvlPartNosZ(0, MIVANEX_LEVEL.LVL2_CAMERA_TUBE)
-        sztempCamTubeBr2 = get_LvlPartNosZ(1, MIVANEX_LEVEL.LVL2_CAMERA_TUBE)
+        sztempCamTubeBr1 = LvlPartNosZ(0, MIVANEX_LEVEL.LVL2_CAMERA_TUBE)
+        sztempCamTubeBr2 = LvlPartNosZ(1, MIVANEX_LEVEL.LVL2_CAMERA_TUBE)
         Call MivanexLensLowerCompRowFromPartCode(sztempLowerLens, tVigFOVDrgInfo.nItemLL, tVigFOVDrgInfo.nTypeLL)
         Call MivanexCamTubeCompRowFromPartCode(sztempCamTubeBr1, tVigFOVDrgInfo.nItemCT_Br1, tVigFOVDrgInfo.nTypeCT_Br1, False)
         Call MivanexCamTubeCompRowFromPartCode(sztempCamTubeBr2, tVigFOVDrgInfo.nItemCT_Br2, tVigFOVDrgInfo.nTypeCT_Br2, True)

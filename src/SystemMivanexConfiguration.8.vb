@@ -57,11 +57,11 @@ Partial Module SystemMivanexConfiguration
     Private Function ConfigTypeDescLayout(nType As MIVANEX_CONFIG_TYPE_LAYOUT) As String
         Dim szDesc As String = ""
         Select Case nType
-            Case MIVANEX_CONFIG_TYPE_LAYOUT.BASIC
+            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT0_SINGLE
                 szDesc = "Basic system - no path splitter"
-            Case MIVANEX_CONFIG_TYPE_LAYOUT.SPLITTER_CAMTUBE
+            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_DUAL_IN_LVL2CT
                 szDesc = "Split system with two sets of camera tubes & adapters"
-            Case MIVANEX_CONFIG_TYPE_LAYOUT.SPLITTER_LOWERMODULE
+            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_DUAL_IN_LVL3ZM
                 szDesc = "Split system with two sets of zoom modules, camera tubes & adapters"
             Case Else
         End Select
@@ -74,11 +74,11 @@ Partial Module SystemMivanexConfiguration
     Private Function ConfigTypeDescZoom(nType As MIVANEX_CONFIG_TYPE_ZOOM) As String
         Dim szDesc As String = ""
         Select Case nType
-            Case MIVANEX_CONFIG_TYPE_ZOOM.FIX_MAG
+            Case MIVANEX_CONFIG_TYPE_ZOOM.FIXED
                 szDesc = "Fixed Magnification"
-            Case MIVANEX_CONFIG_TYPE_ZOOM.ZOOM_7TO1
+            Case MIVANEX_CONFIG_TYPE_ZOOM.ZOOM7
                 szDesc = "Zoom 7:1"
-            Case MIVANEX_CONFIG_TYPE_ZOOM.ZOOM_12TO1
+            Case MIVANEX_CONFIG_TYPE_ZOOM.ZOOM12
                 szDesc = "Zoom 12.5:1"
             Case Else
         End Select
@@ -91,9 +91,9 @@ Partial Module SystemMivanexConfiguration
     Private Function ConfigTypeDescAnalysis(nType As MIVANEX_CONFIG_TYPE_ANALYSIS) As String
         Dim szDesc As String = ""
         Select Case nType
-            Case MIVANEX_CONFIG_TYPE_ANALYSIS.STANDARD_LIGHT
+            Case MIVANEX_CONFIG_TYPE_ANALYSIS.STANDARD
                 szDesc = "Standard light analysis"
-            Case MIVANEX_CONFIG_TYPE_ANALYSIS.FLUORESCENCE
+            Case MIVANEX_CONFIG_TYPE_ANALYSIS.FLUORESCENSE
                 szDesc = "Fluorescence analysis"
             Case MIVANEX_CONFIG_TYPE_ANALYSIS.POLARISATION
                 szDesc = "Polarisation analysis"
@@ -103,19 +103,18 @@ Partial Module SystemMivanexConfiguration
     End Function
 
     ''' <summary>
-    ''' An unlisted lighting type returns "". BASIC here means no illumination, not the BASIC
-    ''' layout.
+    ''' An unlisted lighting type returns "".
     ''' </summary>
     Private Function ConfigTypeDescLighting(nType As MIVANEX_CONFIG_TYPE_LIGHTING) As String
         Dim szDesc As String = ""
         Select Case nType
-            Case MIVANEX_CONFIG_TYPE_LIGHTING.BASIC
+            Case MIVANEX_CONFIG_TYPE_LIGHTING.NONE
                 szDesc = "No illumination systems"
-            Case MIVANEX_CONFIG_TYPE_LIGHTING.COAXIAL
+            Case MIVANEX_CONFIG_TYPE_LIGHTING.COAX
                 szDesc = "Coaxial illumination"
-            Case MIVANEX_CONFIG_TYPE_LIGHTING.RING
+            Case MIVANEX_CONFIG_TYPE_LIGHTING.RINGLIGHT
                 szDesc = "Ring light"
-            Case MIVANEX_CONFIG_TYPE_LIGHTING.COAXIAL_AND_RING
+            Case MIVANEX_CONFIG_TYPE_LIGHTING.COAX_AND_RINGLIGHT
                 szDesc = "Coaxial & ring light"
             Case Else
         End Select

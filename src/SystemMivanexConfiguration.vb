@@ -45,37 +45,37 @@ Partial Module SystemMivanexConfiguration
 
     ' using an out of bounds index given they would be watching it
     Public Const NO_MIVANEX_ITEM As Integer = -1
-    Private CNV_INDEX_LIST_TO_VBCOL As Integer
-    Private CNV_INDEX_VBCOL_TO_LIST As Integer
+    Private CNV_INDEX_LIST_TO_VBCOL As Integer = 1
+    Private CNV_INDEX_VBCOL_TO_LIST As Integer = CNV_INDEX_LIST_TO_VBCOL * -1
 
     Private mtSysConfig As MivanexConfig
 
     ' config type columns
     Private mbConfigTypeColsSetup As Boolean
     ' config type col addresses
-    Private mcolConfigTypeLayout As Collection
-    Private mcolConfigTypeZoom As Collection
-    Private mcolConfigTypeAnalysis As Collection
-    Private mcolConfigTypeLight As Collection
+    Private mcolConfigTypeLayout As New Collection
+    Private mcolConfigTypeZoom As New Collection
+    Private mcolConfigTypeAnalysis As New Collection
+    Private mcolConfigTypeLight As New Collection
 
     ' accessory lists 
     Private mbAccessoryListsSetup As Boolean ' (msut be called once when program opened by user)
     ' level part number col addresses
-    Private mcolPartsLvl1CA As Collection
-    Private mcolPartsLvl2CT As Collection
+    Private mcolPartsLvl1CA As New Collection
+    Private mcolPartsLvl2CT As New Collection
     ''' <summary>
     ''' Level 3 is the only level with a separate part-number collection for each branch. Levels 1,
     ''' 2, 4 and 5 each have a single collection.
     ''' </summary>
-    Private mcolPartsLvl3ZMBr1 As Collection
-    Private mcolPartsLvl3ZMBr2 As Collection
-    Private mcolPartsLvl4LF As Collection
-    Private mcolPartsLvl5LL As Collection
+    Private mcolPartsLvl3ZMBr1 As New Collection
+    Private mcolPartsLvl3ZMBr2 As New Collection
+    Private mcolPartsLvl4LF As New Collection
+    Private mcolPartsLvl5LL As New Collection
     ' accessories list 
     '- all must retain same col size
     ' - but may be different len per index 
     ' - each index is different accessory
-    Private mListAccessLvl() As System.Collections.Generic.List(Of MivanexAccessory)
+    Private mListAccessLvl(MIVANEX_LEVEL.LVL5_LOWER_LENS) As System.Collections.Generic.List(Of MivanexAccessory)
 
     '''''''''''''''''''''''''''''''''''''''''''
     ' ALL BRANCHED ONLY !!! 
@@ -247,7 +247,7 @@ Partial Module SystemMivanexConfiguration
 
     '----------------------------------------------------------------------------------------------------
     ' Parts Nos stored in Dictionary to Provide Description to UI
-    Private mdictionParts As System.Collections.Generic.Dictionary(Of String, String)
+    Private mdictionParts As New System.Collections.Generic.Dictionary(Of String, String)
     ' default if not found
     Private Const EMPTY_INI As String = ""
 
@@ -257,35 +257,35 @@ Partial Module SystemMivanexConfiguration
     Public MIVANEX_FONT_GRID As String
 
     ' colour scheme ruled out Yellow editing as not apparently visible, checks needed
-    Public MIVANEX_GREEN As Color
+    Public MIVANEX_GREEN As Color = Color.YellowGreen
     ' do not understand this but global .net colour names for webdesign were found to be different to
     ' System.Drawing.Color colourlist here!!!! below is HTML ;ime green
     ' Light Green Backgrounds (also available in dark version)
-    Public MIVANEX_GREEN_LITE As Color
+    Public MIVANEX_GREEN_LITE As Color = Color.PaleGreen
 
     ' Even Lighter Green Backgrounds (also available in dark version)
     ' good for details text written an brief, background of sub branches on lighter blue
-    Public MIVANEX_GREEN_LITE_PLUS As Color
+    Public MIVANEX_GREEN_LITE_PLUS As Color = Color.Honeydew
 
-    Public MIVANEX_BLUE As Color
+    Public MIVANEX_BLUE As Color = Color.SteelBlue
 
     ' Light Blue Backgrounds (also available in dark version)
-    Public MIVANEX_BLUE_LITE As Color
+    Public MIVANEX_BLUE_LITE As Color = Color.LightBlue
     ' good for details text written an brief, background of sub branches on lighter blue
-    Public MIVANEX_BLUE_LITE_PLUS As Color
+    Public MIVANEX_BLUE_LITE_PLUS As Color = Color.AliceBlue
     ' bright pink
-    Public MIVANEX_PINK As Color
+    Public MIVANEX_PINK As Color = Color.HotPink
     ' lighter pink
-    Public MIVANEX_PINK_LITE As Color
+    Public MIVANEX_PINK_LITE As Color = Color.Pink
     ' borders only '
-    Public MIVANEX_PINK_TRANS As Color
+    Public MIVANEX_PINK_TRANS As Color = Color.FromArgb(64, Color.HotPink)
     ' cannot use as drawn on background in Config Types unless background is this colour too
     ' unless use image of dimmer pink maybe very close to this colour, may require work
 
     ' Assigned Standard Items Colours
-    Private COLOUR_BR1 As Color
-    Private COLOUR_BR2 As Color
-    Private COLOUR_SPLIT As Color
+    Private COLOUR_BR1 As Color = MIVANEX_GREEN_LITE
+    Private COLOUR_BR2 As Color = MIVANEX_BLUE_LITE
+    Private COLOUR_SPLIT As Color = MIVANEX_PINK_LITE
 
     '----------------------------------------------------------------------------------------------------
     ' Dimensions for Drawing
@@ -332,7 +332,7 @@ Partial Module SystemMivanexConfiguration
     Private mRectInDiagInfoBoxShow As Rectangle
 
     ' dimension dictionary
-    Private mdictDrgDim As System.Collections.Generic.Dictionary(Of String, Integer)
+    Private mdictDrgDim As New System.Collections.Generic.Dictionary(Of String, Integer)
 
     ' dimensions col
     Private mtDrgDims() As DrgDims
@@ -563,9 +563,9 @@ Partial Module SystemMivanexConfiguration
                 ' The level 3 and level 4 setup types are rebuilt here even if IsTrueMivanexPart
                 ' rejects the part number just after. Level 3 is rebuilt for the decoded branch
                 ' only. Level 4 takes no branch.
-                Case OPTM_LVL_3
+                Case MIVANEX_LEVEL.LVL3_ZOOM_MODULE
                     Lvl3ZMSetupTypesCol(nBranch, True)
-                Case OPTM_LVL_4
+                Case MIVANEX_LEVEL.LVL4_LOWER_MODULE
                     ' This receives the part number as it stands after up-versioning, before it is
                     ' checked by IsTrueMivanexPart. It runs before Lvl4LFSetupTypesCol.
                     ControlMotorLvl4FocusSetByPart(szData)

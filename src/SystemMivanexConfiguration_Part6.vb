@@ -6,9 +6,9 @@ Partial Module SystemMivanexConfiguration
         If LvlPartNosZ(nBranch, nLevel) = "" Then     'Preserve part if already set else use the default part
             Dim szPart As String
             Select Case ReqsGetLINOCameraAdapter()      'Get LINO CA
-                Case eLINOCamAdapter.LNC_COL
+                Case CyneTiaCameraAdapt.enCA_CMount
                     szPart = OPTM_GR1_CAMADAPT_C
-                Case eLINOCamAdapter.LNC_FLR
+                Case CyneTiaCameraAdapt.enCA_FMount
                     szPart = OPTM_GR1_CAMADAPT_F
                 Case Else
                     szPart = OPTM_GR1_CAMADAPT_C    'Default to Color
@@ -38,9 +38,9 @@ Partial Module SystemMivanexConfiguration
         Dim szPartNosDef As String = ""     'Always use the specific Zoom Tube in branch 1, preserve part if already set else use the default part
         Dim bStepper As Boolean = ControlMotorLvl3Zoom(nBranch)
         Select Case ConfigTypeZoom(nBranch)
-            Case MIVANEX_CONFIG_TYPE_ZOOM.ZOOM_0_35
+            Case MIVANEX_CONFIG_TYPE_ZOOM.FIXED
                 szPartNosDef = "35-07-20-000"
-            Case MIVANEX_CONFIG_TYPE_ZOOM.ZOOM_7_1
+            Case MIVANEX_CONFIG_TYPE_ZOOM.ZOOM7
                 If bStepper Then        'Stepper or manual
                     szPartNosDef = OPTM_GR3_ZOOMMOD_7_1_STEPPER
                 Else
@@ -48,7 +48,7 @@ Partial Module SystemMivanexConfiguration
                         szPartNosDef = OPTM_GR3_ZOOMMOD_7_1_MANUAL
                     End If
                 End If
-            Case MIVANEX_CONFIG_TYPE_ZOOM.ZOOM_12_1
+            Case MIVANEX_CONFIG_TYPE_ZOOM.ZOOM12
                 If bStepper Then        'Stepper or manual
                     szPartNosDef = OPTM_GR3_ZOOMMOD_12_1_STEPPER
                 Else

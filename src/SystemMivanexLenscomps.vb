@@ -36,7 +36,7 @@ Module SystemMivanexLensComps
 			' Start with the most basic LensCombo
 			tLensData = LensGet(nCount)
 
-			If (tLensData.n_LensFamily = LensFamilies.LENS_FAM_MIVANEX) Then
+			If (tLensData.n_LensFamily = CyneTiaLensType.enLT_Mivanex) Then
 
 				' szPartNos must hold a "/" and szName a ":", or indexing element 1 throws.
 				' Element 0 is the objective part and element 1 the camera-tube part.

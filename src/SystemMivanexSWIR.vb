@@ -8,6 +8,15 @@ Module SystemMivanexSWIR
 		crossCompatible
 		hasSWIRalt
 		noSWIRalt
+		' A part with a SWIR alternate prints as SWIR; one without prints as VISIBLE.
+		SWIR = hasSWIRalt
+		SWIRpartAlternate = hasSWIRalt
+		enOCSS_SWIR = hasSWIRalt
+		OCSSVS_1_SWIR_COMPATIBLE = hasSWIRalt
+		NONE_SWIR = noSWIRalt
+		NoSWIRalternate = noSWIRalt
+		enOCSS_VIS = noSWIRalt
+		OCSSVS_2_VIS_COMP = noSWIRalt
 	End Enum
 
 	''' <summary>
@@ -120,7 +129,7 @@ Module SystemMivanexSWIR
 		' The lens-component and afocal-plot swaps always run. The configuration swap runs only in
 		' SWIR-only mode for an Mivanex system.
 		If (MivanexSWIROnly) Then
-			If (Systems.GetSysDataLensFamily(lSystem) = LensFamilies.LENS_FAM_MIVANEX) Then
+			If (Systems.GetSysDataLensFamily(lSystem) = CyneTiaLensType.enLT_Mivanex) Then
 				SystemMivanexConfiguration.MivanexConfigSWIRSwapMode(lSystem)
 			End If
 		End If

@@ -189,8 +189,8 @@ Partial Module SystemMivanexVignet
         bDisplayCoax = False
         ' Both plain coax and ring-plus-coax lighting count as coax.
         Select Case SystemMivanexConfiguration.ConfigTypeLighting
-            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.OCT2_COAX, _
-            SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.OCT3_RINGCOAX
+            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX, _
+            SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX_AND_RINGLIGHT
                 bDisplayCoax = True
             Case Else
                 bDisplayCoax = False

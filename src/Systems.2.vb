@@ -468,7 +468,7 @@ Partial Module Systems
     ''' line is half of lPicHeight (300 gives 150). The layout tests must stay in step with
     ''' SystemSelSysDraw.
     ''' </summary>
-    Private Sub SystemSelSysDrawForPrint(ByRef lSystem As Integer, lPicHeight As Integer, objGraphicsPartsDrg As Graphics, objBrush As Brush, objFont As Font)
+    Public Sub SystemSelSysDrawForPrint(ByRef lSystem As Integer, lPicHeight As Integer, objGraphicsPartsDrg As Graphics, objBrush As Brush, objFont As Font)
         'This sub draws the microscope system in a selected system format
         '-----------------------------------------------------------------
         Dim lYMid As Integer

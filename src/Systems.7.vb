@@ -201,6 +201,22 @@ Partial Module Systems
     End Enum
 
 	
+    ''' <summary>
+    ''' The printout's names for the grid items it prints: lens name, EFL, the two working distances,
+    ''' the flange focal distance and the lens-to-camera length.
+    ''' </summary>
+    Public Enum DE
+        enNDE_L = SysResCols.enSR_LensName
+        enNDE_DM = SysResCols.enSR_EFL
+        enNDE_ZOOM = SysResCols.enSR_FreeWD
+        enNDE_ZOOM_PXS = SysResCols.enSR_TotalWD
+        enNDE_D_F = SysResCols.enSR_FlangeChip
+        enNDE_DB = SysResCols.enSR_TotOptoMechLen
+    End Enum
+
+    ' The grid's distances: one or two decimals and the unit.
+    Public Const FMTmm As String = "0.0#mm"
+
 	Private Function GridHeader(ByRef nItem As Short) As String
 		
 		Select Case nItem
@@ -241,7 +257,7 @@ Partial Module Systems
 			Case SysResCols.enSR_DofField : 
 				' With no user F-number chosen, the column shows the nominal DOF. Otherwise the
 				' header names the chosen F-number.
-				If (Requirements.ReqsGetResOptDoFFn = DoF_None) Then
+				If (Requirements.ReqsGetResOptDoFFn = DOF_FN_DEFAULT) Then
 					GridHeader = "Depth of Field" 'FNos are nominal, not ok ones
 				Else
                     GridHeader = "Depth of Field F/" & CStr(ValteLixConsts.DoFFnValue((Requirements.ReqsGetResOptDoFFn)))
@@ -378,7 +394,7 @@ Partial Module Systems
 			
 			Case SysResCols.enSR_TotalWD
                 ' Push-on lenses leave this blank. Theory rows still show sTrack.
-                If tSystem.tLens.n_LensFamily <> LensTypes.enLT_3_Push_On Then
+                If tSystem.tLens.n_LensFamily <> CyneTiaLensType.enLT_Specials Then
                     GridContent = Format(tSystem.tRes.sTrack, FMTmm)
 
                 Else
@@ -458,7 +474,7 @@ Partial Module Systems
 
             Case SysResCols.enSR_TotOptoMechLen
                 If Not bTheory Then
-                    If tSystem.tLens.n_LensFamily = LensTypes.enLT_3_Push_On Then
+                    If tSystem.tLens.n_LensFamily = CyneTiaLensType.enLT_Specials Then
                         GridContent = "" 'blank
                     Else
                         ' This is the length between the lens and camera, with the free distance
@@ -486,7 +502,7 @@ Partial Module Systems
 
             Case SysResCols.enSR_Airy
                 If Not bTheory Then
-                    GridContent = DOFCofCFormat(tSystem.tRes.sAiryDiskDia)
+                    GridContent = CofCValueFormated(tSystem.tRes.sAiryDiskDia)
                 Else
                     GridContent = ""
                 End If
@@ -504,9 +520,9 @@ Partial Module Systems
                     If tSystem.tLens.bAFFocal Then
                         If True Then 'bDoMicroDofs Then
                             ' Afocal lenses show a DOF from lens data, not the calculated system
-                            ' value. The SWIR family uses its magnified value, and other families
+                            ' value. The MagX family uses its magnified value, and other families
                             ' go through the waveband lookup.
-                            If tSystem.tLens.n_LensFamily = LensTypes.enLT_4_SWIR Then
+                            If tSystem.tLens.n_LensFamily = CyneTiaLensType.enLT_MagX Then
                                 GridContent = DOFFormat(tSystem.tLens.tAfocal.sDOF_magX, True)
                             Else
                                 sHD = SystemMivanexSWIR.MivanexSWIRDataWaveBand(tSystem.tLens.tAfocalMivanex.sDOF)
@@ -514,7 +530,7 @@ Partial Module Systems
                             End If
                         Else
                             sStatus = ""
-                            If tSystem.tLens.n_LensFamily = LensTypes.enLT_4_SWIR Then
+                            If tSystem.tLens.n_LensFamily = CyneTiaLensType.enLT_MagX Then
                                 sStatus = DOFFormat(tSystem.tLens.tAfocal.sDOF_magX, True)
                             Else
                                 sHD = SystemMivanexSWIR.MivanexSWIRDataWaveBand(tSystem.tLens.tAfocalMivanex.sDOF)
@@ -524,7 +540,7 @@ Partial Module Systems
                         End If
                     Else 'macro
 
-                        If Requirements.ReqsGetResOptDoFFn = DoF_None Then
+                        If Requirements.ReqsGetResOptDoFFn = DOF_FN_DEFAULT Then
                             GridContent = DOFFormat(tSystem.tRes.sDOF_DepthOfField, True)
                         Else
                             ' The F-number DOF is only shown when the lens can reach the chosen
@@ -584,7 +600,7 @@ Partial Module Systems
         Dim sDist, sHdChangeApprox, sHdFlangeAtCurrentMag As Single
 
         ' Push-on lenses have no flange distance shown.
-        If tSystem.tLens.n_LensFamily = LensTypes.enLT_3_Push_On Then
+        If tSystem.tLens.n_LensFamily = CyneTiaLensType.enLT_Specials Then
             GridContent_FFD = ""
             Exit Function
         End If

@@ -368,10 +368,10 @@ Partial Module Systems
 
             'caption
             Select Case .dFineHR
-                Case v5_3notes.dFineHRModule.enMODULE_UNDEFINED
-                Case v5_3notes.dFineHRModule.enMODULE_AREA_SCAN
+                Case v5_3notes.dFineHRModule.dFM_0None
+                Case v5_3notes.dFineHRModule.dFM_1AS
                     szCaption = "Area Scan Module"
-                Case v5_3notes.dFineHRModule.enMODULE_PRISM_L
+                Case v5_3notes.dFineHRModule.dFM_2PR
                     szCaption = "Prism Module"
                 Case Else
 
@@ -394,9 +394,9 @@ Partial Module Systems
                 RelCost.GetCurrSymb() & CStr(.tLens.sCost) & vbCrLf
             ' For any other 3D model preference sz3DMOdel keeps the value passed in.
             Select Case Models3DSingle.ModelType3D()
-                Case Models3DSingle.MODEL_3D_PREF_STEP
+                Case Models3DSingle.Model3DType.enM3D_Step
                     sz3DMOdel = .tLens.sz3DModelStep
-                Case Models3DSingle.MODEL_3D_PREF_PARA_SOLID
+                Case Models3DSingle.Model3DType.enM3D_Parasolid
                     sz3DMOdel = .tLens.sz3DModelParaSolid
             End Select
             GetSysDataLensCost = .tLens.sCost

@@ -2053,11 +2053,11 @@ Module ValteLixConsts
 
     Public Function GetPrismModulePartNos(ByVal dFineHR As v5_3notes.dFineHRModule) As String
         Select Case dFineHR
-            Case v5_3notes.dFineHRModule.dFineHR_a_1_0x
+            Case v5_3notes.dFineHRModule.dFM_0None
                 Return "0703-107-824-00"
-            Case v5_3notes.dFineHRModule.dFineHR_b_1_0x_Alt
+            Case v5_3notes.dFineHRModule.dFM_1AS
                 Return "0703-130-825-00"
-            Case v5_3notes.dFineHRModule.dFineHR_c_0_7x
+            Case v5_3notes.dFineHRModule.dFM_2PR
                 Return "0703-130-823-00"
             Case Else
                 Return False
@@ -2101,9 +2101,9 @@ Module ValteLixConsts
         ' The module choice sets the length: 33.9 mm for the alternative module and 65 mm for the
         ' 0.7x one. Any other value gives 48.1 mm when bLensHasPrism is set, else 0.
         Select Case dFineHR
-            Case v5_3notes.dFineHRModule.dFineHR_b_1_0x_Alt
+            Case v5_3notes.dFineHRModule.dFM_1AS
                 Return 33.9
-            Case v5_3notes.dFineHRModule.dFineHR_c_0_7x
+            Case v5_3notes.dFineHRModule.dFM_2PR
                 Return 65
             Case Else
                 If bLensHasPrism Then
@@ -2884,7 +2884,7 @@ Module ValteLixConsts
     ''' enCA_M48TFLII as the last value. Add new adapters at the end and map them in
     ''' CADisplayOrderToAdapter, which sets the on-screen order.
     ''' </summary>
-    Public Enum CyneTiaCameraAdapt
+    Public Enum CyneTiaCameraAdapt As Short
         enCA_CMount = 0
         enCA_FMount
         enCA_M42
@@ -2895,6 +2895,37 @@ Module ValteLixConsts
         enCA_M90
         enCA_M35TFL
         enCA_M48TFLII
+        ' Other names the code uses for the same adapters. enCA_COUNT is the last value, as the
+        ' adapter loops run to it inclusively (MAX_CAMERA_ADAPTER).
+        enCA_COUNT = enCA_M48TFLII
+        enCA_48_716 = enCA_M72
+        enCA_710_987 = enCA_M95
+        enCA_600_663 = enCA_M90
+        enCA_35_585 = enCA_M48TFLII
+        ' Camera bodies by thread: C-Mount, F-Mount and M42.
+        enLOC_Barocam = enCA_CMount
+        enLOC_OpticVu = enCA_FMount
+        enLOC_AVT = enCA_M42
+        ' The other mag.x adapters for OEM lenses. Which name is which thread is not known; these
+        ' take M72, M58 and M90 (M95 fits the 2.25x tube lens only).
+        enLOC_CLA = enCA_M72
+        enLOC_CLAext = enCA_M58
+        enLOC_CXP4 = enCA_M90
+    End Enum
+
+    ''' <summary>
+    ''' Camera adapter names used by the system drawing; the same values as CyneTiaCameraAdapt.
+    ''' </summary>
+    Public Enum LinCameraAdapter As Short
+        LinCMOUNT = CyneTiaCameraAdapt.enCA_CMount
+        LinFMOUNT = CyneTiaCameraAdapt.enCA_FMount
+        LinM42 = CyneTiaCameraAdapt.enCA_M42
+        LinM72 = CyneTiaCameraAdapt.enCA_M72
+        LinM58 = CyneTiaCameraAdapt.enCA_M58
+        LinM95M95FC = CyneTiaCameraAdapt.enCA_M95
+        LinM60TFL = CyneTiaCameraAdapt.enCA_M90
+        LinM35TFLC = CyneTiaCameraAdapt.enCA_M35TFL
+        LinM48FC = CyneTiaCameraAdapt.enCA_M48TFLII
     End Enum
 
     ''' <summary>
@@ -2909,7 +2940,7 @@ Module ValteLixConsts
     ''' GetFocusTypesForLens loops over -1 to 7, and UsableFocusTypes uses the range NotNeeded to
     ''' SmartFocus. Adding or reordering types needs both updated.
     ''' </summary>
-    Public Enum CyneTiaFocusType
+    Public Enum CyneTiaFocusType As Short
         enFT_NotNeeded = -1
         enFT_ModularFocus = 0
         enFT_SmartFocus
@@ -2919,15 +2950,74 @@ Module ValteLixConsts
         enFT_FocusClamp54
         enFT_FocusUnitHR54
         enFT_DIY
+        ' Other names the code uses for the same focus types.
+        enFT_NoFocuser = enFT_NotNeeded
+        enFT_DigitalCoarse = enFT_ModularFocus
+        enFT_M58 = enFT_SmartFocus
+        enFT_DigitalFine = enFT_FocusAdapter
+        enFT_Ring61 = enFT_FocusUnit
+        enFT_FocusUnit35_48_96 = enFT_FocusUnit
+        enFT_FocusTube = enFT_FocusTubeInspec
+        enFT_FocusUnitHR_Mv52imf = enFT_FocusUnitHR54
+        enFT_Slide53_54 = enFT_DIY
+        enFT_Custom = enFT_DIY
+        NECROMANT_MODULAR = enFT_ModularFocus
+        NECROMANT_SMART = enFT_SmartFocus
+        NECROMANT_FAS = enFT_FocusAdapter
+        NECROMANT_SPECIAL_FOCUSER = enFT_FocusUnit
+        NECROMANT_SHORT_TUBE_X = enFT_FocusTubeInspec
+        NECROMANT_FOCUS_CLAMP = enFT_FocusClamp54
+        NECROMANT_FUNIT_FOCUSER = enFT_FocusUnitHR54
+        NECROMANT_FOCUS_FINISHED_FASTER = enFT_DIY
     End Enum
 
-    Public Enum CyneTiaLensType
+    ''' <summary>
+    ''' The lens family read from the lens data (n_LensFamily).
+    ''' </summary>
+    Public Enum CyneTiaLensType As Short
         enLT_CCDFocusing = 0
         enLT_CCDLargeFormat
         enLT_CCDMacroFixed
         enLT_Specials
         enLT_MagX
         enLT_Mivanex
+        ' Other names the code uses for the same families.
+        enTeleCCTV = enLT_CCDFocusing
+        enLT_menMeVisTL_ShortTube = enLT_CCDMacroFixed
+        enLT_CCDMagX = enLT_MagX
+        enHiResAPO = enLT_MagX
+        enLI4_3get = enLT_MagX
+        enLT_CCDMivanexCT = enLT_Mivanex
+        enLT_CCDMivanex = enLT_Mivanex
+        enLT_CCDMivanexSWIR = enLT_Mivanex
+        enHiResMTF = enLT_Mivanex
+        enLI5_3cmv = enLT_Mivanex
+        ' Family names of the adapter and focuser rules (Requirements.ReqsUseLINO*).
+        enLO_NonOpt = enLT_CCDFocusing
+        enLO_CMOS = enLT_CCDMacroFixed
+        enLO_Inspec = enLT_Specials
+        enLO_OEM = enLT_MagX
+        enLO_Mech = enLT_Mivanex
+        ' Older lens-type codes, kept for the custom adapter drawing and the OM focus line. OM
+        ' lenses are the Specials; no lens data carries the other codes, which take the numbers
+        ' their names give.
+        CYNETIA_LENS_TYPE_0000_SPECIAL = 0
+        CYNETIA_LENS_TYPE_0010_EL_GFA = 10
+        CYNETIA_LENS_TYPE_60_SILL_BC = 60
+        CYNETIA_LENS_TYPE_5000_LEICA_TRANS_EIGHT = 5000
+        CYNETIA_LENS_TYPE_6000_OM_LENS = enLT_Specials
+        CYNETIA_LENS_TYPE_6001_MC11 = 6001
+    End Enum
+
+    ''' <summary>
+    ''' Lens family groups of the order rules; the same numbers as CyneTiaLensType.
+    ''' </summary>
+    Public Enum CyneTiaLensFamily As Short
+        enLL_Inspec = CyneTiaLensType.enLT_CCDMacroFixed
+        enLL_Standard = CyneTiaLensType.enLT_CCDLargeFormat
+        enLL_Special = CyneTiaLensType.enLT_Specials
+        enLL_Magazine = CyneTiaLensType.enLT_MagX
+        enLL_Mivanex = CyneTiaLensType.enLT_Mivanex
     End Enum
 
     Public Enum PDFPreview
@@ -2991,6 +3081,20 @@ Module ValteLixConsts
 
         enSIS_n_APS_C
 
+        enSIS_custom = enSIS_a_Cust
+    End Enum
+
+    ''' <summary>
+    ''' Column of a sensor size (Requirements.GetSpecImgSizeStandardForDisplay and
+    ''' GetSpecImgSizeCustForDisplay): 0 height, 1 width, 2 diagonal. HalfSens12 takes the height
+    ''' column, which is 0 for line sensors, so a standard line sensor gives (width, 0) as a custom
+    ''' one does.
+    ''' </summary>
+    Public Enum SpecImgSizeFieldBasic
+        enSIFB_HalfHt = SpecObjSizeDim.enSOS_height
+        enSIFB_HalfWdth = SpecObjSizeDim.enSOS_width
+        enSIFB_HalfDiag = SpecObjSizeDim.enSOS_dia
+        enSIFB_HalfSens12 = SpecObjSizeDim.enSOS_height
     End Enum
 
     ''' <summary>
@@ -3001,11 +3105,13 @@ Module ValteLixConsts
         enSOS_width
         enSOS_dia
         enSOS_undefined
+        enSOS_diag = enSOS_dia
     End Enum
 
     Public Enum SpecObjType
         enSOT_size
         enSOT_mag
+        enSO_Size = enSOT_size
     End Enum
 
 End Module

@@ -5,13 +5,6 @@ Imports System.Net  '9/2/13
 
 Module VersionCheck '11/7/11
 
-    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" _
-        (ByVal hwnd As Integer, _
-        ByVal lpOperation As String, _
-        ByVal lpFile As String, _
-        ByVal lpParameters As String, _
-        ByVal lpDirectory As String, _
-        ByVal nShowCmd As Integer) As Integer
     'I have changed to this fn as Process.Start() does not work on win xp
 
     Private Const mszRemoteURI As String = "https://files.vendor.example/public/folder/YOUR_FOLDER_ID/cad/valtelix/version_info/" '7/6/19 9/2/13
@@ -21,7 +14,7 @@ Module VersionCheck '11/7/11
     Public Sub CheckForNewerVersion()
         '9/2/13
         Dim szPathFileRemote As String  '9/2/13
-        szPathFileRemote = mszRemoteURI & mszVersionFile '9/2/13
+        szPathFileRemote = Models3DSingle.WebServerUrl(mszRemoteURI) & mszVersionFile '9/2/13
         DownloadFileByWebClient(szPathFileRemote) '9/2/13
     End Sub
 
@@ -89,7 +82,7 @@ Module VersionCheck '11/7/11
             Dim szAppVers As String '26/2/13
             szAppVers = app.Version '1/7/19  '26/2/13
             'compare this with szVerNumNow '26/2/13
-            If szVerNumNow <= szAppVers Then    '12/2/13 9/2/13
+            If Not IsNewerVersion(szVerNumNow, szAppVers) Then    '12/2/13 9/2/13
                 'We have most recent version '26/2/13
                 Dim szMsg56 As String = "Congratulations!" & vbNewLine & vbNewLine & "You already have v" & szVerNumNow & " - the most recent version of ValteLix." & vbNewLine & vbNewLine & "Please do check again for updates every few months." '26/2/13
                 MsgBox(szMsg56, MsgBoxStyle.Information, szTitle) '12/2/13
@@ -130,5 +123,50 @@ Module VersionCheck '11/7/11
             MsgBox(strMsg, MsgBoxStyle.Information, szTitle) '12/2/13
         End Try     '31/1/11
     End Sub 'client
+
+    ''' <summary>
+    ''' Waits for the served version file and tells whether it names a newer version than the
+    ''' program's own; szResult gets the served version, or "" when none could be read.
+    ''' </summary>
+    Public Function UpdatesCheckFor(ByVal cSA As CSApplication, ByRef szResult As String) As Boolean
+        Dim szResults() As String
+
+        szResult = ""
+        Try
+            szResults = Models3DSingle.getWebClientWithCredentials().DownloadString(Models3DSingle.WebServerUrl(mszRemoteURI) & mszVersionFile).Split(":")
+            If szResults(0).Trim.ToUpper <> "ValteLix".ToUpper Then Return False
+            szResult = Trim(szResults(1))
+        Catch ex As Exception
+            Return False
+        End Try
+        Return IsNewerVersion(szResult, cSA.Version)
+    End Function
+
+    ''' <summary>
+    ''' There is no separate updater: the download page of the new version is handed to the
+    ''' desktop's browser. True when it could be opened.
+    ''' </summary>
+    Public Function UpdaterStart(ByVal cSA As CSApplication, ByVal szVersion As String) As Boolean
+        Try
+            System.Diagnostics.Process.Start(mszDownloadPage)
+        Catch ex As Exception
+            Return False
+        End Try
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Compares "major.minor.build" numbers part by part, so 5.3.12 is newer than 5.3.9. Text that
+    ''' is not such a number is compared as text.
+    ''' </summary>
+    Public Function IsNewerVersion(ByVal szVerServed As String, ByVal szVerOwn As String) As Boolean
+        Dim verServed As Version = Nothing
+        Dim verOwn As Version = Nothing
+
+        If Version.TryParse(Trim(szVerServed), verServed) And Version.TryParse(Trim(szVerOwn), verOwn) Then
+            Return verServed > verOwn
+        End If
+        Return Trim(szVerServed) > Trim(szVerOwn)
+    End Function
 
 End Module

@@ -221,10 +221,10 @@ Public Class frmCamera
 		Dim szPathLoad As String
 		Dim oAstudyitems() As Models3DMultiple.Model3DInfo
 
-		If e.RowIndex >= 0 And e.ColumnIndex = kclNumberSelect Then
+		If e.RowIndex >= 0 And e.ColumnIndex = CameraDataCols.enCDC_Select Then
 			' Takes the value three columns left of the Select column, not the row index, so the
 			' chosen camera survives re-sorting.
-			mnSelIndex = grdCameraType.Rows(e.RowIndex).Cells(kclNumberSelect - 3).Value
+			mnSelIndex = grdCameraType.Rows(e.RowIndex).Cells(CameraDataCols.enCDC_Select - 3).Value
 			mbUpdate = True
 			Me.Close()
 		ElseIf e.RowIndex >= 0 And e.ColumnIndex = 13 Then

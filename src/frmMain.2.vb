@@ -15,9 +15,6 @@ Partial Friend Class frmMain
     Public WithEvents _chkResShowCols_3 As System.Windows.Forms.CheckBox
     Public WithEvents _chkResShowCols_2 As System.Windows.Forms.CheckBox
     Public WithEvents _chkResShowCols_1 As System.Windows.Forms.CheckBox
-    Friend WithEvents pnlZALTANOCameraBodyCust As System.Windows.Forms.Panel
-    Public WithEvents txtZALTANOCameraBodyCustVal As System.Windows.Forms.TextBox
-    Public WithEvents lstZALTANOCameraAdapter As System.Windows.Forms.ListBox
     Public WithEvents cmbSpecImgSize As System.Windows.Forms.ComboBox
     Public WithEvents cmbCameraType As System.Windows.Forms.ComboBox
 
@@ -785,7 +782,7 @@ NoSys:
         ' shown instead.
         bRet = FillComboSpecCOfC(cmbSpecCofC)
         ShowSpecCofCCustom(Not bRet)
-        FillListZALTANOCameraAdapter(lstZALTANOCameraAdapter)
+        FillListLINOCameraAdapter(lstLINOCameraAdapter)
         FillComboCameras(cmbCameraType)
 
         'Result Options tab
@@ -855,13 +852,13 @@ NoSys:
 
         ' A custom camera body can be edited only when camera data options are off.
         If ReqsGetCD_ActivateCameraDataOptions = False Then
-            bFlag = ReqsUseZALTANOCameraBodyCustom()
+            bFlag = ReqsUseLINOCameraBodyCustom()
         Else
             bFlag = False
         End If
-        Me.txtZALTANOCameraBodyCustVal.Enabled = bFlag
+        Me.txtLINOCameraBodyCustVal.Enabled = bFlag
         ShowZALTANOCameraBodyLen()
-        pnlZALTANOCameraBodyCust.Enabled = bFlag
+        pnlLINOCameraBodyCust.Enabled = bFlag
 
         ' The results grid is shown only for a body length above zero; otherwise the message
         ' picture replaces it.

@@ -103,12 +103,12 @@ Partial Friend Class frmMain
         'sync the main variables first
         'note that this now only pends upon the ReqsSetCD_ActivateCameraDataOptions control
         '- that way the ctrl is disabled only if the custom camera body option is chosen
-        nReqCA = ReqsGetZALTANOCameraAdapter()
+        nReqCA = ReqsGetLINOCameraAdapter()
         ' The stored adapter value is mapped to its position in the list. The list is locked while
         ' camera data options are active.
         nDispItem = CAAdapterToDisplayOrder(nReqCA)
 
-        With lstZALTANOCameraAdapter
+        With lstLINOCameraAdapter
             .Enabled = ReqsGetCD_ActivateCameraDataOptions() = False
             .SelectedIndex = nDispItem
         End With
@@ -187,8 +187,8 @@ Partial Friend Class frmMain
         SyncComboMagScale(Me.cmbResOptMagScale, rec.sResOptMagScale)
         SyncCombo(Me.cmbResOptNosSolnsExtra, rec.nResOptNosSolnExtra)
 
-        nDispItem = CAAdapterToDisplayOrder(rec.nZALTANOCameraAdapter)
-        SyncList(Me.lstZALTANOCameraAdapter, nDispItem)
+        nDispItem = CAAdapterToDisplayOrder(rec.nLINOCameraAdapter)
+        SyncList(Me.lstLINOCameraAdapter, nDispItem)
 
         SyncComboCamera(Me.cmbCameraType, rec.DCamera.PartNos)
 
@@ -535,7 +535,7 @@ Partial Friend Class frmMain
 
     Private Sub ShowZALTANOCameraBodyLen()
 
-        txtZALTANOCameraBodyCustVal.Text = VB6.Format(GetCameraBodyLen(), "0.0#mm")
+        txtLINOCameraBodyCustVal.Text = VB6.Format(GetCameraBodyLen(), "0.0#mm")
 
     End Sub
 
@@ -853,7 +853,7 @@ Partial Friend Class frmMain
 
     End Sub
 
-    Private Sub chkResShowUSAParts_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub chkResShowUSAParts_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkResShowUSAParts.CheckStateChanged
 
         'update global property
         If chkResShowUSAParts.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -918,7 +918,7 @@ Partial Friend Class frmMain
         Dim Index As Integer = 0
         CheckResColsChanged(Index, _chkResShowCols_0.CheckState)
     End Sub
-    Private Sub _chkResShowCols_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub _chkResShowCols_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _chkResShowCols_1.CheckedChanged
         Dim Index As Integer = 1
         CheckResColsChanged(Index, _chkResShowCols_1.CheckState)
     End Sub

@@ -4,16 +4,16 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Partial Friend Class frmMain
 	Inherits System.Windows.Forms.Form
 	
-	Private Sub _chkResShowCols_2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub _chkResShowCols_2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _chkResShowCols_2.CheckedChanged
 		Dim Index As Integer = 2
 		CheckResColsChanged(Index, _chkResShowCols_2.CheckState)
 	End Sub
-	Private Sub _chkResShowCols_3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub _chkResShowCols_3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _chkResShowCols_3.CheckedChanged
 		Dim Index As Integer = 3
 		CheckResColsChanged(Index, _chkResShowCols_3.CheckState)
 	End Sub
 	
-	Private Sub cmbSpecImgSideCtrl54_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub cmbSpecImgSideCtrl54_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSpecImgSideCtrl54.SelectedIndexChanged
 		Dim lNewState As Short
 		
 		' While the state read by SMGet is 1, this handler and the others that check it return at
@@ -49,7 +49,7 @@ Partial Friend Class frmMain
 		SMSet(lNewState)
 	End Sub
 	
-	Private Sub cmbCameraType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub cmbCameraType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCameraType.SelectedIndexChanged
 		Dim lNewState As Short
 		
 		If (SMGet() = 1) Then Exit Sub
@@ -106,7 +106,7 @@ Partial Friend Class frmMain
 		SMSet(lNewState)
 	End Sub
 	
-	Private Sub cmbResOptNosSolnsExtra_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmbResOptNosSolnsExtra_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbResOptNosSolnsExtra.SelectedIndexChanged
 		'   ****************************************************************************
 		'   * Date: April 1998
 		'   * Desc: NB this is not in Lens Selector so would only be used
@@ -138,7 +138,7 @@ Partial Friend Class frmMain
 		SMSet(lNewState)
 	End Sub
 	
-	Private Sub cmbResOptMagScale_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmbResOptMagScale_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbResOptMagScale.SelectedIndexChanged
 		'   ****************************************************************************
 		'   * Date: April 1998
 		'   *
@@ -171,7 +171,7 @@ Partial Friend Class frmMain
 		SMSet(lNewState)
 	End Sub
 	
-	Private Sub cmbResOptEFL_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmbResOptEFL_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbResOptEFL.SelectedIndexChanged
 		'   ****************************************************************************
 		'   * Date: Aug 1997
 		'   *
@@ -274,7 +274,7 @@ Partial Friend Class frmMain
 		lNewState = 0
 		SMSet(lNewState)
 	End Sub
-	Private Sub cmbSpecCong_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmbSpecCong_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbSpecCong.SelectedIndexChanged
 		'   ****************************************************************************
 		'   * Date: Aug 1997
 		'   *
@@ -305,7 +305,7 @@ Partial Friend Class frmMain
 		SMSet(lNewState)
 	End Sub
 	
-	Private Sub cmbSpecImgSize_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmbSpecImgSize_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbSpecImgSize.SelectedIndexChanged
 		Dim lNewState As Short
 		Dim mbrSpecImgSizeLineSensor As Boolean
 		
@@ -352,7 +352,7 @@ Partial Friend Class frmMain
 		SMSet(lNewState)
 	End Sub
 	
-	Private Sub cmbSpecObjSizeDim_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmbSpecObjSizeDim_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbSpecObjSizeDim.SelectedIndexChanged
 		'   ****************************************************************************
 		'   * Date: Aug 1997
 		'   *
@@ -381,7 +381,7 @@ Partial Friend Class frmMain
 		lNewState = 0
 		SMSet(lNewState)
 	End Sub
-	Private Sub cmbSpecObjType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmbSpecObjType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbSpecObjType.SelectedIndexChanged
 		'   ****************************************************************************
 		'   * Date: Aug 1997
 		'   *
@@ -598,6 +598,7 @@ Partial Friend Class frmMain
 		
 		
 		mbDuringLoad = False
+		gbFrmAllLoaded = True
 		
 		' Handlers respond to the user only from this point on.
 		SMSet(0)
@@ -1046,7 +1047,7 @@ Partial Friend Class frmMain
         SystemSelSysDraw2008(nSystemItemNo, Me.picPartsDrg, Me.hscrPartsDrg.Value, Me.hscrPartsDrg.Height)
     End Sub
 	
-    Private Sub hscrPartsDrg_Scroll(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ScrollEventArgs)
+    Private Sub hscrPartsDrg_Scroll(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ScrollEventArgs) Handles hscrPartsDrg.Scroll
         ' most responsive way of dealing with horzontal scroll
         Select Case eventArgs.Type
             Case Windows.Forms.ScrollEventType.ThumbTrack
@@ -1057,7 +1058,7 @@ Partial Friend Class frmMain
 
     End Sub
 	
-	Private Sub hscrPartsDrg_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub hscrPartsDrg_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles hscrPartsDrg.ValueChanged
 		Dim nSystemItemNo As Integer
 		With Me.grdResNET
 			' only if system selected
@@ -1071,7 +1072,7 @@ Partial Friend Class frmMain
 		SystemSelSysDraw2008(nSystemItemNo, Me.picPartsDrg, Me.hscrPartsDrg.Value, Me.hscrPartsDrg.Height)
 	End Sub
 	
-	Private Sub lblDataOne_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub lblDataOne_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblDataOne.Click
 		'   ******************************************************************************
 		'   * Date: Nov 98
 		'   * Desc: 10/2/99,

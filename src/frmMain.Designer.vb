@@ -8,7 +8,6 @@ Partial Class frmMain
 	Public WithEvents picLogoPrint As System.Windows.Forms.PictureBox
 	Public WithEvents picComp As System.Windows.Forms.PictureBox
 	Public WithEvents imlComps As System.Windows.Forms.ImageList
-	Public WithEvents pctLINOS_CBDMsg As System.Windows.Forms.PictureBox
 	Public WithEvents chkResShowCols As Microsoft.VisualBasic.Compatibility.VB6.CheckBoxArray
 	Public WithEvents fraTab As Microsoft.VisualBasic.Compatibility.VB6.GroupBoxArray
 	Public WithEvents lbl As Microsoft.VisualBasic.Compatibility.VB6.LabelArray

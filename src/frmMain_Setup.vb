@@ -22,7 +22,7 @@ Partial Friend Class frmMain
 
         If Systems.TotalSystemsGood() > 0 Then
             nCurrSys = Systems.FindSystemForItem(mnSelectedSys)
-            If Systems.GetSysDataLensFamily(nCurrSys) = ModuleLensTypes.enLensFamily._5_MIVANEX Then
+            If Systems.GetSysDataLensFamily(nCurrSys) = CyneTiaLensType.enLT_Mivanex Then
                 ' Show the frmMivanexConfigurator...
                 If frmMivanexConfiguration.Display(nCurrSys) Then SystemDisplay(True)
                 Exit Sub
@@ -82,7 +82,7 @@ Partial Friend Class frmMain
         ChangeProjDesigner()
     End Sub
 
-    Private Sub txtProjNotes_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtProjNotes_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtProjNotes.KeyDown
         Dim nKeyCode As Short = eventArgs.KeyCode
 
         Select Case nKeyCode
@@ -91,15 +91,15 @@ Partial Friend Class frmMain
         End Select
     End Sub
 
-    Private Sub txtProjNotes_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtProjNotes_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtProjNotes.Leave
         ChangeProjNotes()
     End Sub
 
-    Private Sub txtSpecCongVal_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtSpecCongVal_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSpecCongVal.Enter
         DataEntry.TextSelectAll(Me.txtSpecCongVal)
     End Sub
 
-    Private Sub txtSpecCongVal_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtSpecCongVal_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtSpecCongVal.KeyDown
         Dim nKeyCode As Short = eventArgs.KeyCode
         Dim nShift As Short = eventArgs.KeyData \ &H10000
 
@@ -110,7 +110,7 @@ Partial Friend Class frmMain
         End Select
     End Sub
 
-    Private Sub txtSpecCongVal_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtSpecCongVal_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSpecCongVal.Leave
         ChangeSpecCongVal()
     End Sub
 
@@ -153,11 +153,11 @@ Partial Friend Class frmMain
     End Sub
 
 
-    Private Sub txtSpecObjSizeVal_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtSpecObjSizeVal_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSpecObjSizeVal.Enter
         DataEntry.TextSelectAll(Me.txtSpecObjSizeVal)
     End Sub
 
-    Private Sub txtSpecObjSizeVal_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtSpecObjSizeVal_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtSpecObjSizeVal.KeyDown
         Dim nKeyCode As Short = eventArgs.KeyCode
         Dim nShift As Short = eventArgs.KeyData \ &H10000
 
@@ -167,7 +167,7 @@ Partial Friend Class frmMain
         End Select
     End Sub
 
-    Private Sub txtSpecObjSizeVal_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtSpecObjSizeVal_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSpecObjSizeVal.Leave
         ChangeSpecObjSizeVal()
     End Sub
 
@@ -192,19 +192,19 @@ Partial Friend Class frmMain
 
 #Region "Toolbar Buttons/Tools Menu"
 
-    Private Sub tlbbuEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlbbuEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbbuEnd.Click
         Me.Close()
     End Sub
 
-    Private Sub tlbbuPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlbbuPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbbuPrint.Click
         Do01Print(True)
     End Sub
 
-    Private Sub tlbbuUndo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlbbuUndo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbbuUndo.Click
         Do02Undo()
     End Sub
 
-    Private Sub tlbbuRecall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlbbuRecall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbbuRecall.Click
         Do03Recall()
     End Sub
 
@@ -228,10 +228,10 @@ Partial Friend Class frmMain
 
     End Sub
 
-    Private Sub tlbbuOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlbbuOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbbuOpen.Click
     End Sub
 
-    Private Sub tlbbuSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlbbuSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbbuSaveAs.Click
         Do05SaveAs()
     End Sub
 
@@ -239,7 +239,7 @@ Partial Friend Class frmMain
     ''' The update state is set before ticking the preview box so that chkPDFPreview_CheckedChanged,
     ''' which returns early while updating, does not open or close the preview a second time.
     ''' </summary>
-    Private Sub tlbbuViewPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlbbuViewPDF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbbuViewPDF.Click
         ' Show the pdf of the current system's drawings...
         If StateMachine.SMGet() = StateMachine.STATE_UPDATE Then Exit Sub
 
@@ -255,7 +255,7 @@ Partial Friend Class frmMain
     End Sub
 
 
-    Private Sub tlbbuViewLenses_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlbbuViewLenses_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbbuViewLenses.Click
         Do07ViewLenses()
     End Sub
 
@@ -267,11 +267,11 @@ Partial Friend Class frmMain
         Do07ViewCameras_MV54()
     End Sub
 
-    Private Sub tlbbuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlbbuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbbuHelp.Click
         Do08Help()
     End Sub
 
-    Private Sub tlbbuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tlbbuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbbuAbout.Click
         Do09About()
     End Sub
     Private Sub tlbbuUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlbbuUpdate.Click
@@ -320,7 +320,7 @@ Partial Friend Class frmMain
 
         sRefVal = msSpecObjSizeRefVal(Requirements.ReqsGetSpecObjType())
         With Me.tbarSpecObjSize
-            If Requirements.ReqsGetSpecObjType() = Requirements.enReqsSpecObjType.OBJSIZE_HTY Then
+            If Requirements.ReqsGetSpecObjType() = SpecObjType.enSOT_size Then
                 ' For the half-height type the slider value is a half-height, converted to a
                 ' display size in mm. Other types are magnifications shown with an "x" suffix. A
                 ' reference of 2.0 at slider value 3 gives 2.0 + 3 × 0.05 × 2.0 = 2.3.
@@ -355,7 +355,7 @@ Partial Friend Class frmMain
         With Me.tbarSpecObjSize
             fTempVal = CType(sRefVal + .Value * 0.05 * sRefVal, Single)
         End With
-        If Requirements.ReqsGetSpecObjType() = Requirements.enReqsSpecObjType.OBJSIZE_HTY Then
+        If Requirements.ReqsGetSpecObjType() = SpecObjType.enSOT_size Then
             fExistingVal = Requirements.ReqsGetSpecObjSizeVal()
         Else
             fExistingVal = Requirements.ReqsGetSpecObjSize_Mag()
@@ -364,7 +364,7 @@ Partial Friend Class frmMain
         ' This is an exact Single comparison; an unchanged value skips the backup and the
         ' recalculation.
         If fTempVal <> fExistingVal Then
-            If Requirements.ReqsGetSpecObjType() = Requirements.enReqsSpecObjType.OBJSIZE_HTY Then
+            If Requirements.ReqsGetSpecObjType() = SpecObjType.enSOT_size Then
                 ' Backup code 8 marks an object size change and 10 a magnification change. The
                 ' same code must go to both Undo.BackupReqs and SliderBkup.
                 nBackupType = 8
@@ -430,10 +430,16 @@ Partial Friend Class frmMain
 
 #Region "Costs and Drawings"
 
+    ''' <summary>
+    ''' The message asks for the camera body length, so a click shows the specification page and puts
+    ''' the cursor in the body length box.
+    ''' </summary>
     Private Sub pctMIDABEX_CBDMsg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pctMIDABEX_CBDMsg.Click
+        Me.tabSetupNET.SelectedTab = Me.tabSetupPage1
+        Me.txtLINOCameraBodyCustVal.Focus()
     End Sub
 
-    Private Sub grdCostsNET_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub grdCostsNET_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdCostsNET.CellClick
         Dim nRow, nCol As Integer
         Dim sDefaultSWFileName As String = ""
         Dim s3DFileLocalPath As String
@@ -651,7 +657,7 @@ Partial Friend Class frmMain
 
     End Sub
 
-    Private Sub picPartsDrg_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub picPartsDrg_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picPartsDrg.MouseDown
 
     End Sub
 
@@ -735,11 +741,11 @@ Partial Friend Class frmMain
         mchildFrmPreviewPDF = Nothing
     End Sub
 
-    Private Sub tlbTools_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs)
+    Private Sub tlbTools_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles tlbTools.ItemClicked
 
     End Sub
 
-    Private Sub tlbTools_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub tlbTools_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tlbTools.MouseDown
     End Sub
 
 
@@ -845,11 +851,11 @@ Partial Friend Class frmMain
         Me.Height = 824
     End Sub
 
-    Private Sub tabDrgsNet_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
+    Private Sub tabDrgsNet_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles tabDrgsNet.DrawItem
         FormFormat.ExUIUpdt_OwnerDraw_TabControl(sender, e)
     End Sub
 
-    Private Sub tabSetupNET_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
+    Private Sub tabSetupNET_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles tabSetupNET.DrawItem
         FormFormat.ExUIUpdt_OwnerDraw_TabControl(sender, e)
     End Sub
 
@@ -864,7 +870,7 @@ Partial Friend Class frmMain
     ''' <summary>
     ''' Debug mode only: toggles the PartsList flag and recalculates results.
     ''' </summary>
-    Private Sub picLogoMain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub picLogoMain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picLogoMain.Click
         If Not AMain.IsInDebugMode() Then Exit Sub
         PartsList.FClampHRBigCA = Not PartsList.FClampHRBigCA
         UpdateResults()

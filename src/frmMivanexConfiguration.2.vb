@@ -248,21 +248,20 @@ Partial Public Class frmMivanexConfiguration
         'Update current system data items as they lighting config change have 
         'resulted in new lighting demands
         'Need to call this since current system values have been changed
-        If (SystemMivanexConfiguration.ConfigTypeLighting = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.CAM) Or _
-          (SystemMivanexConfiguration.ConfigTypeLighting = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.CAM_COAXWL) Then
-            ' Current system data is recalculated only when lighting crosses between the CAM group
-            ' (CAM, CAM_COAXWL) and the NONE group (NONE, COAXWL_COAX532). For example, CAM to
-            ' CAM_COAXWL skips it, and NONE to CAM runs it. Lighting types outside these two
-            ' groups never trigger it.
+        If (SystemMivanexConfiguration.ConfigTypeLighting = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX) Or _
+          (SystemMivanexConfiguration.ConfigTypeLighting = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX_AND_RINGLIGHT) Then
+            ' Current system data is recalculated only when lighting crosses between the coax group
+            ' (COAX, COAX_AND_RINGLIGHT) and the group without coax (NONE, RINGLIGHT). For example,
+            ' COAX to COAX_AND_RINGLIGHT skips it, and NONE to COAX runs it.
             If (nConfigTypeLightingPrev = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.NONE Or _
-               nConfigTypeLightingPrev = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAXWL_COAX532) Then
+               nConfigTypeLightingPrev = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.RINGLIGHT) Then
                 '*Update results
                 UpdateCurrSysData()
             End If
-        ElseIf (SystemMivanexConfiguration.ConfigTypeLighting = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAXWL_COAX532) Or _
+        ElseIf (SystemMivanexConfiguration.ConfigTypeLighting = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.RINGLIGHT) Or _
                (SystemMivanexConfiguration.ConfigTypeLighting = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.NONE) Then
-            If (nConfigTypeLightingPrev = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.CAM Or _
-                nConfigTypeLightingPrev = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.CAM_COAXWL) Then
+            If (nConfigTypeLightingPrev = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX Or _
+                nConfigTypeLightingPrev = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX_AND_RINGLIGHT) Then
                 UpdateCurrSysData()
             End If
         End If

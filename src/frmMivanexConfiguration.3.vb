@@ -635,7 +635,7 @@ Partial Public Class frmMivanexConfiguration
 
                 UpdateResGridAccessories(grdPartsList, nRowNdx, 0, SystemMivanexConfiguration.MIVANEX_ACCESS_LIST.LVL3ZM_SPL_ABOVE, Col_Level1, dCost, dWeight)
 
-            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_DUAL_UD_LR_COAXRING
+            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_DUAL_IN_LVL2CT
 
                 UpdateResGridMainItem(grdPartsList, nRowNdx, 0, SystemMivanexConfiguration.MIVANEX_LEVEL.LVL1_CAMERA_ADAPTER, Col_Level1, dCost, dWeight, bModel3DListFull, bModel3DListEmpty)
 
@@ -668,7 +668,7 @@ Partial Public Class frmMivanexConfiguration
                 End If
                 UpdateResGridAccessories(grdPartsList, nRowNdx, 0, SystemMivanexConfiguration.MIVANEX_ACCESS_LIST.LVL3ZM_SPL_ABOVE, Col_Level1, dCost, dWeight)
 
-            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_DUAL_LR_COAXRING
+            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_DUAL_IN_LVL3ZM
 
                 'first camera adapter
                 UpdateResGridMainItem(grdPartsList, nRowNdx, 0, SystemMivanexConfiguration.MIVANEX_LEVEL.LVL1_CAMERA_ADAPTER, Col_Level1, dCost, dWeight, bModel3DListFull, bModel3DListEmpty)

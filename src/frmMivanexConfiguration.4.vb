@@ -40,14 +40,14 @@ Partial Public Class frmMivanexConfiguration
         ' and OCT2 at the lower-module level. Any other layout labels only the camera adapter, as
         ' "Optics".
         Select Case ConfigTypeLayout
-            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_SPLIT_BRANCHES
+            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_DUAL_IN_LVL2CT
                 If nLevel = MIVANEX_LEVEL.LVL1_CAMERA_ADAPTER Then
                     ' nBranch is zero-based, so branch 0 is shown as "Branch 1".
                     szBranch = "Branch " & CStr(nBranch + 1)
                 ElseIf nLevel = MIVANEX_LEVEL.LVL3_ZOOM_MODULE Then
                     szBranch = "Main stem"
                 End If
-            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_SPLIT_BRANCHES_JOINT
+            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_DUAL_IN_LVL3ZM
                 If nLevel = MIVANEX_LEVEL.LVL1_CAMERA_ADAPTER Then
                     szBranch = "Branch " & CStr(nBranch + 1)
                 ElseIf nLevel = MIVANEX_LEVEL.LVL4_LOWER_MODULE Then
@@ -718,8 +718,6 @@ Partial Public Class frmMivanexConfiguration
             End With
         End With
 
-        lFont.Dispose()
-
         Return nRow
 
     End Function
@@ -827,12 +825,12 @@ Partial Public Class frmMivanexConfiguration
         UpdateAccessories(0, MIVANEX_ACCESS_LIST.LFMList, lblLvl4LF_Access)
         UpdateAccessories(0, MIVANEX_ACCESS_LIST.LlList, lblLvl5LL_Access)
         Select Case ConfigTypeLayout
-            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_SPLIT_BRANCHES
+            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_DUAL_IN_LVL2CT
                 UpdateAccessories(1, MIVANEX_ACCESS_LIST.CtList, lblLvl2CT_AccessBr2)
                 ' Joint accessory lists always use branch index 0. OCT1 has its joint at the
                 ' camera-tube level and OCT2 at the zoom-module level.
                 UpdateAccessories(0, MIVANEX_ACCESS_LIST.CtList_Joint, lblLvl2CT_AccessBrJoint)
-            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_SPLIT_BRANCHES_JOINT
+            Case MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_DUAL_IN_LVL3ZM
                 UpdateAccessories(1, MIVANEX_ACCESS_LIST.CtList, lblLvl2CT_AccessBr2)
                 UpdateAccessories(0, MIVANEX_ACCESS_LIST.SmcList_Joint, lblLvl3ZM_AccessBrJoint)
                 UpdateAccessories(1, MIVANEX_ACCESS_LIST.SmcList, lblLvl3ZM_AccessBr2)

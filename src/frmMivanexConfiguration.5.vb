@@ -396,20 +396,20 @@ Partial Public Class frmMivanexConfiguration
 
         'Current config type
         Select Case ConfigTypeLayout()
-            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LAYOUT.LAYOUT_HIDE_BRANCH2
+            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LAYOUT.OCT0_SINGLE
                 UpdateCtrlVisTabPnlLay(tabLayPnlLvl3ZM, False)
                 UpdateCtrlVisTabPnlLay(tabLayPnlLvl2CT, False)
                 UpdateCtrlVisTabPnlLay(tabLayPnlLvl1CA, False)
                 bShowLay2Cols = False
                 bShowBr2AccessCtrls = False
                 bShowBr2Images = False
-            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LAYOUT.LAYOUT_SPLIT_CAMERA_ADAPTER
+            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LAYOUT.OCT1_DUAL_IN_LVL2CT
                 UpdateCtrlVisTabPnlLay(tabLayPnlLvl1CA, True)
                 UpdateCtrlVisTabPnlLay(tabLayPnlLvl2CT, True)
                 UpdateCtrlVisTabPnlLay(tabLayPnlLvl3ZM, False)
                 bShowBr2AccessCtrls = True
                 bShowBr2Images = False
-            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LAYOUT.LAYOUT_SPLIT_ZOOM
+            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LAYOUT.OCT2_DUAL_IN_LVL3ZM
                 UpdateCtrlVisTabPnlLay(tabLayPnlLvl1CA, True)
                 UpdateCtrlVisTabPnlLay(tabLayPnlLvl2CT, True)
                 UpdateCtrlVisTabPnlLay(tabLayPnlLvl3ZM, True)
@@ -565,16 +565,16 @@ Partial Public Class frmMivanexConfiguration
     End Sub
 
     ''' <summary>
-    ''' A coaxial-cube lighting type disables the coax panel and hides its format list and grid.
-    ''' Every other lighting type enables the panel.
+    ''' Lighting without coax (NONE, RINGLIGHT) disables the coax panel and hides its format list
+    ''' and grid. Every other lighting type enables the panel.
     ''' </summary>
     Private Sub UpdateCtrlVisSysLightCoax()
         Dim bShowFormatOpts As Boolean
         bShowFormatOpts = True
 
         Select Case ConfigTypeLighting()
-            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.LIGHTING_COAX_CUBE, _
-                SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.LIGHTING_RING_AND_COAX_CUBE
+            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.NONE, _
+                SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.RINGLIGHT
                 bShowFormatOpts = False
                 tabLayPnlSysLightCoax.Enabled = False
             Case Else
@@ -601,11 +601,11 @@ Partial Public Class frmMivanexConfiguration
         'Reset for next config types
         bShowKitOption = True
 
-        ' A coax-cube or ring-only lighting type disables the ring panel and hides the
+        ' Lighting without a ring light (NONE, COAX) disables the ring panel and hides the
         ' user-supplied kit option and its note.
         Select Case ConfigTypeLighting()
-            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.LIGHTING_COAX_CUBE, _
-                SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.LIGHTING_RING
+            Case SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.NONE, _
+                SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX
                 bShowKitOption = False
                 tabLayPnlSysLightRing.Enabled = False
             Case Else

@@ -7,15 +7,15 @@ Partial Public Class frmMivanexConfiguration
     ''' RC9_SOLIDMODEL point at the wrong column.
     ''' </summary>
     Private Enum RES_COLS_MIVANEX
-        RC0_BRANCH
         RC1_SECTION
-        RC2_COMPONENT
+        RC2_MODULE
+        RC3_COMPONENT
         RC3_PIC
-        RC4_PARTCODE
-        RC5_QUANTITY
-        RC6_COST
-        RC7_WEIGHT
-        RC8_LEN
+        RC5_PART_NUM
+        RC6_Qty
+        RC7_Price
+        RC8_Weight
+        RC9_Length
         RC9_SOLIDMODEL
     End Enum
  

@@ -189,7 +189,7 @@ Public Class frmMivanexSetup
                 ' Items height, width and diagonal must stay in SpecObjSizeDim order, since index
                 ' and enum value are used interchangeably here and in
                 ' lstObjSizeDim_SelectedIndexChanged.
-                .SelectedIndex = CInt(ObjSizeDimTypeGet())
+                .SelectedIndex = CInt(SystemMivanex.ObjSizeDimTypeGet())
             End With
         Else
             doShow = False
@@ -652,7 +652,7 @@ Public Class frmMivanexSetup
         SMMivanexSet(1)
         Dim nObjReqsSizeDim As SpecObjSizeDim
         nObjReqsSizeDim = CType(lstObjSizeDim.SelectedIndex, SpecObjSizeDim)
-        ObjSizeDimTypeSet(nObjReqsSizeDim)
+        SystemMivanex.ObjSizeDimTypeSet(nObjReqsSizeDim)
         SetupFillDataGrid()
         ShowCurrSysData()
         SMMivanexSet(0)
