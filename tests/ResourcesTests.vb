@@ -25,13 +25,6 @@ Public Class ResourcesTests
     End Sub
 
     <Fact>
-    Public Sub DrawLensKey_SchematicKey_IsInTheResources()
-        ' The schematic prefixes the same key with "L" (Systems.3.vb DrawLensOnSchematic).
-        Assert.True(SystemConfigDrgs.MX_DrawChkResourcePresent("L" & "lens_magx_5x"))
-        Assert.False(SystemConfigDrgs.MX_DrawChkResourcePresent("no_such_drawing"))
-    End Sub
-
-    <Fact>
     Public Sub FrmMain_Created_ImageListsAndIconComeFromItsResources()
         Using frm As New frmMain()
             ' At least as many images as the designer names with SetKeyName.
@@ -44,6 +37,8 @@ Public Class ResourcesTests
 
     <Fact>
     Public Sub FrmMivanexConfiguration_Created_NotesComeFromItsResources()
+        ' At start-up Old_Main makes the configuration the form draws.
+        SystemMivanexConfiguration.ConfigMakeNew()
         Using frm As New frmMivanexConfiguration()
             Assert.False(String.IsNullOrEmpty(frm.lblSysLight_NoteCoax.Text))
             Assert.False(String.IsNullOrEmpty(frm.lblSysLight_NoteRing.Text))

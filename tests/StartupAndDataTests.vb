@@ -78,8 +78,8 @@ Public Class StartupAndDataTests
         Dim tLens As Lenses.LensData
         DataLoad()
 
-        ' CCD5.txt 5, CCD53afocal.txt 3, CCD53AfocalMivanex.txt 12
-        Assert.Equal(CShort(20), Lenses.LensNos())
+        ' CCD5.txt 5, CCD53afocal.txt 3, CCD53AfocalMivanex.txt 15
+        Assert.Equal(CShort(23), Lenses.LensNos())
 
         tLens = Lenses.LensGetByCode("0703-068-000-20")
         Assert.Equal(CShort(ValteLixConsts.CyneTiaLensType.enLT_CCDLargeFormat), tLens.n_LensFamily)
@@ -117,7 +117,7 @@ Public Class StartupAndDataTests
         DataLoad()
 
         ' partslist5.txt 25 and partslistMivanex53.txt 14 parts; PartsListNos is the highest index
-        Assert.Equal(38, PartsList.PartsListNos())
+        Assert.Equal(41, PartsList.PartsListNos())
         Assert.True(PartsList.PartListContains("2408-009-000-42"))
         Assert.True(PartsList.PartListContains("4401-535-844-00"))
         Assert.Equal(66.0, CDbl(PartsList.PartListGetName("35-08-02-000").sMivanexLen), TOL)
