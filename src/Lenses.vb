@@ -1742,7 +1742,7 @@ Module Lenses
             szFileWithPath = szPath & szFile
 
             If Not (Dir$(szFileWithPath) = "") Then
-                szFileNav = szPath & szFile
+                szLensFileNav = szPath & szFile
                 browserToUse.Navigate(szFileWithPath)
                 browserToUse.Visible = True
                 Return True
@@ -1756,7 +1756,7 @@ Module Lenses
             szFileWithPath = szPath & szFile
 
             If Not (Dir$(szFileWithPath) = "") Then
-                szFileNav = szPath & szFile
+                szLensFileNav = szPath & szFile
                 browserToUse.Navigate(szFileWithPath)
                 browserToUse.Visible = True
                 Return True

@@ -81,6 +81,19 @@ Module MVFileIO
     End Sub
 
     ''' <summary>
+    ''' Save As: opens the file for output, writes the project with FileSaveData and closes it.
+    ''' The file is opened here, in the program's own code, as AMain.ProjectFileOpen does for
+    ''' reading: a Visual Basic file number serves only the assembly that opened it.
+    ''' </summary>
+    Public Sub ProjectFileSave(ByVal szFile As String, ByVal szTitle As String)
+        Dim nFile As Short = FreeFile()
+
+        FileOpen(nFile, szFile, OpenMode.Output)
+        FileSaveData(nFile, szTitle)
+        FileClose(nFile)
+    End Sub
+
+    ''' <summary>
     ''' Reads a file written by FileSaveData to the end. Each record's key is read here; a mag.x or
     ''' Mivanex key is handed to that block's reader, which reads its values. A record whose key is
     ''' not known is skipped to the end of its line. szTitle (the file's name) becomes the

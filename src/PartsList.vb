@@ -641,9 +641,9 @@ Module PartsList
                 szDir = lObj.Path & DIR_DATASHEETS
                 szFile = Trim(mtPartList(nItem).szPDF)
                 szPathFile = szDir & szFile
-                ' An empty szPDF makes this the folder path itself. The message below reports the
-                ' PDF as missing.
-                If Dir(szPathFile) <> "" Then
+                ' An empty szPDF makes this the folder path itself, for which Dir returns the
+                ' folder's first file, so it is reported as missing below.
+                If szFile <> "" AndAlso Dir(szPathFile) <> "" Then
 
 
                     ' With the "open" verb, the file opens in the program associated with .pdf. A

@@ -12,6 +12,7 @@ Public Class frmCamera
 
 		' This is cleared again at the end of frmCamera_Load.
 		mbDuringLoad = True
+		mbUpdate = False
 		Me.ShowDialog()
 		nSelindex = mnSelIndex
 
@@ -178,6 +179,8 @@ Public Class frmCamera
 		If mbShowPreview Then
 			mchildFrmPreviewPDF.ForceUnload()
 			mchildFrmPreviewPDF = Nothing
+			' The form is kept for the next Display, so it must not reopen with the box ticked and no preview.
+			Me.chkEnablePDFPreview.Checked = False
 		End If
 
 		oApp.FormPosnSave(Me, False, 0)
@@ -195,8 +198,7 @@ Public Class frmCamera
 		CameraData.CamerasDisplay(Me.grdCameraType)
 
 		If CameraData.CameraMakerIsUnique = True Then
-			' No space is added, so the maker name must end with its own separator.
-			Me.Text = CameraData.CameraMakerUniqueName & "Camera Selector"
+			Me.Text = CameraData.CameraMakerUniqueName & " Camera Selector"
 		End If
 
 		RefreshCaptionsCtrlVis()

@@ -211,7 +211,7 @@ Partial Friend Class frmMain
         Dim stringlist() As String
         Dim szFileName As String
 
-        stringlist = Split(szFilePathTitle, "\")
+        stringlist = szFilePathTitle.Split("\"c, System.IO.Path.DirectorySeparatorChar)
 
         szFileName = ""
 
@@ -220,8 +220,8 @@ Partial Friend Class frmMain
         ' The backup is taken before the file is checked, so it happens even when the file turns
         ' out to be missing.
         Undo.BackupReqs(34)
-        ' The last piece after the final backslash is the file name; with no backslash the whole
-        ' string is used.
+        ' The last piece after the final backslash or system separator (the dialog's paths use the
+        ' latter) is the file name; with neither the whole string is used.
         szFileName = stringlist(stringlist.Length - 1)
 
         ' Dir returns an empty string for a missing file, so the stale entry is dropped from the
@@ -256,7 +256,6 @@ Partial Friend Class frmMain
     Private Sub Do05SaveAs()
         Dim nSaveMode As Short
         Dim nReturn As Short
-        Dim nSYSFile As Short
         Dim szDefExt As String
         Dim szTitle As String
         Dim szFilterName As String
@@ -300,17 +299,12 @@ Partial Friend Class frmMain
         Else
         End If
 
-        nSYSFile = FreeFile()
-        FileOpen(nSYSFile, szPath & szFileName, OpenMode.Output)
-
-        '...FileSaveData(Handle, Title):
-        'Writes all the global Requirements data to a file stream;
+        '...ProjectFileSave(Path, Title):
+        'Writes all the global Requirements data to the file;
         'title is input
-        FileSaveData(nSYSFile, szFileName)
+        ProjectFileSave(szPath & szFileName, szFileName)
 
         ShowFileTitle(szFileName)
-
-        FileClose(nSYSFile)
 
         Call mcFileMenu.AddFile(szPath & szFileName)
 

@@ -863,7 +863,9 @@ Partial Friend Class frmMain
         FormFormat.ExUIUpdt_OwnerDraw_ListBox(sender, e)
     End Sub
 
-    Private Sub cmbosExcelUI_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cmbSummarySolidModel.DrawItem, cmbResOptDoFFn.DrawItem, cmbSpecCofC.DrawItem
+    Private Sub cmbosExcelUI_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cmbSummarySolidModel.DrawItem, cmbResOptDoFFn.DrawItem, cmbSpecCofC.DrawItem, _
+        cmbSpecObjType.DrawItem, cmbSpecObjSizeDim.DrawItem, cmbSpecCong.DrawItem, cmbSpecImgSize.DrawItem, cmbSpecImgSideCtrl54.DrawItem, _
+        cmbCameraType.DrawItem, cmbResOptNosSolnsExtra.DrawItem, cmbResOptMagScale.DrawItem, cmbResOptEFL.DrawItem
         FormFormat.ExUIUpdt_OwnerDraw_Combo(sender, e)
     End Sub
 

@@ -3,8 +3,9 @@
 ''' the customisation read from the settings file. Each test uses a settings file in its own
 ''' temporary folder. No display is needed.
 ''' Visual Basic file numbers belong to the assembly that opened the file, so a test cannot hand
-''' FileSaveData a file it opened itself: project files are written here in FileSaveData's layout
-''' and opened by the program's own code (AMain.ProjectFileOpen).
+''' FileSaveData or FileReadData a file it opened itself: project files are saved and opened by the
+''' program's own code (MVFileIO.ProjectFileSave, AMain.ProjectFileOpen), or written here in
+''' FileSaveData's layout.
 ''' </summary>
 <Collection("MivanexConfig")>
 Public Class SettingsAndProjectFileTests
@@ -178,6 +179,25 @@ Public Class SettingsAndProjectFileTests
         Assert.Equal(lstSaved, ReqsRecords())
         Assert.Equal(NOTES, CStr(Requirements.GetProjectNotes()))
         Assert.Equal("Test.SPEC", Requirements.ReqsGet().szFileTitle)
+        ConfigAssertChanged()
+    End Sub
+
+    <Fact>
+    Public Sub J10_AProjectSavedAndOpenedAgainGivesTheSameSpecificationAndConfiguration()
+        Dim szFile As String = mszFolder & "Saved.SPEC"
+
+        ReqsChange()
+        ConfigChange()
+        Dim lstSaved As List(Of String) = ReqsRecords()
+        MVFileIO.ProjectFileSave(szFile, "Saved.SPEC")
+
+        Requirements.ReqsDefault()
+        ConfigReset()
+        ProjectOpen(szFile)
+
+        Assert.Equal(lstSaved, ReqsRecords())
+        Assert.Equal(NOTES, CStr(Requirements.GetProjectNotes()))
+        Assert.Equal("Saved.SPEC", Requirements.ReqsGet().szFileTitle)
         ConfigAssertChanged()
     End Sub
 
