@@ -325,10 +325,11 @@ Module FormFormat
 
         If (isSelected) Then
             ' GenericTypographic adds no padding, so the text starts at the left edge of the item
-            ' bounds.
-            e.Graphics.DrawString(strObject, e.Font, System.Drawing.Brushes.White, e.Bounds, StringFormat.GenericTypographic)
+            ' bounds. It is drawn from the bounds' corner: GenericTypographic carries LineLimit, which
+            ' drops a line taller than the item (ItemHeight 16 with a 17-pixel substitute font).
+            e.Graphics.DrawString(strObject, e.Font, System.Drawing.Brushes.White, e.Bounds.Location, StringFormat.GenericTypographic)
         Else
-            e.Graphics.DrawString(strObject, e.Font, System.Drawing.Brushes.Black, e.Bounds, StringFormat.GenericTypographic)
+            e.Graphics.DrawString(strObject, e.Font, System.Drawing.Brushes.Black, e.Bounds.Location, StringFormat.GenericTypographic)
         End If
 
     End Sub

@@ -347,13 +347,14 @@ Partial Module SystemMagXConfiguration
         If sScaleHt >= 1 Then
             If sScaleWidth >= 1 Then
                 sSF = 1
-                ' Centres the drawing in the height left over. For example, box 600, nTextHt 100,
-                ' nTotalHtMost 400 and sSF 1 give (600 - 100 - 400) / 2 = 50. With Option Strict
-                ' Off, the Single result is rounded into the Integer.
-                nYStart = (nPicBoxHeight - nTextHt - sSF * nTotalHtMost) / 2
+                ' Centres the drawing in the height left over; nTotalHtMost holds the text gaps, so
+                ' they are taken off it as below. For example, box 600, nTextHt 100, nTotalHtMost
+                ' 400 and sSF 1 give (600 - 100 - 300) / 2 = 100. With Option Strict Off, the
+                ' Single result is rounded into the Integer.
+                nYStart = (nPicBoxHeight - nTextHt - sSF * (nTotalHtMost - nTextHt)) / 2
             Else
                 sSF = sScaleWidth
-                nYStart = (nPicBoxHeight - nTextHt - sSF * nTotalHtMost) / 2
+                nYStart = (nPicBoxHeight - nTextHt - sSF * (nTotalHtMost - nTextHt)) / 2
             End If
         Else
             If sScaleWidth >= 1 Then

@@ -1313,7 +1313,8 @@ eh:
         Dim szCaption As String
         Dim nOption As MIVANEX_SETUP_DISPLAY_DATA
         Dim szSysPartNosCustomSensor As String
-        szPartNosCombo = LensComboPartNos(nRow, nCompTypeRow, nCompRow, nCompTypeCol)
+        ' The tube's data is read with the first lower lens, as HeaderTextColforGrid reads each lens with the first tube.
+        szPartNosCombo = LensComboPartNos(nRow, nCompTypeRow, 0, nCompTypeCol)
         tLensData = Lenses.LensGetByCode(szPartNosCombo)
         szCaption = tCompData.szCaptionLO
         For nOption = MIVANEX_SETUP_DISPLAY_DATA.A01_PARTNOS To MIVANEX_SETUP_DISPLAY_DATA.B01_NA - 1

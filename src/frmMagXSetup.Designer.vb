@@ -47,7 +47,7 @@ Partial Class frmMagXSetup
         Me.lstLens.ItemHeight = 14
         Me.lstLens.Location = New System.Drawing.Point(12, 28)
         Me.lstLens.Name = "lstLens"
-        Me.lstLens.Size = New System.Drawing.Size(460, 130)
+        Me.lstLens.Size = New System.Drawing.Size(660, 130)
         Me.lstLens.TabIndex = 1
         '
         'lblCameraAdapter
@@ -67,13 +67,13 @@ Partial Class frmMagXSetup
         Me.lstCameraAdapter.ItemHeight = 14
         Me.lstCameraAdapter.Location = New System.Drawing.Point(12, 186)
         Me.lstCameraAdapter.Name = "lstCameraAdapter"
-        Me.lstCameraAdapter.Size = New System.Drawing.Size(460, 130)
+        Me.lstCameraAdapter.Size = New System.Drawing.Size(660, 130)
         Me.lstCameraAdapter.TabIndex = 3
         '
         'comOK
         '
         Me.comOK.Enabled = False
-        Me.comOK.Location = New System.Drawing.Point(316, 328)
+        Me.comOK.Location = New System.Drawing.Point(516, 328)
         Me.comOK.Name = "comOK"
         Me.comOK.Size = New System.Drawing.Size(75, 27)
         Me.comOK.TabIndex = 4
@@ -82,7 +82,7 @@ Partial Class frmMagXSetup
         '
         'comCancel
         '
-        Me.comCancel.Location = New System.Drawing.Point(397, 328)
+        Me.comCancel.Location = New System.Drawing.Point(597, 328)
         Me.comCancel.Name = "comCancel"
         Me.comCancel.Size = New System.Drawing.Size(75, 27)
         Me.comCancel.TabIndex = 5
@@ -95,7 +95,7 @@ Partial Class frmMagXSetup
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.comCancel
-        Me.ClientSize = New System.Drawing.Size(484, 367)
+        Me.ClientSize = New System.Drawing.Size(684, 367)
         Me.Controls.Add(Me.comCancel)
         Me.Controls.Add(Me.comOK)
         Me.Controls.Add(Me.lstCameraAdapter)

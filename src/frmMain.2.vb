@@ -447,14 +447,10 @@ NoSys:
 #Region "Functions"
     'Mivanex customers to contact Mivanex
     Public Sub EmailRFQ(ByVal bFromMainForm As Boolean)
-        Dim x As Integer, nMax As Integer
-        Dim bPnmesg As String   'Message asking which ring is needed
         Dim sSubject As String = "Request for quotation"
-        Dim sBody As String = ""
         Dim lSystem As Integer
         Dim nLensFamily As CyneTiaLensType
         Dim sMessage As String
-        Dim grdCostsNET As DataGridView
 
         ' With no good systems there is nothing to index, so the user is only offered a plain
         ' enquiry email.
@@ -486,6 +482,19 @@ NoSys:
 
         'Make sure correct Mivanex part numbers for body and camera data for code here
         If nLensFamily = CyneTiaLensType.enLT_Mivanex Then SystemMivanexConfiguration.InitialiseForSys(lSystem, False)
+        EmailEnquiry(sSubject, EmailRFQ_Body(lSystem, nLensFamily))
+    End Sub
+
+    ''' <summary>
+    ''' The request's text for system lSystem: the items of the cost grid (or the mag.x or Mivanex
+    ''' configuration) and the requirements they meet.
+    ''' </summary>
+    Private Function EmailRFQ_Body(ByVal lSystem As Integer, ByVal nLensFamily As CyneTiaLensType) As String
+        Dim x As Integer, nMax As Integer
+        Dim bPnmesg As String   'Message asking which ring is needed
+        Dim sBody As String
+        Dim grdCostsNET As DataGridView
+
         sBody = Email_Head("quotation request:")
 
         If nLensFamily <> CyneTiaLensType.enLT_Mivanex Then
@@ -545,9 +554,8 @@ NoSys:
         End Select
 
         sBody = sBody & Email_Tail()
-        EmailEnquiry(sSubject, sBody)
-
-    End Sub
+        Return sBody
+    End Function
     Private Function EmailRFQ_Mivanex(ByVal szBody As String, ByVal lSystem As Integer) As String
         Dim szOptics As String
         Dim pbVignet() As SystemMivanex.MivanexVignetStatus

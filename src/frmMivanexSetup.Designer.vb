@@ -535,7 +535,7 @@ Partial Class frmMivanexSetup
         Me.tabLayPnlLists.RowCount = 3
         Me.tabLayPnlLists.RowStyles.Add(New System.Windows.Forms.RowStyle())
         Me.tabLayPnlLists.RowStyles.Add(New System.Windows.Forms.RowStyle())
-        Me.tabLayPnlLists.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.tabLayPnlLists.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.tabLayPnlLists.Size = New System.Drawing.Size(605, 318)
         Me.tabLayPnlLists.TabIndex = 0
         '

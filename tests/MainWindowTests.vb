@@ -1,0 +1,301 @@
+''' <summary>
+''' The main window's jobs as a user drives them (issue 9): a value typed into an entry box and the
+''' box left, Undo, a lens-type box ticked, a result row clicked, the Quote request and the printed
+''' page. The window is the program's own main window (frmMain's default instance, which the modules
+''' draw on) with its handlers joined as the program joins them; events are raised on its controls.
+''' Its Load is not run, because Load's Old_Main reads the data files, which the other "LensData"
+''' tests read once per process (a second read stops on duplicate-record messages): the data are
+''' read here as Old_Main reads them, and Load's other steps are taken in Load's order. A display is
+''' needed (Xvfb under Mono).
+''' </summary>
+<Collection("LensData")>
+Public Class MainWindowTests
+    Implements IDisposable
+
+    Private Const TOL As Integer = 3
+
+    ' Parts of the Apo-Rodagon-N 90 system with the modular focuser for the default specification
+    ' (shipped CCD5.txt, partslist5.txt, prices.txt)
+    Private Const PART_LENS_APO_RODAGON_90 As String = "0703-066-000-20"
+    Private Const PART_FOCUSER_MODULAR As String = "2408-009-000-42"
+
+    ''' <summary>The coaxial light options may be set up only once a run.</summary>
+    Private Shared mbCoax532Done As Boolean = False
+
+    Public Sub New()
+        System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
+        ' the start-up state (AMain.Old_Main)
+        Requirements.SetupImgFormats()
+        ValteLixConsts.SetupCofCPresetValues()
+        ValteLixConsts.SetupDoFFn()
+        ValteLixConsts.SetupMagScaleValues()
+        Requirements.ReqsDefault()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StateMachine.SMSet(StateMachine.STATE_GROUND)
+        Global.ValteLix.My.MyProject.Forms.frmMain = Nothing
+        Requirements.ReqsDefault()
+    End Sub
+
+    ''' <summary>
+    ''' Reads what Old_Main reads and is not read yet in this process, in Old_Main's order.
+    ''' </summary>
+    Private Shared Sub DataLoad()
+        Dim szFolder As String = Models3DMultiple.MyAppPath().TrimEnd("\"c)
+        Dim szCurrent As String
+
+        Assert.True(File.Exists(Path.Combine(szFolder, "CCD5.txt")), "the data files of src/Data must lie in " & szFolder)
+        If Lenses.LensNos() = 0 Then
+            Lenses.LensDataRead()
+        End If
+        If Not PartsList.HasPartsList() Then
+            PartsList.PartsListDataRead()
+            PartsList.PartsListDataReadMivanex()
+        End If
+        If CameraData.TotalCameras() = 0 Then
+            ' CameraDataRead opens the camera files by name, from the current folder
+            szCurrent = Environment.CurrentDirectory
+            CameraData.CameraFilePathCSVsSet(szFolder)
+            Environment.CurrentDirectory = szFolder
+            Try
+                CameraData.CameraDataRead()
+            Finally
+                Environment.CurrentDirectory = szCurrent
+            End Try
+        End If
+        If Not RelCost.HasCosts() Then
+            RelCost.CostDataRead()
+            RelCost.CostDataReadSYSALIOCam_MV54()
+        End If
+        If Not RelCostMivanex.HasCostsMivanex() Then
+            RelCostMivanex.CostDataReadMivanex()
+        End If
+
+        SystemMagXConfiguration.MagX_PartDescDictionarySetup()
+        SystemMagXConfiguration.MagX_SetupDrgDims()
+        SystemMagXConfiguration.Gr5CATypesAllPartCodeSetDefNew()
+        SystemMivanexConfiguration.Mivanex_PartDescDictionarySetup()
+        SystemMivanexConfiguration.ConfigMakeNew()
+        If Not mbCoax532Done Then
+            Try
+                SystemMivanexConfigIllum532.InitMivanexLightOptionsCoax532()
+            Catch ex As ArgumentException
+                ' set up already in this run, by another test class (its keys are added only once)
+            End Try
+            mbCoax532Done = True
+        End If
+        SystemStandardSetup.SLS_SearchParamsInit()
+    End Sub
+
+    ''' <summary>
+    ''' Calls a member of the main window that is private to it.
+    ''' </summary>
+    Private Shared Function FormCall(ByVal frm As frmMain, ByVal szMember As String, ByVal ParamArray aoArgs() As Object) As Object
+        Dim oMethod As System.Reflection.MethodInfo = GetType(frmMain).GetMethod(szMember, _
+            System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Public)
+        Return oMethod.Invoke(frm, aoArgs)
+    End Function
+
+    ''' <summary>
+    ''' Raises an event of a control or component as its own code does (OnLeave, OnPrintPage, ...),
+    ''' so the handler the program joined to it runs.
+    ''' </summary>
+    Private Shared Sub EventRaise(ByVal oSource As Object, ByVal szOnEvent As String, ByVal e As EventArgs)
+        Dim tSource As Type = oSource.GetType()
+        Dim oMethod As System.Reflection.MethodInfo = Nothing
+
+        Do While oMethod Is Nothing
+            oMethod = tSource.GetMethod(szOnEvent, System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic _
+                                        Or System.Reflection.BindingFlags.DeclaredOnly, Nothing, New Type() {e.GetType()}, Nothing)
+            tSource = tSource.BaseType
+        Loop
+        oMethod.Invoke(oSource, New Object() {e})
+    End Sub
+
+    ''' <summary>
+    ''' The main window as frmMain_Load leaves it: lists filled, controls in step with the
+    ''' requirements, the first search shown.
+    ''' </summary>
+    Private Shared Function MainWindowOpen() As frmMain
+        Dim frm As frmMain
+
+        DataLoad()
+        frm = Global.ValteLix.My.MyProject.Forms.frmMain
+        StateMachine.SMSet(StateMachine.STATE_CHANGING)
+        Undo.BackupReqs(1)
+        FormCall(frm, "SetupNoCAWarning")
+        FormCall(frm, "FillLists")
+        Systems.SystemDisplayHeaders(frm.grdResNET)
+        FormCall(frm, "SyncCtrls")
+        FormCall(frm, "SyncWarnings")
+        FormCall(frm, "SliderBkup", CShort(1))
+        RelCost.CostGridSetup(frm.grdCostsNET)
+        FormCall(frm, "UpdateResults")
+        StateMachine.SMSet(StateMachine.STATE_GROUND)
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' The lens part numbers of the systems the results grid lists.
+    ''' </summary>
+    Private Shared Function LensesListed() As List(Of String)
+        Dim lstLenses As New List(Of String)
+        Dim lItem As Integer
+
+        For lItem = 1 To CInt(Systems.TotalSystemsGood())
+            lstLenses.Add(Systems.GetSysDataLensPartNos(Systems.FindSystemForItem(lItem)).Trim())
+        Next
+        Return lstLenses
+    End Function
+
+    ''' <summary>
+    ''' Clicks the row header of the result that uses the lens szPartNos with a focuser; returns
+    ''' the system.
+    ''' </summary>
+    Private Shared Function ResultClick(ByVal frm As frmMain, ByVal szPartNos As String) As Integer
+        Dim lItem As Integer
+        Dim lSystem As Integer
+
+        For lItem = 1 To CInt(Systems.TotalSystemsGood())
+            lSystem = Systems.FindSystemForItem(lItem)
+            If Systems.GetSysDataLensPartNos(lSystem).Trim() = szPartNos Then
+                ' system n is on grid row n + 1 (row 0 is the theory, row 1 a gap)
+                EventRaise(frm.grdResNET, "OnRowHeaderMouseClick", _
+                           New DataGridViewCellMouseEventArgs(-1, lItem + 1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+                Return lSystem
+            End If
+        Next
+        Assert.True(False, "no result uses the lens " & szPartNos)
+        Return 0
+    End Function
+
+    <Fact>
+    Public Sub WorkingDistanceTypedThenUndo_RestoresThePreviousRequirements()
+        Dim frm As frmMain = MainWindowOpen()
+        Dim lstLensesBefore As List(Of String) = LensesListed()
+
+        ' type 300 into the working distance box and leave it
+        frm.txtSpecCongVal.Text = "300"
+        EventRaise(frm.txtSpecCongVal, "OnLeave", EventArgs.Empty)
+        Assert.Equal(300.0, CDbl(Requirements.ReqsGetSpecCongVal()), TOL)
+        Assert.Equal("300.0mm", frm.txtSpecCongVal.Text)
+        Assert.NotEqual(lstLensesBefore, LensesListed())
+
+        frm.tlbbuUndo.PerformClick()
+
+        Assert.Equal(500.0, CDbl(Requirements.ReqsGetSpecCongVal()), TOL)
+        Assert.Equal("500.0mm", frm.txtSpecCongVal.Text)
+        Assert.Equal(0, frm.tbarSpecCongVal.Value)
+        Assert.Equal(lstLensesBefore, LensesListed())
+
+        ' a combo box choice is undone the same way
+        frm.cmbSpecCong.SelectedIndex = 1
+        Assert.Equal(CShort(1), Requirements.ReqsGetSpecCongType())
+        frm.tlbbuUndo.PerformClick()
+        Assert.Equal(CShort(0), Requirements.ReqsGetSpecCongType())
+        Assert.Equal(0, frm.cmbSpecCong.SelectedIndex)
+    End Sub
+
+    <Fact>
+    Public Sub LensTypeBoxes_FilterTheResults()
+        Dim frm As frmMain = MainWindowOpen()
+        Dim lstLenses As List(Of String) = LensesListed()
+        Dim lItem As Integer
+        Dim lSystem As Integer
+
+        Assert.Contains(PART_LENS_APO_RODAGON_90, lstLenses)
+        Assert.Contains("35-00-11-000/35-08-02-000", lstLenses)
+
+        ' SWIR: Mivanex systems only with a SWIR alternative, the other families as they were
+        frm.chkResLensFlag_MivanexSWIR.Checked = True
+        Assert.True(SystemMivanexSWIR.MivanexSWIROnly)
+        For lItem = 1 To CInt(Systems.TotalSystemsGood())
+            lSystem = Systems.FindSystemForItem(lItem)
+            If Systems.GetSysDataLensFamily(lSystem) = ValteLixConsts.CyneTiaLensType.enLT_Mivanex Then
+                Assert.True(Lenses.LensGetByCode(Systems.GetSysDataLensPartNos(lSystem).Trim()).tAfocalMivanex.bSWIRAlt)
+            End If
+        Next
+        Assert.DoesNotContain("35-00-11-000/35-08-02-000", LensesListed())
+        Assert.Contains(PART_LENS_APO_RODAGON_90, LensesListed())
+        frm.chkResLensFlag_MivanexSWIR.Checked = False
+        Assert.Equal(lstLenses, LensesListed())
+
+        ' Standard lenses off: none of the shipped lenses carries another type, so no result is left
+        ' and the grid shows the theory row alone
+        frm.chkResLensFlag_Standard.Checked = False
+        Assert.False(Requirements.ReqsGetLensFlag(ValteLixConsts.LensFlags.enLFg_00Standard))
+        Assert.Equal(0, CInt(Systems.TotalSystemsGood()))
+        Assert.True(frm.grdResNET.RowCount <= 2)
+        frm.chkResLensFlag_Standard.Checked = True
+        Assert.Equal(lstLenses, LensesListed())
+    End Sub
+
+    <Fact>
+    Public Sub ResultClickedThenQuote_TheRequestHoldsThePartsOfTheCostGrid()
+        Dim frm As frmMain = MainWindowOpen()
+        Dim lSystem As Integer = ResultClick(frm, PART_LENS_APO_RODAGON_90)
+        Dim szBody As String
+        Dim lstParts As New List(Of String)
+        Dim nRow As Integer
+        Dim szPart As String
+
+        ' the row click selects the system and fills its drawings and cost grid
+        Assert.Contains("Lens: Apo-Rodagon-N 90 [" & PART_LENS_APO_RODAGON_90 & "]", frm.lblDataOne.Text)
+        Assert.NotNull(frm.picSchematic.Image)
+        Assert.NotNull(frm.picPartsDrg.Image)
+        Assert.NotNull(frm.picPartsDrgPrint.Image)
+        For nRow = 0 To frm.grdCostsNET.RowCount - 3
+            szPart = CStr(frm.grdCostsNET.Rows(nRow).Cells(RelCost.CostCols.enCC1_PARTCODE).FormattedValue).Trim()
+            lstParts.Add(szPart)
+            If Lenses.IsLensWithPartCode(szPart) Then
+                Assert.True(Lenses.LensGetByCode(szPart).sCost > 0, "no price for " & szPart)
+            Else
+                Assert.True(RelCost.GetCost(szPart) > 0, "no price for " & szPart)
+            End If
+        Next
+        Assert.Equal(PART_LENS_APO_RODAGON_90, lstParts(0))
+        Assert.Contains(PART_FOCUSER_MODULAR, lstParts)
+        Assert.Equal("$2865", CStr(frm.grdCostsNET.Rows(frm.grdCostsNET.RowCount - 1).Cells(RelCost.CostCols.enCC3_COST).FormattedValue).Trim())
+
+        ' what the Quote button hands to the mail client
+        szBody = CStr(FormCall(frm, "EmailRFQ_Body", lSystem, Systems.GetSysDataLensFamily(lSystem)))
+
+        Assert.Contains("Please would you quote for XXX sets of the following items:", szBody)
+        For Each szPart In lstParts
+            Assert.Contains("1x...." & szPart & " [", szBody)
+        Next
+        Assert.Contains("1x...." & PART_LENS_APO_RODAGON_90 & " [Apo-Rodagon-N 90]", szBody)
+        Assert.Contains("FWD: " & WebEmail.pseudo_tab & "500.0mm", szBody)
+        Assert.Contains("Adapter: " & WebEmail.pseudo_tab & "C-Mount", szBody)
+    End Sub
+
+    <Fact>
+    Public Sub PrintPage_DrawsTheSelectedStandardSystemOnOnePage()
+        Dim frm As frmMain = MainWindowOpen()
+        Dim bmpPage As New Bitmap(850, 1100)
+        Dim eBegin As New System.Drawing.Printing.PrintEventArgs()
+        Dim ePage As System.Drawing.Printing.PrintPageEventArgs
+        Dim nX, nY As Integer
+        Dim nInked As Integer
+
+        ResultClick(frm, PART_LENS_APO_RODAGON_90)
+        Using g As Graphics = Graphics.FromImage(bmpPage)
+            g.Clear(Color.White)
+            ePage = New System.Drawing.Printing.PrintPageEventArgs(g, New Rectangle(50, 50, 750, 1000), New Rectangle(0, 0, 850, 1100), Nothing)
+            EventRaise(frm.prnPrintDocument, "OnBeginPrint", eBegin)
+            EventRaise(frm.prnPrintDocument, "OnPrintPage", ePage)
+        End Using
+
+        ' a standard system prints on one page
+        Assert.False(ePage.HasMorePages)
+        For nY = 0 To bmpPage.Height - 1 Step 5
+            For nX = 0 To bmpPage.Width - 1 Step 5
+                If bmpPage.GetPixel(nX, nY).ToArgb() <> Color.White.ToArgb() Then nInked += 1
+            Next
+        Next
+        Assert.True(nInked > 500, "the page is almost blank: " & nInked)
+        bmpPage.Dispose()
+    End Sub
+
+End Class
