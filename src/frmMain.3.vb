@@ -482,11 +482,11 @@ Partial Friend Class frmMain
                 SyncTrackBar(tbarSpecCongVal, mnSpecCongSldVal)
                 Swap_sng(msSpecCongRefValBkup, msSpecCongRefVal)
             Case 7
-                mnSpecObjSizeSldValBkup(0) = mnSpecObjSizeSldVal(0)
+                Swap_int(mnSpecObjSizeSldValBkup(0), mnSpecObjSizeSldVal(0))
                 SyncTrackBar(tbarSpecObjSize, mnSpecObjSizeSldVal(0))
                 Swap_sng(msSpecObjSizeRefValBkup(0), msSpecObjSizeRefVal(0))
             Case 9
-                mnSpecObjSizeSldValBkup(1) = mnSpecObjSizeSldVal(1)
+                Swap_int(mnSpecObjSizeSldValBkup(1), mnSpecObjSizeSldVal(1))
                 SyncTrackBar(tbarSpecObjSize, mnSpecObjSizeSldVal(1))
                 Swap_sng(msSpecObjSizeRefValBkup(1), msSpecObjSizeRefVal(1))
             Case 34, 35

@@ -335,8 +335,13 @@ Partial Public Class frmMivanexConfiguration
 
                 Case SystemMivanexConfiguration.MIVANEX_LEVEL.LVL2_CAMERA_TUBE
 
-                    ' A camera tube change refreshes the tab control instead of searching again
-                    ' for camera tube items.
+                    ' The new tube's items are found, so the branch overview shows it, and the tab
+                    ' control is refreshed.
+                    If (nBranch = 0) Then
+                        SystemMivanexConfiguration.FindCurrSysItemsCTBr1()
+                    Else
+                        SystemMivanexConfiguration.FindCurrSysItemsCTBr2()
+                    End If
                     Call refreshTabControl()
 
             End Select

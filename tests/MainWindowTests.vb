@@ -189,6 +189,20 @@ Public Class MainWindowTests
         Assert.Equal(0, frm.tbarSpecCongVal.Value)
         Assert.Equal(lstLensesBefore, LensesListed())
 
+        ' the object size slider moved two steps (20 mm + 2 x 5 %), then a size typed: Undo brings back
+        ' the size and the slider's place, from which the slider goes on
+        frm.tbarSpecObjSize.Value = 2
+        Assert.Equal("22.0mm", frm.txtSpecObjSizeVal.Text)
+        frm.txtSpecObjSizeVal.Text = "30"
+        EventRaise(frm.txtSpecObjSizeVal, "OnLeave", EventArgs.Empty)
+        Assert.Equal("30.0mm", frm.txtSpecObjSizeVal.Text)
+        Assert.Equal(0, frm.tbarSpecObjSize.Value)
+        frm.tlbbuUndo.PerformClick()
+        Assert.Equal("22.0mm", frm.txtSpecObjSizeVal.Text)
+        Assert.Equal(2, frm.tbarSpecObjSize.Value)
+        frm.tbarSpecObjSize.Value = 3
+        Assert.Equal("23.0mm", frm.txtSpecObjSizeVal.Text)
+
         ' a combo box choice is undone the same way
         frm.cmbSpecCong.SelectedIndex = 1
         Assert.Equal(CShort(1), Requirements.ReqsGetSpecCongType())
