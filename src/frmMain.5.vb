@@ -276,10 +276,17 @@ Partial Friend Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Each print run, the preview's and the printer's, starts from page 1.
+    ''' Each print run, the preview's and the printer's, starts from page 1. The pages of a Mivanex
+    ''' system are drawn from the Mivanex configuration, so that is set up for the system first, as
+    ''' the request for quotation does.
     ''' </summary>
     Private Sub prnPrintDocument_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles prnPrintDocument.BeginPrint
+        Dim nCurrSys As Integer
+
         mnPageToPrint = 1
+        If Systems.TotalSystemsGood() = 0 Then Exit Sub
+        nCurrSys = Systems.FindSystemForItem(mnSelectedSys)
+        If Systems.GetSysDataLensFamily(nCurrSys) = CyneTiaLensType.enLT_Mivanex Then SystemMivanexConfiguration.InitialiseForSys(nCurrSys, False)
     End Sub
 
 #End Region

@@ -18,6 +18,8 @@ Public Class MainWindowTests
     ' (shipped CCD5.txt, partslist5.txt, prices.txt)
     Private Const PART_LENS_APO_RODAGON_90 As String = "0703-066-000-20"
     Private Const PART_FOCUSER_MODULAR As String = "2408-009-000-42"
+    ' the Mivanex 0.4x lower lens with the 0.6x camera tube (CCD53AfocalMivanex.txt), no SWIR alternative
+    Private Const PART_LENS_MIVANEX_04_06 As String = "35-00-11-000/35-08-02-000"
 
     ''' <summary>The coaxial light options may be set up only once a run.</summary>
     Private Shared mbCoax532Done As Boolean = False
@@ -150,8 +152,7 @@ Public Class MainWindowTests
     End Function
 
     ''' <summary>
-    ''' Clicks the row header of the result that uses the lens szPartNos with a focuser; returns
-    ''' the system.
+    ''' Clicks the row header of the first result that uses the lens szPartNos; returns its system.
     ''' </summary>
     Private Shared Function ResultClick(ByVal frm As frmMain, ByVal szPartNos As String) As Integer
         Dim lItem As Integer
@@ -219,7 +220,7 @@ Public Class MainWindowTests
         Dim lSystem As Integer
 
         Assert.Contains(PART_LENS_APO_RODAGON_90, lstLenses)
-        Assert.Contains("35-00-11-000/35-08-02-000", lstLenses)
+        Assert.Contains(PART_LENS_MIVANEX_04_06, lstLenses)
 
         ' SWIR: Mivanex systems only with a SWIR alternative, the other families as they were
         frm.chkResLensFlag_MivanexSWIR.Checked = True
@@ -230,7 +231,7 @@ Public Class MainWindowTests
                 Assert.True(Lenses.LensGetByCode(Systems.GetSysDataLensPartNos(lSystem).Trim()).tAfocalMivanex.bSWIRAlt)
             End If
         Next
-        Assert.DoesNotContain("35-00-11-000/35-08-02-000", LensesListed())
+        Assert.DoesNotContain(PART_LENS_MIVANEX_04_06, LensesListed())
         Assert.Contains(PART_LENS_APO_RODAGON_90, LensesListed())
         frm.chkResLensFlag_MivanexSWIR.Checked = False
         Assert.Equal(lstLenses, LensesListed())
@@ -284,32 +285,51 @@ Public Class MainWindowTests
         Assert.Contains("Adapter: " & WebEmail.pseudo_tab & "C-Mount", szBody)
     End Sub
 
-    <Fact>
-    Public Sub PrintPage_DrawsTheSelectedStandardSystemOnOnePage()
-        Dim frm As frmMain = MainWindowOpen()
-        Dim bmpPage As New Bitmap(850, 1100)
-        Dim eBegin As New System.Drawing.Printing.PrintEventArgs()
+    ''' <summary>
+    ''' Prints the next page of the print run onto a blank sheet of 850 x 1100 through the print
+    ''' document's PrintPage event; returns how many of the points sampled every 5 pixels are inked.
+    ''' (Under Mono with no printer the preview dialog stops before it asks for a page.)
+    ''' </summary>
+    Private Shared Function PagePrint(ByVal frm As frmMain, ByRef bMorePages As Boolean) As Integer
         Dim ePage As System.Drawing.Printing.PrintPageEventArgs
         Dim nX, nY As Integer
         Dim nInked As Integer
 
-        ResultClick(frm, PART_LENS_APO_RODAGON_90)
-        Using g As Graphics = Graphics.FromImage(bmpPage)
-            g.Clear(Color.White)
-            ePage = New System.Drawing.Printing.PrintPageEventArgs(g, New Rectangle(50, 50, 750, 1000), New Rectangle(0, 0, 850, 1100), Nothing)
-            EventRaise(frm.prnPrintDocument, "OnBeginPrint", eBegin)
-            EventRaise(frm.prnPrintDocument, "OnPrintPage", ePage)
-        End Using
-
-        ' a standard system prints on one page
-        Assert.False(ePage.HasMorePages)
-        For nY = 0 To bmpPage.Height - 1 Step 5
-            For nX = 0 To bmpPage.Width - 1 Step 5
-                If bmpPage.GetPixel(nX, nY).ToArgb() <> Color.White.ToArgb() Then nInked += 1
+        Using bmpPage As New Bitmap(850, 1100)
+            Using g As Graphics = Graphics.FromImage(bmpPage)
+                g.Clear(Color.White)
+                ePage = New System.Drawing.Printing.PrintPageEventArgs(g, New Rectangle(50, 50, 750, 1000), New Rectangle(0, 0, 850, 1100), Nothing)
+                EventRaise(frm.prnPrintDocument, "OnPrintPage", ePage)
+            End Using
+            For nY = 0 To bmpPage.Height - 1 Step 5
+                For nX = 0 To bmpPage.Width - 1 Step 5
+                    If bmpPage.GetPixel(nX, nY).ToArgb() <> Color.White.ToArgb() Then nInked += 1
+                Next
             Next
+        End Using
+        bMorePages = ePage.HasMorePages
+        Return nInked
+    End Function
+
+    <Fact>
+    Public Sub Print_DrawsTheSelectedSystemsPages()
+        Dim frm As frmMain = MainWindowOpen()
+        Dim bMorePages As Boolean
+        Dim nPage As Integer
+
+        ' a standard system: one page
+        ResultClick(frm, PART_LENS_APO_RODAGON_90)
+        EventRaise(frm.prnPrintDocument, "OnBeginPrint", New System.Drawing.Printing.PrintEventArgs())
+        Assert.True(PagePrint(frm, bMorePages) > 500, "page 1 is almost blank")
+        Assert.False(bMorePages)
+
+        ' a Mivanex system, its configurator not opened: three pages
+        ResultClick(frm, PART_LENS_MIVANEX_04_06)
+        EventRaise(frm.prnPrintDocument, "OnBeginPrint", New System.Drawing.Printing.PrintEventArgs())
+        For nPage = 1 To 3
+            Assert.True(PagePrint(frm, bMorePages) > 200, "page " & nPage & " is almost blank")
+            Assert.Equal(nPage < 3, bMorePages)
         Next
-        Assert.True(nInked > 500, "the page is almost blank: " & nInked)
-        bmpPage.Dispose()
     End Sub
 
 End Class

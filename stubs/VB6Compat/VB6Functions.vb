@@ -21,11 +21,13 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         ''' <summary>
         ''' Formats a number or date with a VB6 style. The numeric styles the program uses ("0.0#", "0.0##x", "0mm",
         ''' ...) read the same in .NET. A string that reads as a number is formatted as that number, as VB6 did
-        ''' (Systems.GetDataActual returns String). For a date, the VB6 tokens the program uses ("mmmm" month
+        ''' (Systems.GetDataActual returns String); other text comes back unchanged, as in VB6. For a date, the VB6 tokens the program uses ("mmmm" month
         ''' name, "AM/PM") become .NET's ("MMMM", "tt"); "mm" after "hh" stays minutes in both.
         ''' </summary>
         Public Function Format(ByVal Expression As Object, Optional ByVal Style As String = "") As String
-            If TypeOf Expression Is String AndAlso IsNumeric(Expression) Then
+            If TypeOf Expression Is String AndAlso Not IsNumeric(Expression) Then
+                Return CStr(Expression)
+            ElseIf TypeOf Expression Is String Then
                 Expression = CDbl(Expression)
             ElseIf TypeOf Expression Is Date Then
                 Style = Style.Replace("mmmm", "MMMM").Replace("AM/PM", "tt")
