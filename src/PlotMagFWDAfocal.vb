@@ -458,7 +458,8 @@ Module PlotMagFWDAfocal
         objGraphics.Dispose()
     End Sub
 
-    Private Sub PlotPrepFontsPenBrush(ByRef objFont As System.Drawing.Font, ByRef objFontSmall As System.Drawing.Font, _
+    ''' <summary>The fonts, pen and brush of both magnification/working-distance plots.</summary>
+    Friend Sub PlotPrepFontsPenBrush(ByRef objFont As System.Drawing.Font, ByRef objFontSmall As System.Drawing.Font, _
         ByRef objPen As System.Drawing.Pen, ByRef objBrush As System.Drawing.Brush)
         objBrush = System.Drawing.Brushes.Black
         objFont = New System.Drawing.Font(FontMV.FontForDrg(), 8, FontStyle.Regular)

@@ -74,7 +74,7 @@ Module PlotMagFWDStandard
         End If
         tCurr = SystemStandardSetup.SLS_MagFWDCurveDataCurrLens()
 
-        PlotPrepFontsPenBrush(objFont, objFontSmall, objPen, objBrush)
+        PlotMagFWDAfocal.PlotPrepFontsPenBrush(objFont, objFontSmall, objPen, objBrush)
 
         bitmapPlot = New Bitmap(rectDrawing.Width, rectDrawing.Height)
         objGraphics = Graphics.FromImage(bitmapPlot)
@@ -90,14 +90,6 @@ Module PlotMagFWDStandard
         objFontSmall.Dispose()
         objPen.Dispose()
         objGraphics.Dispose()
-    End Sub
-
-    Private Sub PlotPrepFontsPenBrush(ByRef objFont As System.Drawing.Font, ByRef objFontSmall As System.Drawing.Font, _
-        ByRef objPen As System.Drawing.Pen, ByRef objBrush As System.Drawing.Brush)
-        objBrush = System.Drawing.Brushes.Black
-        objFont = New System.Drawing.Font(FontMV.FontForDrg(), 8, FontStyle.Regular)
-        objFontSmall = New System.Drawing.Font(FontMV.FontForDrg(), 7, FontStyle.Regular)
-        objPen = New System.Drawing.Pen(System.Drawing.Color.DimGray, 1)
     End Sub
 
     ''' <summary>
