@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The standard file and folder dialogs. The form's own dialogs are handed in with SetDialog*;
-''' without them a new dialog is used. A path handed back ends with a folder separator and the
+''' without them a new dialog is used. A path handed back ends in "\" (FolderCorrectEnd) and the
 ''' caller adds the file name; False means the user cancelled.
 ''' </summary>
 Public Class CCommonDialog
@@ -42,7 +42,7 @@ Public Class CCommonDialog
             .SelectedPath = PathForDialog(szPath)
             .ShowNewFolderButton = True
             If .ShowDialog() <> DialogResult.OK Then Return False
-            szPath = FolderWithSeparator(.SelectedPath)
+            szPath = Models3DMultiple.FolderCorrectEnd(.SelectedPath)
         End With
         Return True
     End Function
@@ -59,7 +59,7 @@ Public Class CCommonDialog
             If .ShowDialog() <> DialogResult.OK Then Return False
 
             nFilterIndex = CShort(.FilterIndex)
-            szPath = FolderWithSeparator(System.IO.Path.GetDirectoryName(.FileName))
+            szPath = Models3DMultiple.FolderCorrectEnd(System.IO.Path.GetDirectoryName(.FileName))
             szFileName = System.IO.Path.GetFileName(.FileName)
         End With
         Return True
@@ -68,11 +68,6 @@ Public Class CCommonDialog
     ''' <summary>The program builds paths with "\"; the dialogs want the system's separator.</summary>
     Private Function PathForDialog(ByVal szPath As String) As String
         Return szPath.Replace("\"c, System.IO.Path.DirectorySeparatorChar)
-    End Function
-
-    Private Function FolderWithSeparator(ByVal szFolder As String) As String
-        If szFolder.EndsWith(CStr(System.IO.Path.DirectorySeparatorChar)) Then Return szFolder
-        Return szFolder & System.IO.Path.DirectorySeparatorChar
     End Function
 
 End Class

@@ -309,17 +309,17 @@ Module Lenses
     Private mnLensDisplayTypeStd As LensDisplayTypeStd = LensDisplayTypeStd.ALL_STANDARDS
 
     ''' <summary>
-    ''' The enum names arrive in value order, so each heading's list position is the
-    ''' LensDisplayTypeStd value it selects. Outside debug mode the last two names (ALL_NO_MACRO and
-    ''' SPECIALS) are cut off, so they cannot be chosen there.
-    ''' </summary>
-    ''' <summary>
     ''' The lens list's number format: one or two decimals.
     ''' </summary>
     Public Function FMT() As String
         Return "0.0#"
     End Function
 
+    ''' <summary>
+    ''' The enum names arrive in value order, so each heading's list position is the
+    ''' LensDisplayTypeStd value it selects. Outside debug mode the last two names (ALL_NO_MACRO and
+    ''' SPECIALS) are cut off, so they cannot be chosen there.
+    ''' </summary>
     Public Sub FillDisplayTypeStd(ByVal tlbCmbLensTypesStd As System.Windows.Forms.ToolStripComboBox)
         Dim nLensType As Integer
         Dim szTemp As String

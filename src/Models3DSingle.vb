@@ -162,10 +162,6 @@ Module Models3DSingle
     End Sub
 
     ''' <summary>
-    ''' The proxy is given the logged-on Windows user's credentials so that an authenticating proxy
-    ''' lets the request through.
-    ''' </summary>
-    ''' <summary>
     ''' The download server's root is a setting (section "web", key "ServerRoot" of the program's
     ''' settings file) whose default is WEB_SERVER_ROOT. A remote address below the product's folder
     ''' is moved onto that root; with the default every address stays as the code names it.
@@ -181,6 +177,10 @@ Module Models3DSingle
     Private Const INI_KEY_SERVER_ROOT As String = "ServerRoot"
     Private Const SERVER_FOLDER_PRODUCT As String = "cad/valtelix/"
 
+    ''' <summary>
+    ''' The proxy is given the logged-on Windows user's credentials so that an authenticating proxy
+    ''' lets the request through.
+    ''' </summary>
     Public Function getWebClientWithCredentials() As System.Net.WebClient
         Dim client As WebClient = New System.Net.WebClient()
         client.Proxy.Credentials = CredentialCache.DefaultCredentials

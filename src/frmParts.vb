@@ -9,8 +9,6 @@ Public Class frmParts
 
     Public Sub Display()
 
-        ' This is cleared again at the end of frmParts_Load.
-        mbDuringLoad = True
         Me.ShowDialog()
 
     End Sub

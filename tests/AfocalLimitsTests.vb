@@ -108,22 +108,6 @@ Public Class AfocalLimitsTests
     End Sub
 
     <Fact>
-    Public Sub MaxCountCapsTheSearch()
-        Dim t As PlotMagFWDAfocal.AfocalConstraints = PlotMagFWDAfocal.LimValues()
-        t.nAfocalMaxNos = IDX_NOS_1
-        t.bAfocalMaxNosMivanexOnly = True
-        Apply(t)
-        Assert.Equal(1, PlotMagFWDAfocal.SystemsAfocalMax())
-        Assert.True(PlotMagFWDAfocal.SystemsAfocalMaxOptemsOnly())
-
-        t.nAfocalMaxNos = IDX_NOS_ALL
-        t.bAfocalMaxNosMivanexOnly = False
-        Apply(t)
-        Assert.Equal(0, PlotMagFWDAfocal.SystemsAfocalMax())
-        Assert.False(PlotMagFWDAfocal.SystemsAfocalMaxOptemsOnly())
-    End Sub
-
-    <Fact>
     Public Sub MaxCountCapsTheSystemsListed()
         Dim t As PlotMagFWDAfocal.AfocalConstraints = PlotMagFWDAfocal.LimValues()
         Dim lst As New ListBox

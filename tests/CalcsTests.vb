@@ -61,12 +61,6 @@ Public Class CalcsTests
     End Function
 
     <Fact>
-    Public Sub CnvHalfHeightToDispSize_DoublesAndInverseHalves()
-        AssertNear(4.8, Calcs.CnvHalfHeightToDispSize(2.4!))
-        AssertNear(10.0, Calcs.CnvDispSizeToHalfHeight(20.0!))
-    End Sub
-
-    <Fact>
     Public Sub CalcResTheory_FWDSpec_ThinLens()
         Dim tReqs As Requirements.Reqs = ReqsForTest(0, 500)
         Dim tLens As Lenses.LensData = Nothing

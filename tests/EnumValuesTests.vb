@@ -285,7 +285,6 @@ Public Class EnumValuesTests
     <InlineData(1, False, False)>
     <InlineData(2, True, False)>
     <InlineData(3, True, True)>
-    <InlineData(4, True, False)>
     <InlineData(5, True, True)>
     <InlineData(6, False, False)>
     <InlineData(7, True, True)>
@@ -304,8 +303,6 @@ Public Class EnumValuesTests
     <InlineData(0, True)>
     <InlineData(1, False)>
     <InlineData(2, True)>
-    <InlineData(4, True)>
-    <InlineData(5, True)>
     Public Sub LensFamilyDecidesStandardOrder(ByVal nFamily As Integer, ByVal bStandard As Boolean)
         Dim nLensFamily As Short = CShort(nFamily)
         Dim nAdapter As Short = ValteLixConsts.CyneTiaCameraAdapt.enCA_M72

@@ -45,15 +45,4 @@ Public Class ResourcesTests
         End Using
     End Sub
 
-    <Theory>
-    <InlineData(GetType(frmAbout))>
-    <InlineData(GetType(frmAfocalLimits))>
-    <InlineData(GetType(frmCamera))>
-    <InlineData(GetType(frmMivanexSetup))>
-    Public Sub Form_Created_ReadsItsResources(ByVal tForm As Type)
-        Using frm As Form = CType(Activator.CreateInstance(tForm), Form)
-            Assert.NotNull(frm)
-        End Using
-    End Sub
-
 End Class

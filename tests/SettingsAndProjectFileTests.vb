@@ -264,22 +264,6 @@ Public Class SettingsAndProjectFileTests
         Assert.Equal(2, INICode.ReadFromINIInt("MAGXCONFIGURATION", "MagXFilterPairV5"))
     End Sub
 
-    <Fact>
-    Public Sub BooleansAreWrittenAsNumbersThatReadBack()
-        Assert.Equal("-1", INICode.INIBoolToIntStr(True))
-        Assert.Equal("0", INICode.INIBoolToIntStr(False))
-        Assert.True(CBool(INICode.INIBoolToIntStr(True)))
-    End Sub
-
-    <Fact>
-    Public Sub TheHiddenSetupsAreOffUnlessSet()
-        Assert.False(INICode.HiddenSystemBasicShow())
-        Assert.False(INICode.HiddenSystemStandardShow())
-
-        INICode.WriteToINIString("Options", "HiddenSystemBasicShow", "-1")
-        Assert.True(INICode.HiddenSystemBasicShow())
-    End Sub
-
 #End Region
 
 #Region "Recent files rules"

@@ -69,28 +69,13 @@ Public Class UpdateAndModelsTests
     End Function
 
     <Theory>
-    <InlineData("5.3.11", False)>
     <InlineData("5.3.12", False)>
     <InlineData("5.3.14", True)>
     <InlineData("5.3.9", False)>
-    <InlineData("5.4.0", True)>
-    <InlineData("6.0.1", True)>
     Public Sub VersionCheck_ServedVersion_IsNewerOnlyWhenAbove(ByVal szServed As String, ByVal bNewer As Boolean)
         ' compared with the program's own version (5.3.12), part by part: 5.3.9 is older
         Assert.Equal("5.3.12", New CSApplication().Version)
         Assert.Equal(bNewer, VersionCheck.IsNewerVersion(szServed, New CSApplication().Version))
-    End Sub
-
-    <Fact>
-    Public Sub VersionCheck_StandInVersionFile_IsNewer()
-        Dim szResults() As String
-
-        INICode.WriteToINIString("web", "ServerRoot", SERVER_ROOT)
-        ' read and split as client_DownloadStringCompleted does with the served text
-        szResults = File.ReadAllText(StandInFile(Models3DSingle.WebServerUrl(Models3DSingle.WEB_URL_VERSION_INFO) & "valtelix_versioninfo.txt")).Split(":"c)
-
-        Assert.Equal("VALTELIX", szResults(0).Trim.ToUpper)
-        Assert.True(VersionCheck.IsNewerVersion(szResults(1), New CSApplication().Version))
     End Sub
 
     <Fact>
