@@ -322,23 +322,21 @@ Public Class EnumValuesTests
 #Region "Sensor size columns and prism modules"
 
     ''' <summary>
-    ''' Custom sensor sizes by column 0 height, 1 width, 2 diagonal; a standard line sensor (row 9)
-    ''' gives its width as diagonal and 0 in the HalfSens12 column, as a custom line sensor does.
+    ''' The quote's sensor line (Email_CurrReqs through PrintData.getSensorDims) for two standard area
+    ''' sensors: width x height, as the sensor is sold.
     ''' </summary>
     <Fact>
-    Public Sub SensorSizeColumnsReadHeightWidthDiagonal()
-        Dim tReqs As Requirements.Reqs = Nothing
-
-        tReqs.sImgDimHeightCust = 3
-        tReqs.sImgDimWidthCust = 4
-        tReqs.sImgDimDiaCust = 5
-        Assert.Equal(3.0!, Requirements.GetSpecImgSizeCustForDisplay(CShort(ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfHt), False, tReqs))
-        Assert.Equal(4.0!, Requirements.GetSpecImgSizeCustForDisplay(CShort(ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfWdth), False, tReqs))
-        Assert.Equal(5.0!, Requirements.GetSpecImgSizeCustForDisplay(CShort(ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfDiag), False, tReqs))
-
+    Public Sub QuoteSensorLine_GivesTheStandardSensorsWidthByHeight()
         Requirements.SetupImgFormats()
-        Assert.Equal(28.672!, Requirements.GetSpecImgSizeStandardForDisplay(9, ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfDiag))
-        Assert.Equal(0.0!, Requirements.GetSpecImgSizeStandardForDisplay(9, ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfSens12))
+        Requirements.ReqsDefault()
+        Try
+            Requirements.ReqsSetSpecImgSizeTypeVal(CShort(ValteLixConsts.SpecImgSize.enSIS_c_0_5))
+            Assert.Contains("Sensor:      6.4x4.8mm", WebEmail.Email_CurrReqs(ValteLixConsts.CyneTiaLensType.enLT_Mivanex))
+            Requirements.ReqsSetSpecImgSizeTypeVal(CShort(ValteLixConsts.SpecImgSize.enSIS_e_0_666))
+            Assert.Contains("Sensor:      8.8x6.6mm", WebEmail.Email_CurrReqs(ValteLixConsts.CyneTiaLensType.enLT_Mivanex))
+        Finally
+            Requirements.ReqsDefault()
+        End Try
     End Sub
 
     ''' <summary>
