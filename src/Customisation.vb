@@ -227,13 +227,15 @@ Module Customisation
     End Function
 
     ''' <summary>
-    ''' For demonstration screenshots: moves the parent to the screen's top left corner and centres
-    ''' the child over the parent below nTop (e.g. the parent's toolbar).
+    ''' For demonstration screenshots, in the main window's demo modes (F2) only: moves the parent to
+    ''' the screen's top left corner and centres the child over the parent below nTop (e.g. the
+    ''' parent's toolbar), keeping the child's top left corner on the screen.
     ''' </summary>
-    Public Sub DemoModeCenterChild(ByVal frmParent As Form, ByVal nTop As Integer, ByVal frmChild As Form)
+    Public Sub DemoModeCenterChild(ByVal frmParent As frmMain, ByVal nTop As Integer, ByVal frmChild As Form)
+        If frmParent.mnVideoState = 0 Then Exit Sub
         frmParent.Location = New Point(0, 0)
-        frmChild.Location = New Point((frmParent.Width - frmChild.Width) \ 2, _
-                                      nTop + (frmParent.Height - nTop - frmChild.Height) \ 2)
+        frmChild.Location = New Point(Math.Max(0, (frmParent.Width - frmChild.Width) \ 2), _
+                                      Math.Max(0, nTop + (frmParent.Height - nTop - frmChild.Height) \ 2))
     End Sub
 
 #End Region

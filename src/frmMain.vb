@@ -179,7 +179,7 @@ Partial Friend Class frmMain
     Private Const PIC_FOR_PRINT_WDTH As Short = 825
 
     '- 6/2/08: Video mode globals 
-    Dim mnVideoState As Short = 0
+    Friend mnVideoState As Short = 0
     ''' <summary>
     ''' A Const with no access modifier in a class is Private. It is an Integer so it can be
     ''' compared directly with key code values.

@@ -332,4 +332,26 @@ Public Class MainWindowTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' In the main window's normal display mode (not F2's demo modes) a click on the Mivanex
+    ''' configurator's toolbar moves neither window.
+    ''' </summary>
+    <Fact>
+    Public Sub ConfiguratorToolbarClick_InNormalMode_MovesNoWindow()
+        Dim frm As frmMain = Global.ValteLix.My.MyProject.Forms.frmMain
+        Dim frmConfig As frmMivanexConfiguration
+
+        SystemMivanexConfiguration.ConfigMakeNew()
+        frmConfig = New frmMivanexConfiguration
+        Try
+            frm.Location = New Point(120, 80)
+            frmConfig.Location = New Point(200, 150)
+            EventRaise(frmConfig.tlbTools, "OnClick", EventArgs.Empty)
+            Assert.Equal(New Point(120, 80), frm.Location)
+            Assert.Equal(New Point(200, 150), frmConfig.Location)
+        Finally
+            frmConfig.Dispose()
+        End Try
+    End Sub
+
 End Class
