@@ -57,17 +57,22 @@ Friend Class frmMagXConfiguration
 
     ''' <summary>
     ''' Fills the option lists and captions once per opening. The camera adapter subset is that of
-    ''' the system's tube lens and the current adapter. The DIC option is withdrawn
-    ''' (MAGX_DIC_TO_BE_HIDDEN), so its box is hidden and no DIC part is left in the configuration.
+    ''' the system's tube lens and the current adapter; the adapter chosen before stays chosen. The
+    ''' DIC option is withdrawn (MAGX_DIC_TO_BE_HIDDEN), so its box is hidden and no DIC part is left
+    ''' in the configuration.
     ''' </summary>
     Private Sub SetupCtrlsAll()
+        Dim szCACurr As String
+
         SystemMagXConfiguration.SetupCtrlsGr1ListBaseUnits(lstGr1BaseUnit)
         SystemMagXConfiguration.SetupCtrlsGr2LightChainSource(lstGr2FiberAdapters, lstGr2IllumenTube, lstGr2LightSourceOptions, _
                 chkGr2_0LightSource, chkGr2_1FiberGuide, chkGr2_2FiberAdapter, chkGr2_3IllumTube)
         SystemMagXConfiguration.SetupCtrlsGr3ListFilters(lstGr3FilterPair)
         SystemMagXConfiguration.SetupCtrlsGr4ListMoverAct(lstGr4MoverAct)
         SystemMagXConfiguration.SetupCtrlsGr4ListMoverAuto(lstGr4MoverAuto)
+        szCACurr = SystemMagXConfiguration.Gr5CATypePartCodeSelected(Requirements.ReqsGetLINOCameraAdapter())
         SystemMagXConfiguration.Gr5CASubsetPrep(mlSystem)
+        SystemMagXConfiguration.Gr5CATypePartCodeSet(Requirements.ReqsGetLINOCameraAdapter(), szCACurr)
         SystemMagXConfiguration.SetupCtrlsGr5ListCAOptions(lstGr5CAOptions)
         SystemMagXConfiguration.SetupCtrlsGr6X95Carrier(chkX95)
         SystemMagXConfiguration.SetupCtrlsGr7Misc(chkPiezo, chkDarkfield, chkDIC, chkX95, chkX95MountDA)
@@ -405,13 +410,13 @@ Friend Class frmMagXConfiguration
             If e.RowIndex = .RowCount - 1 Then
                 If mcol3DModels.Count > 0 Then
                     Models3DMultiple.Model3DDownloadDialog(Models3DMultiple.Model3DFilePathRemoteMagX(), Models3DMultiple.Model3DFilePathLocal(), _
-                            Models3DMultiple.enFile3DFamily.f1_MAGX, "", mt3DModels, " for mag.x system")
+                            Models3DMultiple.enFile3DFamily.f1_MAGX, ".zip", mt3DModels, " for mag.x system")
                 End If
             Else
                 szModel = CStr(.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag)
                 If szModel <> "" Then
                     Models3DMultiple.Model3DDownloadDialog(Models3DMultiple.Model3DFilePathRemoteMagX(), Models3DMultiple.Model3DFilePathLocal(), _
-                            Models3DMultiple.enFile3DFamily.f1_MAGX, "", Models3DSingle.Model3DGetSingle(mt3DModels, szModel), " for mag.x part")
+                            Models3DMultiple.enFile3DFamily.f1_MAGX, ".zip", Models3DSingle.Model3DGetSingle(mt3DModels, szModel), " for mag.x part")
                 End If
             End If
         End With

@@ -41,6 +41,10 @@ Public Class MagXTests
             Lenses.LensDataRead()
         End If
         Assert.True(Lenses.LensNos() > 0, "no lenses read: CCD5*.txt must lie beside the test assembly")
+        If Not PartsList.HasPartsList() Then
+            PartsList.PartsListDataRead()
+            PartsList.PartsListDataReadMivanex()
+        End If
         SystemMagXConfiguration.MagX_PartDescDictionarySetup()
         SystemMagXConfiguration.MagX_SetupDrgDims()
         SystemMagXConfiguration.Gr5CATypesAllPartCodeSetDefNew()
@@ -82,6 +86,42 @@ Public Class MagXTests
             If szPart <> "" Then lstParts.Add(szPart)
         Next
         Return lstParts
+    End Function
+
+    ''' <summary>
+    ''' Clicks the part's "Download" link in the configurator's grid and returns the file name the
+    ''' download dialog asks the server for, joined as frmDownload.StartNextDownload joins it; the
+    ''' dialog is closed before a download starts.
+    ''' </summary>
+    Private Shared Function ModelFileRequested(ByVal frm As frmMagXConfiguration, ByVal szPart As String) As String
+        Dim szFile As String = ""
+        Dim tmr As New System.Windows.Forms.Timer
+        Dim nRow As Integer
+
+        tmr.Interval = 100
+        AddHandler tmr.Tick, Sub(sender As Object, e As EventArgs)
+                                 Dim t3DModels() As Models3DMultiple.Model3DInfo
+                                 Dim szExt As String
+                                 For Each frmOpen As Form In Application.OpenForms
+                                     If TypeOf frmOpen Is frmDownload Then
+                                         tmr.Stop()
+                                         t3DModels = CType(GetType(frmDownload).GetField("m3DModels", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic).GetValue(frmOpen), Models3DMultiple.Model3DInfo())
+                                         szExt = CStr(GetType(frmDownload).GetField("mszFileExt", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic).GetValue(frmOpen))
+                                         szFile = t3DModels(0).szFile
+                                         If Not szFile.EndsWith(szExt) Then szFile &= szExt
+                                         frmOpen.Close()
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        For nRow = 0 To frm.grdCostsNet.RowCount - 1
+            If CStr(frm.grdCostsNet.Rows(nRow).Cells(SystemMagXConfiguration.RES_COLS_MAGX.enCC1_PARTCODE).Value) = szPart Then Exit For
+        Next
+        tmr.Start()
+        GetType(DataGridView).GetMethod("OnCellClick", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic) _
+            .Invoke(frm.grdCostsNet, New Object() {New DataGridViewCellEventArgs(SystemMagXConfiguration.RES_COLS_MAGX.enCC4_SOLIDMODEL, nRow)})
+        tmr.Dispose()
+        Return szFile
     End Function
 
     <Fact>
@@ -164,6 +204,9 @@ Public Class MagXTests
         Dim exDialog As Exception = Nothing
         Dim aszSteps As New List(Of String)
         Dim bUpdate As Boolean
+        Dim szModel As String = ""
+        Dim szCAChosen As String = ""
+        Dim szCAShown As String = ""
 
         MagXDataLoad()
         ' A mag.x lens and an adapter with two camera adapter parts at least, so that group 5 has a
@@ -249,6 +292,10 @@ Public Class MagXTests
                                       frm.lstGr5CAOptions.SelectedIndex = If(frm.lstGr5CAOptions.SelectedIndex = 0, 1, 0)
                                       lstAfter = PartsShown(frm)
                                       Assert.Contains(szCA, lstAfter)
+                                      szCAChosen = szCA
+                                      ' its 3D model: the name asked of the server is one the stand-in serves
+                                      szModel = ModelFileRequested(frm, szCA)
+                                      Assert.True(File.Exists(Path.Combine(Path.Combine(Path.Combine(UpdateAndModelsTests.StandInFolder(), "models3d"), "magx"), szModel)), "the server is asked for " & szModel)
                                       aszSteps.Add("5")
 
                                       ' 6 mount: the X95 carrier
@@ -286,6 +333,15 @@ Public Class MagXTests
         If exDialog IsNot Nothing Then Throw New Exception("in the configurator after groups " & String.Join(",", aszSteps) & ": " & exDialog.Message, exDialog)
         Assert.True(bUpdate)
         Assert.Equal(PART_BASE_STANDARD, SystemMagXConfiguration.Gr1BaseUnit)
+
+        ' opened again, the configurator keeps the camera adapter chosen
+        frm = New frmMagXConfiguration
+        AddHandler frm.Shown, Sub(sender As Object, e As EventArgs)
+                                  szCAShown = SystemMagXConfiguration.GetPartCodeForListItemGr5CAType(CType(nCameraAdapter, ValteLixConsts.CyneTiaCameraAdapt), frm.lstGr5CAOptions.SelectedIndex)
+                                  frm.tlbbuClose.PerformClick()
+                              End Sub
+        frm.Display(lSystem)
+        Assert.Equal(szCAChosen, szCAShown)
     End Sub
 
     <Fact>

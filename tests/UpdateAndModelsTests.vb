@@ -49,7 +49,7 @@ Public Class UpdateAndModelsTests
     End Function
 
     ''' <summary>The stand-in folder, found above the test assembly's folder.</summary>
-    Private Shared Function StandInFolder() As String
+    Friend Shared Function StandInFolder() As String
         Dim diFolder As DirectoryInfo = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
 
         Do While diFolder IsNot Nothing
