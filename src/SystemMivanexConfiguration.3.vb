@@ -208,6 +208,9 @@ Partial Module SystemMivanexConfiguration
         End Get
         Set(value As MivanexConfig)
             mtSysConfig = value
+            ' The part lists on offer follow the new configuration's types, so that the defaults
+            ' and the lists shown are taken from them and not from the configuration replaced.
+            LvlsAllPartNosSetupCols(True)
         End Set
     End Property
 

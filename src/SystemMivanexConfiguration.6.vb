@@ -285,7 +285,7 @@ Partial Module SystemMivanexConfiguration
         ' The stored initial part numbers are cleared together with the configuration, so the new
         ' configuration starts with nothing to compare against.
         Dim tNewCfg As New MivanexConfig(True)
-        mtSysConfig = tNewCfg
+        ConfigDefn = tNewCfg
     End Sub
 
     Public Sub Mivanex_PartDescDictionarySetup()

@@ -14,8 +14,7 @@ Partial Public Class frmMivanexConfiguration
         Dim szPartNo As String
         Dim szBranch As String = ""
         Dim szLevel As String = EnumDescMivanexLevel(nLevel)
-        ' Keeps the last 12 characters, which is the full width of a code such as "35-07-01-000".
-        szPartNo = Strings.Right(LvlPartNosZ(nBranch, nLevel), 12)
+        szPartNo = LvlPartNosZ(nBranch, nLevel)
         Dim szPartNosCust As String = CustomPartNos_UIOnly(szPartNo)
         Dim szText(9) As String 'Create appropriate text string to add to grid. One item for each column.
         Dim sz3DModel As String = ""

@@ -20,6 +20,9 @@ Public Class MainWindowTests
     Private Const PART_FOCUSER_MODULAR As String = "2408-009-000-42"
     ' the Mivanex 0.4x lower lens with the 0.6x camera tube (CCD53AfocalMivanex.txt), no SWIR alternative
     Private Const PART_LENS_MIVANEX_04_06 As String = "35-00-11-000/35-08-02-000"
+    ' the Mivanex zoom and lower module parts of fixed magnification without illumination
+    Private Const PART_MIVANEX_APERTURE_SET As String = "35-07-20-000"
+    Private Const PART_MIVANEX_LFM_BASIC As String = "35-01-00-000"
 
     ''' <summary>The coaxial light options may be set up only once a run.</summary>
     Private Shared mbCoax532Done As Boolean = False
@@ -352,6 +355,41 @@ Public Class MainWindowTests
         Finally
             frmConfig.Dispose()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The Mivanex configurator's New: after a 7:1 zoom and coaxial light were chosen, the parts
+    ''' list holds the parts of the options New shows (fixed magnification, no illumination).
+    ''' </summary>
+    <Fact>
+    Public Sub MivanexConfiguratorNew_PartsFollowTheOptionsShown()
+        Dim frm As frmMain = MainWindowOpen()
+        Dim lSystem As Integer = ResultClick(frm, PART_LENS_MIVANEX_04_06)
+        Dim frmConfig As New frmMivanexConfiguration
+        Dim lstParts As New List(Of String)
+        Dim exDialog As Exception = Nothing
+
+        AddHandler frmConfig.Shown, Sub(sender As Object, e As EventArgs)
+                                        Try
+                                            frmConfig.lstConfigTypeZM_Br1.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM.ZOOM7
+                                            frmConfig.lstConfigTypeLighting.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX
+                                            frmConfig.tlbbuNewConfig.PerformClick()
+                                            Assert.Equal(SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM.FIXED, CType(frmConfig.lstConfigTypeZM_Br1.SelectedIndex, SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM))
+                                            Assert.Equal(SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.NONE, CType(frmConfig.lstConfigTypeLighting.SelectedIndex, SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING))
+                                            For Each row As DataGridViewRow In frmConfig.grdPartsList.Rows
+                                                lstParts.Add(CStr(row.Cells(4).Value))
+                                            Next
+                                        Catch ex As Exception
+                                            exDialog = ex
+                                        End Try
+                                        frmConfig.Close()
+                                    End Sub
+        frmConfig.Display(lSystem)
+        If exDialog IsNot Nothing Then Throw exDialog
+        Assert.Contains(PART_MIVANEX_APERTURE_SET, lstParts)
+        Assert.Contains(PART_MIVANEX_LFM_BASIC, lstParts)
+        Assert.DoesNotContain(SystemMivanexConfiguration.OPTM_GR3_ZOOMMOD_7_1_MANUAL, lstParts)
+        Assert.DoesNotContain(SystemMivanexConfiguration.OPTM_GR4_LFMOD_COAXILLUM, lstParts)
     End Sub
 
 End Class

@@ -11,6 +11,7 @@
 Public Class SettingsAndProjectFileTests
     Implements IDisposable
 
+    Private Const PART_MIVANEX_CA_FMOUNT As String = "25-60-24-000"
     Private Const NOTES As String = "Line one, ""2/3"" sensor" & vbCrLf & "Line two 100%"
 
     Private ReadOnly mszFolder As String
@@ -76,6 +77,7 @@ Public Class SettingsAndProjectFileTests
         WriteLine(nFile, "mivanexConfigSysAnalysis", 2)
         WriteLine(nFile, "mivanexConfigSysLight", 2)
         WriteLine(nFile, "mivanexConfigSysZoomBr1", 2)
+        WriteLine(nFile, "mivanexConfigKeyPart_BRONE_0", PART_MIVANEX_CA_FMOUNT)
         WriteLine(nFile, "mivanexConfigCTClampBr1", "-1")
         WriteLine(nFile, "MivanexConfigDataEnd", "-1")
         FileClose(nFile)
@@ -114,6 +116,7 @@ Public Class SettingsAndProjectFileTests
         SystemMivanexConfiguration.ConfigTypeLighting = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.RINGLIGHT
         SystemMivanexConfiguration.ConfigTypeZoom(0) = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM.ZOOM12
         SystemMivanexConfiguration.CameraTubeClamp(0) = True
+        SystemMivanexConfiguration.LvlPartNosSet(0, SystemMivanexConfiguration.MIVANEX_LEVEL.LVL1_CAMERA_ADAPTER, PART_MIVANEX_CA_FMOUNT)
     End Sub
 
     Private Sub ConfigReset()
@@ -135,6 +138,7 @@ Public Class SettingsAndProjectFileTests
         Assert.Equal(SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.RINGLIGHT, SystemMivanexConfiguration.ConfigTypeLighting)
         Assert.Equal(SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM.ZOOM12, SystemMivanexConfiguration.ConfigTypeZoom(0))
         Assert.True(SystemMivanexConfiguration.CameraTubeClamp(0))
+        Assert.Equal(PART_MIVANEX_CA_FMOUNT, SystemMivanexConfiguration.LvlPartNosZ(0, SystemMivanexConfiguration.MIVANEX_LEVEL.LVL1_CAMERA_ADAPTER))
     End Sub
 
 #Region "Jobs"

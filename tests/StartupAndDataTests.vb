@@ -116,8 +116,8 @@ Public Class StartupAndDataTests
     Public Sub PartsLoadersReadTheShippedPartsLists()
         DataLoad()
 
-        ' partslist5.txt 92 and partslistMivanex53.txt 20 parts; PartsListNos is the highest index
-        Assert.Equal(111, PartsList.PartsListNos())
+        ' partslist5.txt 92 and partslistMivanex53.txt 88 parts; PartsListNos is the highest index
+        Assert.Equal(179, PartsList.PartsListNos())
         Assert.True(PartsList.PartListContains("2408-009-000-42"))
         Assert.True(PartsList.PartListContains("4401-535-844-00"))
         Assert.Equal(66.0, CDbl(PartsList.PartListGetName("35-08-02-000").sMivanexLen), TOL)
