@@ -38,11 +38,21 @@ Partial Class frmStandardSetup
         Me.pnlSensor = New System.Windows.Forms.Panel
         Me.lblCaptionSensor = New System.Windows.Forms.Label
         Me.cmbSpecImgSize = New System.Windows.Forms.ComboBox
+        Me.pnlSensorCust = New System.Windows.Forms.Panel
+        Me.lblSpecImgSizeCustHeight = New System.Windows.Forms.Label
+        Me.txtSpecImgSizeCustHeight = New System.Windows.Forms.TextBox
+        Me.lblSpecImgSizeCustWidth = New System.Windows.Forms.Label
+        Me.txtSpecImgSizeCustWidth = New System.Windows.Forms.TextBox
+        Me.lblCaptionCamBody = New System.Windows.Forms.Label
+        Me.txtCameraBodyCustLen = New System.Windows.Forms.TextBox
+        Me.lblCaptionShowCurves = New System.Windows.Forms.Label
+        Me.cmbShowCurves = New System.Windows.Forms.ComboBox
         Me.tabLayPnlButtons = New System.Windows.Forms.TableLayoutPanel
         Me.comOK = New System.Windows.Forms.Button
         Me.comCancel = New System.Windows.Forms.Button
         CType(Me.picStandardMagFWD, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlSensor.SuspendLayout()
+        Me.pnlSensorCust.SuspendLayout()
         Me.tabLayPnlButtons.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -179,9 +189,10 @@ Partial Class frmStandardSetup
         '
         Me.pnlSensor.Controls.Add(Me.lblCaptionSensor)
         Me.pnlSensor.Controls.Add(Me.cmbSpecImgSize)
+        Me.pnlSensor.Controls.Add(Me.pnlSensorCust)
         Me.pnlSensor.Location = New System.Drawing.Point(246, 502)
         Me.pnlSensor.Name = "pnlSensor"
-        Me.pnlSensor.Size = New System.Drawing.Size(320, 30)
+        Me.pnlSensor.Size = New System.Drawing.Size(506, 30)
         Me.pnlSensor.TabIndex = 16
         '
         'lblCaptionSensor
@@ -198,8 +209,82 @@ Partial Class frmStandardSetup
         Me.cmbSpecImgSize.FormattingEnabled = True
         Me.cmbSpecImgSize.Location = New System.Drawing.Point(66, 4)
         Me.cmbSpecImgSize.Name = "cmbSpecImgSize"
-        Me.cmbSpecImgSize.Size = New System.Drawing.Size(240, 21)
+        Me.cmbSpecImgSize.Size = New System.Drawing.Size(180, 21)
         Me.cmbSpecImgSize.TabIndex = 1
+        '
+        'pnlSensorCust
+        '
+        Me.pnlSensorCust.Controls.Add(Me.lblSpecImgSizeCustHeight)
+        Me.pnlSensorCust.Controls.Add(Me.txtSpecImgSizeCustHeight)
+        Me.pnlSensorCust.Controls.Add(Me.lblSpecImgSizeCustWidth)
+        Me.pnlSensorCust.Controls.Add(Me.txtSpecImgSizeCustWidth)
+        Me.pnlSensorCust.Location = New System.Drawing.Point(250, 0)
+        Me.pnlSensorCust.Name = "pnlSensorCust"
+        Me.pnlSensorCust.Size = New System.Drawing.Size(256, 30)
+        Me.pnlSensorCust.TabIndex = 2
+        '
+        'lblSpecImgSizeCustHeight
+        '
+        Me.lblSpecImgSizeCustHeight.Location = New System.Drawing.Point(3, 7)
+        Me.lblSpecImgSizeCustHeight.Name = "lblSpecImgSizeCustHeight"
+        Me.lblSpecImgSizeCustHeight.Size = New System.Drawing.Size(40, 16)
+        Me.lblSpecImgSizeCustHeight.TabIndex = 0
+        Me.lblSpecImgSizeCustHeight.Text = "Height"
+        '
+        'txtSpecImgSizeCustHeight
+        '
+        Me.txtSpecImgSizeCustHeight.Location = New System.Drawing.Point(45, 4)
+        Me.txtSpecImgSizeCustHeight.Name = "txtSpecImgSizeCustHeight"
+        Me.txtSpecImgSizeCustHeight.Size = New System.Drawing.Size(60, 20)
+        Me.txtSpecImgSizeCustHeight.TabIndex = 1
+        '
+        'lblSpecImgSizeCustWidth
+        '
+        Me.lblSpecImgSizeCustWidth.Location = New System.Drawing.Point(122, 7)
+        Me.lblSpecImgSizeCustWidth.Name = "lblSpecImgSizeCustWidth"
+        Me.lblSpecImgSizeCustWidth.Size = New System.Drawing.Size(40, 16)
+        Me.lblSpecImgSizeCustWidth.TabIndex = 2
+        Me.lblSpecImgSizeCustWidth.Text = "Width"
+        '
+        'txtSpecImgSizeCustWidth
+        '
+        Me.txtSpecImgSizeCustWidth.Location = New System.Drawing.Point(164, 4)
+        Me.txtSpecImgSizeCustWidth.Name = "txtSpecImgSizeCustWidth"
+        Me.txtSpecImgSizeCustWidth.Size = New System.Drawing.Size(60, 20)
+        Me.txtSpecImgSizeCustWidth.TabIndex = 3
+        '
+        'lblCaptionCamBody
+        '
+        Me.lblCaptionCamBody.Location = New System.Drawing.Point(246, 552)
+        Me.lblCaptionCamBody.Name = "lblCaptionCamBody"
+        Me.lblCaptionCamBody.Size = New System.Drawing.Size(110, 16)
+        Me.lblCaptionCamBody.TabIndex = 17
+        Me.lblCaptionCamBody.Text = "Camera body depth"
+        '
+        'txtCameraBodyCustLen
+        '
+        Me.txtCameraBodyCustLen.Location = New System.Drawing.Point(360, 549)
+        Me.txtCameraBodyCustLen.Name = "txtCameraBodyCustLen"
+        Me.txtCameraBodyCustLen.Size = New System.Drawing.Size(70, 20)
+        Me.txtCameraBodyCustLen.TabIndex = 18
+        '
+        'lblCaptionShowCurves
+        '
+        Me.lblCaptionShowCurves.Location = New System.Drawing.Point(8, 540)
+        Me.lblCaptionShowCurves.Name = "lblCaptionShowCurves"
+        Me.lblCaptionShowCurves.Size = New System.Drawing.Size(230, 16)
+        Me.lblCaptionShowCurves.TabIndex = 19
+        Me.lblCaptionShowCurves.Text = "Other lenses' curves in the plot"
+        '
+        'cmbShowCurves
+        '
+        Me.cmbShowCurves.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbShowCurves.FormattingEnabled = True
+        Me.cmbShowCurves.Items.AddRange(New Object() {"Labelled by name", "Labelled by number", "Not shown"})
+        Me.cmbShowCurves.Location = New System.Drawing.Point(8, 558)
+        Me.cmbShowCurves.Name = "cmbShowCurves"
+        Me.cmbShowCurves.Size = New System.Drawing.Size(230, 21)
+        Me.cmbShowCurves.TabIndex = 20
         '
         'tabLayPnlButtons
         '
@@ -214,7 +299,7 @@ Partial Class frmStandardSetup
         Me.tabLayPnlButtons.RowCount = 1
         Me.tabLayPnlButtons.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.tabLayPnlButtons.Size = New System.Drawing.Size(173, 38)
-        Me.tabLayPnlButtons.TabIndex = 17
+        Me.tabLayPnlButtons.TabIndex = 21
         '
         'comOK
         '
@@ -259,6 +344,10 @@ Partial Class frmStandardSetup
         Me.Controls.Add(Me.lblFWDValFinal)
         Me.Controls.Add(Me.chkUseCurrSensor)
         Me.Controls.Add(Me.pnlSensor)
+        Me.Controls.Add(Me.lblCaptionCamBody)
+        Me.Controls.Add(Me.txtCameraBodyCustLen)
+        Me.Controls.Add(Me.lblCaptionShowCurves)
+        Me.Controls.Add(Me.cmbShowCurves)
         Me.Controls.Add(Me.tabLayPnlButtons)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -268,6 +357,8 @@ Partial Class frmStandardSetup
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "SETUP Specifications: standard lens"
         CType(Me.picStandardMagFWD, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.pnlSensorCust.ResumeLayout(False)
+        Me.pnlSensorCust.PerformLayout()
         Me.pnlSensor.ResumeLayout(False)
         Me.tabLayPnlButtons.ResumeLayout(False)
         Me.ResumeLayout(False)
@@ -293,6 +384,15 @@ Partial Class frmStandardSetup
     Friend WithEvents pnlSensor As System.Windows.Forms.Panel
     Friend WithEvents lblCaptionSensor As System.Windows.Forms.Label
     Friend WithEvents cmbSpecImgSize As System.Windows.Forms.ComboBox
+    Friend WithEvents pnlSensorCust As System.Windows.Forms.Panel
+    Friend WithEvents lblSpecImgSizeCustHeight As System.Windows.Forms.Label
+    Friend WithEvents txtSpecImgSizeCustHeight As System.Windows.Forms.TextBox
+    Friend WithEvents lblSpecImgSizeCustWidth As System.Windows.Forms.Label
+    Friend WithEvents txtSpecImgSizeCustWidth As System.Windows.Forms.TextBox
+    Friend WithEvents lblCaptionCamBody As System.Windows.Forms.Label
+    Friend WithEvents txtCameraBodyCustLen As System.Windows.Forms.TextBox
+    Friend WithEvents lblCaptionShowCurves As System.Windows.Forms.Label
+    Friend WithEvents cmbShowCurves As System.Windows.Forms.ComboBox
     Friend WithEvents tabLayPnlButtons As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents comOK As System.Windows.Forms.Button
     Friend WithEvents comCancel As System.Windows.Forms.Button

@@ -47,6 +47,13 @@ Public Class frmStandardSetup
         ' use the size comes from the camera, as on the main window.
         cmbSpecImgSize.SelectedIndex = SensorItemToDisplayOrder(ReqsGetSpecImgSizeTypeSLS())
         cmbSpecImgSize.Enabled = Not ReqsGetCD_ActivateCameraDataOptionsSLS()
+        ' The custom sensor's full height and width are shown with "Custom" only; the module keeps
+        ' half sizes, as the main window's requirements do.
+        pnlSensorCust.Visible = (ReqsGetSpecImgSizeTypeSLS() = SpecImgSize.enSIS_a_Cust)
+        txtSpecImgSizeCustHeight.Text = Format(CnvHalfHeightToDispSize(GetSpecImgSizeCustForDisplaySLS(0)), "0.0#mm")
+        txtSpecImgSizeCustWidth.Text = Format(CnvHalfHeightToDispSize(GetSpecImgSizeCustForDisplaySLS(1)), "0.0#mm")
+        txtCameraBodyCustLen.Text = VB6.Format(GetCameraBodyCustLenSLS(), "0.0#mm")
+        cmbShowCurves.SelectedIndex = SLS_ShowCurvesOptionsGet()
         PlotMagFWDStandard.PlotStandardMagFWD(picStandardMagFWD, m_BitmapPlot)
     End Sub
 
@@ -62,6 +69,29 @@ Public Class frmStandardSetup
         If sVal <> 0 And sVal <> SLS_MagGet() Then
             SLS_MagSet(sVal)
             SLS_CheckMagWasInRange(False, False)
+        End If
+        SyncCtrls()
+        mbBusy = False
+    End Sub
+
+    ''' <summary>
+    ''' Takes a typed custom sensor height or width (full size) or camera body depth, as the main
+    ''' window's boxes do; a value that is no number or not above zero is refused, and the box
+    ''' shows the kept value again.
+    ''' </summary>
+    Private Sub ChangeCustVal(ByVal txt As TextBox)
+        Dim sVal As Single = CSng(Val(txt.Text))
+
+        If mbBusy Then Exit Sub
+        mbBusy = True
+        If sVal > 0 Then
+            If txt Is txtCameraBodyCustLen Then
+                SetCameraBodyCustLenSLS(sVal)
+            ElseIf txt Is txtSpecImgSizeCustHeight Then
+                ReqsSetSpecImgSizeCustHeightSLS(CnvDispSizeToHalfHeight(sVal))
+            Else
+                ReqsSetSpecImgSizeCustWidthSLS(CnvDispSizeToHalfHeight(sVal))
+            End If
         End If
         SyncCtrls()
         mbBusy = False
@@ -195,11 +225,31 @@ Public Class frmStandardSetup
         mbBusy = False
     End Sub
 
+    Private Sub txtCust_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSpecImgSizeCustHeight.KeyDown, txtSpecImgSizeCustWidth.KeyDown, txtCameraBodyCustLen.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            ChangeCustVal(CType(sender, TextBox))
+        End If
+    End Sub
+
+    Private Sub txtCust_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSpecImgSizeCustHeight.Leave, txtSpecImgSizeCustWidth.Leave, txtCameraBodyCustLen.Leave
+        ChangeCustVal(CType(sender, TextBox))
+    End Sub
+
+    Private Sub cmbShowCurves_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbShowCurves.SelectedIndexChanged
+        If mbBusy Then Exit Sub
+        mbBusy = True
+        SLS_ShowCurvesOptionsSet(CType(cmbShowCurves.SelectedIndex, ShowCurvesOptions))
+        ' The list of the plotted lenses numbers them when the curves are labelled by number.
+        SLS_FillListStandardLensesSEL(lstLensesSel, lblTitleLensesSel)
+        SyncCtrls()
+        mbBusy = False
+    End Sub
+
     Private Sub lstBoxes_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles lstLenses.DrawItem, lstLensesSel.DrawItem, lstCamAdapters.DrawItem
         FormFormat.ExUIUpdt_OwnerDraw_ListBox(sender, e)
     End Sub
 
-    Private Sub cmbSpecImgSize_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cmbSpecImgSize.DrawItem
+    Private Sub cmbSpecImgSize_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cmbSpecImgSize.DrawItem, cmbShowCurves.DrawItem
         FormFormat.ExUIUpdt_OwnerDraw_Combo(sender, e)
     End Sub
 

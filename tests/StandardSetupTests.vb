@@ -164,4 +164,42 @@ Public Class StandardSetupTests
         Assert.Equal(tBefore.bSpecImgIsLineScan, tAfter.bSpecImgIsLineScan)
     End Sub
 
+    ''' <summary>
+    ''' A custom sensor typed into the dialog's size boxes (full sizes, each box left as a user
+    ''' leaves it) reaches the requirements on OK, kept as half sizes; a box left with no number
+    ''' keeps the size it had.
+    ''' </summary>
+    <Fact>
+    Public Sub StandardSetupCustomSensorReachesTheRequirements()
+        Dim frm As New frmStandardSetup
+        Dim szMsg As String = ""
+        Dim szTitle As String = ""
+        Dim szRefused As String = ""
+        Dim leave As Action(Of TextBox, String) = Sub(txt As TextBox, szText As String)
+                                                      txt.Text = szText
+                                                      GetType(Control).GetMethod("OnLeave", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic).Invoke(txt, New Object() {EventArgs.Empty})
+                                                  End Sub
+
+        LensDataLoad()
+        AddHandler frm.Shown, Sub(sender As Object, e As EventArgs)
+                                  frm.chkUseCurrSensor.Checked = False
+                                  frm.cmbSpecImgSize.SelectedIndex = ValteLixConsts.SensorItemToDisplayOrder(ValteLixConsts.SpecImgSize.enSIS_a_Cust)
+                                  leave(frm.txtSpecImgSizeCustHeight, "6.6")
+                                  leave(frm.txtSpecImgSizeCustWidth, "8.8")
+                                  leave(frm.txtSpecImgSizeCustWidth, "wide")
+                                  szRefused = frm.txtSpecImgSizeCustWidth.Text
+                                  frm.comOK.PerformClick()
+                              End Sub
+        Assert.True(frm.Display())
+        Assert.Equal("8.8mm", szRefused)
+
+        ' what the main window does on OK (frmMain.Standard_SetupSingleLens)
+        Assert.True(SystemStandardSetup.SLS_CheckChangeSensorDims(0, 0, szMsg, szTitle))
+        SystemStandardSetup.SLS_SetSpecsForStandardLenses()
+
+        Assert.Equal(CShort(ValteLixConsts.SpecImgSize.enSIS_a_Cust), Requirements.ReqsGetSpecImgSizeType())
+        Assert.Equal(3.3!, Requirements.GetSpecImgSizeCustForDisplay(0S))
+        Assert.Equal(4.4!, Requirements.GetSpecImgSizeCustForDisplay(1S))
+    End Sub
+
 End Class
