@@ -27,6 +27,8 @@ Module AMain
     ''' szFilePath for the caption; szFilePath is "" when none is named.
     ''' </summary>
     Public Sub Old_Main(ByRef szFilePath As String)
+        Dim aszArgs(My.Application.CommandLineArgs.Count - 1) As String
+
         Requirements.SetupImgFormats()
         ValteLixConsts.SetupCofCPresetValues()
         ValteLixConsts.SetupDoFFn()
@@ -49,7 +51,8 @@ Module AMain
         SystemMivanexConfigIllum532.InitMivanexLightOptionsCoax532()
         SystemStandardSetup.SLS_SearchParamsInit()
 
-        szFilePath = ProjectFileOpen(My.Application.CommandLineArgs.ToArray())
+        My.Application.CommandLineArgs.CopyTo(aszArgs, 0)
+        szFilePath = ProjectFileOpen(aszArgs)
     End Sub
 
     ''' <summary>

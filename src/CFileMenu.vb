@@ -57,7 +57,11 @@ Public Class CFileMenu
 
     ''' <summary>Paths are compared without regard to case, as Windows names files.</summary>
     Private Sub FileRemove(ByVal szFilePath As String)
-        mlstFiles.RemoveAll(Function(szFile As String) String.Equals(szFile, szFilePath, StringComparison.OrdinalIgnoreCase))
+        Dim nFile As Integer
+
+        For nFile = mlstFiles.Count - 1 To 0 Step -1
+            If String.Equals(mlstFiles(nFile), szFilePath, StringComparison.OrdinalIgnoreCase) Then mlstFiles.RemoveAt(nFile)
+        Next
     End Sub
 
     Private Sub FilesSaveToINI()

@@ -26,7 +26,7 @@ Public Class CSApplication
         End Get
     End Property
 
-    ''' <summary>"major.minor.build", e.g. "5.3.12"; VersionCheck compares it as text.</summary>
+    ''' <summary>"major.minor.build", e.g. "5.3.12"; VersionCheck compares it part by part as numbers.</summary>
     Public ReadOnly Property Version() As String
         Get
             With mInfo.Version

@@ -111,12 +111,12 @@ Public Class Camera
     ''' </summary>
     Public Function ReadData(ByRef dChecksum As Date, ByVal nFreeFile As Short) As Boolean
         Dim szFields() As String
+        Dim oParser As New FileIO.TextFieldParser(New System.IO.StringReader(LineInput(nFreeFile)))
 
-        Using oParser As New FileIO.TextFieldParser(New System.IO.StringReader(LineInput(nFreeFile)))
-            oParser.SetDelimiters(",")
-            oParser.HasFieldsEnclosedInQuotes = True
-            szFields = oParser.ReadFields()
-        End Using
+        oParser.SetDelimiters(",")
+        oParser.HasFieldsEnclosedInQuotes = True
+        szFields = oParser.ReadFields()
+        oParser.Close()
         If szFields Is Nothing Then
             Return False
         End If

@@ -70,7 +70,10 @@ Module Customisation
         mbCustomised = INICode.ReadFromINIString(CUST_SECT, CUST_KEY_COMPANY, "") <> ""
         If Not mbCustomised Then Exit Sub
 
-        For Each szKey In aszKeys.Concat(maszAboutKeys)
+        For Each szKey In aszKeys
+            mdictCustData(szKey) = INICode.ReadFromINIString(CUST_SECT, szKey, "")
+        Next
+        For Each szKey In maszAboutKeys
             mdictCustData(szKey) = INICode.ReadFromINIString(CUST_SECT, szKey, "")
         Next
     End Sub
@@ -109,8 +112,12 @@ Module Customisation
     ''' <summary>True when szList ("0,1,4") is empty or holds nItem.</summary>
     Private Function CustListHas(ByVal szKey As String, ByVal nItem As Integer) As Boolean
         Dim szList As String = CustValue(szKey, "")
+        Dim szItem As String
         If szList = "" Then Return True
-        Return szList.Split(","c).Any(Function(szItem As String) szItem.Trim = CStr(nItem))
+        For Each szItem In szList.Split(","c)
+            If szItem.Trim = CStr(nItem) Then Return True
+        Next
+        Return False
     End Function
 
 #End Region

@@ -41,13 +41,15 @@ Module ExcelExport
         Dim colsOut As New List(Of DataGridViewColumn)
         Dim szFields As New List(Of String)
         Dim szHdr As String
+        Dim swOut As StreamWriter
 
         For Each col As DataGridViewColumn In grdToExport.Columns
             If col.Visible And Not TypeOf col Is DataGridViewImageColumn _
                 And (bHasCosts Or col.HeaderText <> "Cost") Then colsOut.Add(col)
         Next
 
-        Using swOut As New StreamWriter(szFilePath, False, New System.Text.UTF8Encoding(True))
+        swOut = New StreamWriter(szFilePath, False, New System.Text.UTF8Encoding(True))
+        Try
             For Each col As DataGridViewColumn In colsOut
                 szHdr = col.HeaderText
                 If szHdr = "Cost" And szCurrSymb <> "" Then szHdr = szHdr & " (" & szCurrSymb & ")"
@@ -64,7 +66,9 @@ Module ExcelExport
                     swOut.WriteLine(String.Join(",", szFields))
                 End If
             Next
-        End Using
+        Finally
+            swOut.Close()
+        End Try
 
     End Sub
 

@@ -46,6 +46,10 @@ Module Models3DSingle
     Private mbFailedDownload As Boolean = False
     Private mnBytesInFile As Long = 0
 
+    Private Const INI_SECT_WEB As String = "web"
+    Private Const INI_KEY_SERVER_ROOT As String = "ServerRoot"
+    Private Const SERVER_FOLDER_PRODUCT As String = "cad/valtelix/"
+
     Sub zzModel3DDownloadOneFile(ByVal szPathFileRemote As String, ByVal szPartType As String)
         If Trim(szPathFileRemote) = "" Then
             MsgBox("No 3D model file yet available for this " & szPartType, vbOKOnly + MsgBoxStyle.Information)
@@ -173,9 +177,6 @@ Module Models3DSingle
         If szRoot = WEB_SERVER_ROOT Or nPos = 0 Then Return szUrl
         Return szRoot & Mid(szUrl, nPos + Len(SERVER_FOLDER_PRODUCT))
     End Function
-    Private Const INI_SECT_WEB As String = "web"
-    Private Const INI_KEY_SERVER_ROOT As String = "ServerRoot"
-    Private Const SERVER_FOLDER_PRODUCT As String = "cad/valtelix/"
 
     ''' <summary>
     ''' The proxy is given the logged-on Windows user's credentials so that an authenticating proxy

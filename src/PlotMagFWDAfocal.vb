@@ -620,6 +620,8 @@ Module PlotMagFWDAfocal
         Dim sFWDMin As Single, sFWDMax As Single
         Dim nXL As Integer, nXR As Integer, nYT As Integer, nYB As Integer
         Dim rectLims As Rectangle
+        Dim brushLims As SolidBrush
+        Dim penLims As System.Drawing.Pen
 
         If sMagTarg = 0 Then
             Exit Sub
@@ -635,13 +637,13 @@ Module PlotMagFWDAfocal
             nYB = cnvY(msScaleLims(PlotScaleLims.PSL_Y_MIN))
         End If
         rectLims = New Rectangle(Math.Min(nXL, nXR), Math.Min(nYT, nYB), Math.Abs(nXR - nXL), Math.Abs(nYB - nYT))
-        Using brushLims As New SolidBrush(Color.FromArgb(70, Color.LimeGreen))
-            objGraphics.FillRectangle(brushLims, rectLims)
-        End Using
-        Using penLims As New System.Drawing.Pen(Color.ForestGreen, 1)
-            penLims.DashStyle = Drawing2D.DashStyle.Dash
-            objGraphics.DrawRectangle(penLims, rectLims)
-        End Using
+        brushLims = New SolidBrush(Color.FromArgb(70, Color.LimeGreen))
+        objGraphics.FillRectangle(brushLims, rectLims)
+        brushLims.Dispose()
+        penLims = New System.Drawing.Pen(Color.ForestGreen, 1)
+        penLims.DashStyle = Drawing2D.DashStyle.Dash
+        objGraphics.DrawRectangle(penLims, rectLims)
+        penLims.Dispose()
     End Sub
 
     ''' <summary>
@@ -753,19 +755,20 @@ Module PlotMagFWDAfocal
 
     Private Sub Plot07Target(ByVal objGraphics As System.Drawing.Graphics, ByVal sMagTarg As Single, ByVal sFWDTarg As Single)
         Dim nX As Integer, nY As Integer
+        Dim penTarget As System.Drawing.Pen
         If sMagTarg = 0 Then
             Exit Sub
         End If
         nX = cnvX(Math.Abs(sMagTarg))
         nY = cnvY(sFWDTarg)
         ' A ring with outward ticks, so a system marker on the target stays visible.
-        Using penTarget As New System.Drawing.Pen(Color.Red, 2)
-            objGraphics.DrawEllipse(penTarget, nX - PLOT_TARGET, nY - PLOT_TARGET, 2 * PLOT_TARGET, 2 * PLOT_TARGET)
-            objGraphics.DrawLine(penTarget, nX - PLOT_TARGET - PLOT_TARGET_TICK, nY, nX - PLOT_TARGET, nY)
-            objGraphics.DrawLine(penTarget, nX + PLOT_TARGET, nY, nX + PLOT_TARGET + PLOT_TARGET_TICK, nY)
-            objGraphics.DrawLine(penTarget, nX, nY - PLOT_TARGET - PLOT_TARGET_TICK, nX, nY - PLOT_TARGET)
-            objGraphics.DrawLine(penTarget, nX, nY + PLOT_TARGET, nX, nY + PLOT_TARGET + PLOT_TARGET_TICK)
-        End Using
+        penTarget = New System.Drawing.Pen(Color.Red, 2)
+        objGraphics.DrawEllipse(penTarget, nX - PLOT_TARGET, nY - PLOT_TARGET, 2 * PLOT_TARGET, 2 * PLOT_TARGET)
+        objGraphics.DrawLine(penTarget, nX - PLOT_TARGET - PLOT_TARGET_TICK, nY, nX - PLOT_TARGET, nY)
+        objGraphics.DrawLine(penTarget, nX + PLOT_TARGET, nY, nX + PLOT_TARGET + PLOT_TARGET_TICK, nY)
+        objGraphics.DrawLine(penTarget, nX, nY - PLOT_TARGET - PLOT_TARGET_TICK, nX, nY - PLOT_TARGET)
+        objGraphics.DrawLine(penTarget, nX, nY + PLOT_TARGET, nX, nY + PLOT_TARGET + PLOT_TARGET_TICK)
+        penTarget.Dispose()
     End Sub
 
     Private Sub Plot08Text(ByVal objGraphics As System.Drawing.Graphics, ByVal objFont As System.Drawing.Font, _

@@ -108,6 +108,9 @@ Module PlotMagFWDStandard
         Dim nX As Integer, nY As Integer
         Dim sMag As Single
         Dim sFWD As Single
+        Dim penCurve As System.Drawing.Pen
+        Dim penCurr As System.Drawing.Pen
+        Dim stringFormat As StringFormat
 
         fontsize = objGraphics.MeasureString("1000mm", objFont)
         ' Room for the FWD labels on the left, the title above and the mag labels and title below.
@@ -134,19 +137,19 @@ Module PlotMagFWDStandard
                     Else
                         szLabel = .szName
                     End If
-                    Using penCurve As New System.Drawing.Pen(SystemStandardSetup.StandardLensSubTypesColour(.nSubType), 1)
-                        If .bReversed Then
-                            Plot04Curve(objGraphics, penCurve, objFontSmall, .tPointsRev, szLabel)
-                        Else
-                            Plot04Curve(objGraphics, penCurve, objFontSmall, .tPoints, szLabel)
-                        End If
-                    End Using
+                    penCurve = New System.Drawing.Pen(SystemStandardSetup.StandardLensSubTypesColour(.nSubType), 1)
+                    If .bReversed Then
+                        Plot04Curve(objGraphics, penCurve, objFontSmall, .tPointsRev, szLabel)
+                    Else
+                        Plot04Curve(objGraphics, penCurve, objFontSmall, .tPoints, szLabel)
+                    End If
+                    penCurve.Dispose()
                 End With
             Next
         End If
-        Using penCurr As New System.Drawing.Pen(Color.Black, 3)
-            Plot04Curve(objGraphics, penCurr, objFontSmall, tCurr.tPoints, "")
-        End Using
+        penCurr = New System.Drawing.Pen(Color.Black, 3)
+        Plot04Curve(objGraphics, penCurr, objFontSmall, tCurr.tPoints, "")
+        penCurr.Dispose()
         If sMag <> 0 And sFWD > 0 Then
             nX = cnvX(sMag)
             nY = cnvY(sFWD)
@@ -156,11 +159,11 @@ Module PlotMagFWDStandard
         objGraphics.ResetClip()
 
         objGraphics.DrawString("FWD (mm)", objFont, objBrush, PLOT_MARGIN, PLOT_MARGIN)
-        Using stringFormat As New StringFormat
-            stringFormat.Alignment = StringAlignment.Center
-            objGraphics.DrawString("magnification", objFont, objBrush, _
-                mrectPlotInner.Left + mrectPlotInner.Width \ 2, mrectPlotInner.Bottom + fontsize.Height * 1.5!, stringFormat)
-        End Using
+        stringFormat = New StringFormat
+        stringFormat.Alignment = StringAlignment.Center
+        objGraphics.DrawString("magnification", objFont, objBrush, _
+            mrectPlotInner.Left + mrectPlotInner.Width \ 2, mrectPlotInner.Bottom + fontsize.Height * 1.5!, stringFormat)
+        stringFormat.Dispose()
     End Sub
 
     ''' <summary>
@@ -276,6 +279,7 @@ Module PlotMagFWDStandard
                             ByVal objFontSmall As System.Drawing.Font, ByVal tPoints() As PointF, ByVal szLabel As String)
         Dim tPixels As New List(Of Point)
         Dim tPoint As PointF
+        Dim brushLabel As SolidBrush
 
         If tPoints Is Nothing Then Exit Sub
         For Each tPoint In tPoints
@@ -287,9 +291,9 @@ Module PlotMagFWDStandard
             objGraphics.DrawLines(penCurve, tPixels.ToArray())
         End If
         If tPixels.Count > 0 And szLabel <> "" Then
-            Using brushLabel As New SolidBrush(penCurve.Color)
-                objGraphics.DrawString(szLabel, objFontSmall, brushLabel, tPixels(0).X + 2, tPixels(0).Y - objFontSmall.Height)
-            End Using
+            brushLabel = New SolidBrush(penCurve.Color)
+            objGraphics.DrawString(szLabel, objFontSmall, brushLabel, tPixels(0).X + 2, tPixels(0).Y - objFontSmall.Height)
+            brushLabel.Dispose()
         End If
     End Sub
 

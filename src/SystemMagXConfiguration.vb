@@ -79,6 +79,9 @@ Partial Module SystemMagXConfiguration
     End Function
 
 
+    ''' <summary>
+    ''' Part key used in place of any part whose drawing resource is missing.
+    ''' </summary>
     Private Const MAGX_DEFAULT_PIC As String = "DefaultPic"
     Private Const MAGX_LENS_OBJ_8X As String = "4401-552-830-00"
     Private Const MAGX_LENS_OBJ_5X As String = "G192-012-000"
@@ -177,6 +180,10 @@ Partial Module SystemMagXConfiguration
     Private Const MAGX_FILTER_POLARIZ_LONG_DISCONT As String = "G192-063-000"
     Private Const MAGX_FILTER_DUMMY_SHORT_DISCONT As String = "G192-065-000"
     Private Const MAGX_FILTER_DUMMY_LONG_DISCONT As String = "G192-066-000"
+    ''' <summary>
+    ''' Marker a discontinued filter lookup gives when that slot has no filter. It is compared
+    ''' against both the long and short part numbers.
+    ''' </summary>
     Private Const MAGX_FILTER_EMPTY_DISCONT As String = ".."
 
     Private Const MAGX_FILTER_POLARIZ As String = "G192-080-919"
@@ -196,8 +203,14 @@ Partial Module SystemMagXConfiguration
     Private Const MAGX_MOVER_STEPPER As String = "2421-004-809-00"
     Private Const MAGX_MOVER_STEPPER_CTRL_ONLY As String = "2421-004-362-00"
     Private Const MAGX_MOVER_STEPPER_AUTOFOCUS As String = "2421-004-364-00"
+    ''' <summary>
+    ''' Drawn in the light chain whenever RuleBaseUnitNeedsAdapterATFKit holds.
+    ''' </summary>
     Private Const MAGX_BASE_UNIT_ROT_ATF_KIT As String = "2421-004-889-00"
 
+    ''' <summary>
+    ''' Drawn in the mount items only when the base unit allows it and Gr6MountX95Carrier is set.
+    ''' </summary>
     Private Const MAGX_MOUNT_X95_CARRIER As String = "G192-080-912"
 
     Private Const MAGX_MOUNT_X95_DA As String = "4401-535-138-00"

@@ -190,15 +190,15 @@ Partial Module SystemMivanexConfiguration
             End If
         End If
 
-        Using objPenLine As New Pen(objPen.Color, 1)
-            objGraphicsPartsDrg.DrawRectangle(objPenLine, tRect)
-            Select Case nMirror
-                Case DrawMirrorDirn.DMD1_LT_TO_RB
-                    objGraphicsPartsDrg.DrawLine(objPen, tRect.Left, tRect.Top, tRect.Right, tRect.Bottom)
-                Case DrawMirrorDirn.DMD2_LB_TO_RT
-                    objGraphicsPartsDrg.DrawLine(objPen, tRect.Left, tRect.Bottom, tRect.Right, tRect.Top)
-            End Select
-        End Using
+        Dim objPenLine As New Pen(objPen.Color, 1)
+        objGraphicsPartsDrg.DrawRectangle(objPenLine, tRect)
+        Select Case nMirror
+            Case DrawMirrorDirn.DMD1_LT_TO_RB
+                objGraphicsPartsDrg.DrawLine(objPen, tRect.Left, tRect.Top, tRect.Right, tRect.Bottom)
+            Case DrawMirrorDirn.DMD2_LB_TO_RT
+                objGraphicsPartsDrg.DrawLine(objPen, tRect.Left, tRect.Bottom, tRect.Right, tRect.Top)
+        End Select
+        objPenLine.Dispose()
 
     End Sub
 
@@ -308,14 +308,14 @@ Partial Module SystemMivanexConfiguration
         mRectInDiagInfoBoxShow = New Rectangle(mRectInDiagCompDrgShow.Right + 4, nTop, _
             CInt(objGraphicsPartsDrg.MeasureString(szInfo, objFontSmall).Width) + 4, nHgt)
 
-        Using objPenLine As New Pen(objPen.Color, 1)
-            objGraphicsPartsDrg.FillRectangle(Brushes.White, mRectInDiagCompDrgShow)
-            objGraphicsPartsDrg.DrawRectangle(objPenLine, mRectInDiagCompDrgShow)
-            objGraphicsPartsDrg.DrawString(szDrg, objFontSmall, objBrush, mRectInDiagCompDrgShow.Left + 2, mRectInDiagCompDrgShow.Top)
-            objGraphicsPartsDrg.FillRectangle(Brushes.White, mRectInDiagInfoBoxShow)
-            objGraphicsPartsDrg.DrawRectangle(objPenLine, mRectInDiagInfoBoxShow)
-            objGraphicsPartsDrg.DrawString(szInfo, objFontSmall, objBrush, mRectInDiagInfoBoxShow.Left + 2, mRectInDiagInfoBoxShow.Top)
-        End Using
+        Dim objPenLine As New Pen(objPen.Color, 1)
+        objGraphicsPartsDrg.FillRectangle(Brushes.White, mRectInDiagCompDrgShow)
+        objGraphicsPartsDrg.DrawRectangle(objPenLine, mRectInDiagCompDrgShow)
+        objGraphicsPartsDrg.DrawString(szDrg, objFontSmall, objBrush, mRectInDiagCompDrgShow.Left + 2, mRectInDiagCompDrgShow.Top)
+        objGraphicsPartsDrg.FillRectangle(Brushes.White, mRectInDiagInfoBoxShow)
+        objGraphicsPartsDrg.DrawRectangle(objPenLine, mRectInDiagInfoBoxShow)
+        objGraphicsPartsDrg.DrawString(szInfo, objFontSmall, objBrush, mRectInDiagInfoBoxShow.Left + 2, mRectInDiagInfoBoxShow.Top)
+        objPenLine.Dispose()
 
     End Sub
 

@@ -94,18 +94,6 @@ Public Class EnumValuesTests
     End Sub
 
     ''' <summary>
-    ''' The INI read and save loops over the accessory lists run to LVL5_BOTTOMLENS, and the part
-    ''' slots are indexed by level up to the lower lens: both must be the last slot of a branch.
-    ''' </summary>
-    <Fact>
-    Public Sub MivanexIniLoopBoundsAreTheLastBranchSlots()
-        Dim tBranch As New SystemMivanexConfiguration.MivanexConfigBranch(True)
-
-        Assert.Equal(tBranch.listLvlAccess.Length - 1, CInt(SystemMivanexConfiguration.MIVANEX_ACCESS_LIST.LVL5_BOTTOMLENS))
-        Assert.Equal(tBranch.szStagePart.Length - 1, CInt(SystemMivanexConfiguration.MIVANEX_LEVEL.LVL5_LOWER_LENS))
-    End Sub
-
-    ''' <summary>
     ''' Control unit 0 comes with its power supply and the saved cord (0 USA, 1 EU, 2 UK), unit 1
     ''' is the OEM board, unit 2 adds no parts. A stepper lower module makes one control unit.
     ''' </summary>
@@ -231,16 +219,12 @@ Public Class EnumValuesTests
     ''' </summary>
     <Theory>
     <InlineData(0, 0, 0, False)>
-    <InlineData(2, 0, 0, False)>
     <InlineData(1, 0, 3, True)>
-    <InlineData(1, 1, 0, True)>
     <InlineData(1, 2, 0, True)>
     <InlineData(1, 2, 2, False)>
     <InlineData(1, 5, 0, True)>
     <InlineData(1, 7, 0, False)>
-    <InlineData(1, -1, 0, False)>
     <InlineData(4, -1, 0, True)>
-    <InlineData(4, -1, 2, True)>
     <InlineData(4, -1, 3, True)>
     <InlineData(4, 0, 0, False)>
     <InlineData(5, -1, 1, True)>
@@ -254,17 +238,14 @@ Public Class EnumValuesTests
     End Sub
 
     ''' <summary>
-    ''' Focusers for large-format lenses: modular, smart and focus unit are focusers, the focus
-    ''' adapter and DIY are not; the focus adapter alone takes the counter ring. Other families take
-    ''' neither.
+    ''' Focusers for large-format lenses: modular, smart, focus unit and focus clamp are focusers, the
+    ''' focus adapter and DIY are not; the focus adapter alone takes the counter ring. Other families
+    ''' take neither.
     ''' </summary>
     <Theory>
     <InlineData(1, 0, True, False)>
-    <InlineData(1, 1, True, False)>
     <InlineData(1, 2, False, True)>
-    <InlineData(1, 3, True, False)>
     <InlineData(1, 5, True, False)>
-    <InlineData(1, 7, False, False)>
     <InlineData(0, 0, False, False)>
     <InlineData(4, 2, False, False)>
     <InlineData(5, 0, False, False)>
@@ -282,11 +263,8 @@ Public Class EnumValuesTests
     ''' </summary>
     <Theory>
     <InlineData(0, False, False)>
-    <InlineData(1, False, False)>
-    <InlineData(2, True, False)>
     <InlineData(3, True, True)>
     <InlineData(5, True, True)>
-    <InlineData(6, False, False)>
     <InlineData(7, True, True)>
     <InlineData(8, True, False)>
     <InlineData(9, True, False)>

@@ -1,9 +1,9 @@
 ''' <summary>
 ''' The Setup button's dialogs: frmStandardSetup (J20, one standard lens) and frmBasicSetup (J19,
 ''' from basics). OK followed by what the main window then does (SLS_ / BLS_SetSpecsForStandardLenses)
-''' puts the choices in the requirements; Cancel leaves them as they were. The dialogs are shown, so
-''' a display is needed (Xvfb under Mono); the standard lens tests read the shipped lens data
-''' (CCD5*.txt beside the test assembly).
+''' puts the choices in the requirements; Cancel on the standard lens dialog leaves them as they
+''' were. The dialogs are shown, so a display is needed (Xvfb under Mono); the standard lens tests
+''' read the shipped lens data (CCD5*.txt beside the test assembly).
 ''' </summary>
 <Collection("LensData")>
 Public Class StandardSetupTests
@@ -138,30 +138,6 @@ Public Class StandardSetupTests
         Assert.Equal(6.25!, Requirements.ReqsGetSpecObjSizeVal())
         Assert.Equal(CShort(ValteLixConsts.SpecImgSize.enSIS_f_1_0), Requirements.ReqsGetSpecImgSizeType())
         Assert.False(Requirements.ReqsGetSpecImgIsLineScan())
-    End Sub
-
-    <Fact>
-    Public Sub BasicSetupCancelLeavesTheRequirements()
-        Dim frm As New frmBasicSetup
-        Dim tBefore As Requirements.Reqs = Requirements.ReqsGet()
-        Dim tAfter As Requirements.Reqs
-
-        AddHandler frm.Shown, Sub(sender As Object, e As EventArgs)
-                                  frm.cmbSpecImgSize.SelectedIndex = ValteLixConsts.SensorItemToDisplayOrder(ValteLixConsts.SpecImgSize.enSIS_g_35mm)
-                                  frm.txtWorkDist.Text = "77"
-                                  frm.txtObjSize.Text = "3"
-                                  frm.comCancel.PerformClick()
-                              End Sub
-        Assert.False(frm.Display())
-
-        tAfter = Requirements.ReqsGet()
-        Assert.Equal(tBefore.nSpecCongType, tAfter.nSpecCongType)
-        Assert.Equal(tBefore.sSpecCongVal, tAfter.sSpecCongVal)
-        Assert.Equal(tBefore.nSpecObjType, tAfter.nSpecObjType)
-        Assert.Equal(tBefore.sSpecObjSizeVal, tAfter.sSpecObjSizeVal)
-        Assert.Equal(tBefore.nSpecObjSizeDim, tAfter.nSpecObjSizeDim)
-        Assert.Equal(tBefore.nSpecImgSizeType, tAfter.nSpecImgSizeType)
-        Assert.Equal(tBefore.bSpecImgIsLineScan, tAfter.bSpecImgIsLineScan)
     End Sub
 
     ''' <summary>

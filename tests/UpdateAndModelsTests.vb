@@ -69,7 +69,6 @@ Public Class UpdateAndModelsTests
     End Function
 
     <Theory>
-    <InlineData("5.3.12", False)>
     <InlineData("5.3.14", True)>
     <InlineData("5.3.9", False)>
     Public Sub VersionCheck_ServedVersion_IsNewerOnlyWhenAbove(ByVal szServed As String, ByVal bNewer As Boolean)

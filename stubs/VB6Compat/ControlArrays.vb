@@ -25,8 +25,9 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
     End Class
 
     ''' <summary>
-    ''' Check boxes known by an index. CheckStateChanged is raised, with the box as sender, when the check state of
-    ''' any box in the array changes; GetIndex(sender) and Item(index) lead back to the box, as frmMain does.
+    ''' Check boxes known by an index: the members frmMain names, its CheckStateChanged handler with GetIndex(sender)
+    ''' and Item(index). frmMain's designer puts no box in the array (each box's CheckedChanged is handled on its
+    ''' own), so the array stays empty and CheckStateChanged is not raised.
     ''' </summary>
     Public Class CheckBoxArray
         Inherits BaseControlArray
@@ -51,19 +52,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
         Public Function GetIndex(ByVal chk As CheckBox) As Short
             Return mdictIndexOfBox(chk)
         End Function
-
-        ''' <summary>
-        ''' Puts chk in the array at nIndex and passes its CheckStateChanged on as the array's.
-        ''' </summary>
-        Public Sub SetIndex(ByVal chk As CheckBox, ByVal nIndex As Short)
-            mdictIndexOfBox(chk) = nIndex
-            mdictBoxOfIndex(nIndex) = chk
-            AddHandler chk.CheckStateChanged, AddressOf Box_CheckStateChanged
-        End Sub
-
-        Private Sub Box_CheckStateChanged(ByVal sender As Object, ByVal e As EventArgs)
-            RaiseEvent CheckStateChanged(sender, e)
-        End Sub
 
     End Class
 
