@@ -1477,9 +1477,9 @@ Module PrintData
     End Sub
 
     ''' <summary>
-    ''' Returns two display sizes for the sensor. A standard size gives the half-diagonal and
-    ''' HalfSens12 fields. A custom area sensor gives height then width. A custom line sensor gives
-    ''' its width, with sDim2 set to 0.
+    ''' Returns two display sizes for the sensor, standard or custom alike: an area sensor gives
+    ''' height then width, e.g. 4.8 and 6.4 for 1/2 inch; a line sensor gives its width, with sDim2
+    ''' set to 0.
     ''' </summary>
     Public Sub getSensorDims(ByRef sDim As Single, _
                              ByRef sDim2 As Single, _
@@ -1489,9 +1489,13 @@ Module PrintData
         If nReqsGetSpecImgSizeType <> SpecImgSize.enSIS_a_Cust Then
             '@ get standard size here:  the actual one proposed by GetSysDataSensList etc is not relevant - only the actual proposed lens focal length is relevant
             sDim = Calcs.CnvHalfHeightToDispSize(Requirements.GetSpecImgSizeStandardForDisplay(nReqsGetSpecImgSizeType, _
-                                                                                     ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfDiag))
+                                                                                     ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfHt))
             sDim2 = Calcs.CnvHalfHeightToDispSize(Requirements.GetSpecImgSizeStandardForDisplay(nReqsGetSpecImgSizeType, _
-                                                                                     ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfSens12))
+                                                                                     ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfWdth))
+            If bReqsGetSpecImgSizeLineSensor Then
+                sDim = sDim2
+                sDim2 = 0
+            End If
         Else
             If Not bReqsGetSpecImgSizeLineSensor Then
                 '@ GET ROW
@@ -1514,9 +1518,13 @@ Module PrintData
         If ReqsGetSpecImgSizeType() <> SpecImgSize.enSIS_a_Cust Then
             '@ get standard size here:  the actual one proposed by GetSysDataSensList etc is not relevant - only the actual proposed lens focal length is relevant
             sDim = Calcs.CnvHalfHeightToDispSize(Requirements.GetSpecImgSizeStandardForDisplay(ReqsGetSpecImgSizeType(), _
-                                                                                     ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfDiag))
+                                                                                     ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfHt))
             sDim2 = Calcs.CnvHalfHeightToDispSize(Requirements.GetSpecImgSizeStandardForDisplay(ReqsGetSpecImgSizeType(), _
-                                                                                     ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfSens12))
+                                                                                     ValteLixConsts.SpecImgSizeFieldBasic.enSIFB_HalfWdth))
+            If ReqsGetSpecImgIsLineScan() Then
+                sDim = sDim2
+                sDim2 = 0
+            End If
         Else
             If Not ReqsGetSpecImgIsLineScan() Then
                 '@ GET ROW

@@ -3086,15 +3086,11 @@ Module ValteLixConsts
 
     ''' <summary>
     ''' Column of a sensor size (Requirements.GetSpecImgSizeStandardForDisplay and
-    ''' GetSpecImgSizeCustForDisplay): 0 height, 1 width, 2 diagonal. PrintData.getSensorDims reads a
-    ''' standard sensor's HalfDiag then HalfSens12 column: the table's width then its height, e.g.
-    ''' 6.4 x 4.8 mm for 1/2 inch, and for a line sensor (width, 0), as a custom one gives.
+    ''' GetSpecImgSizeCustForDisplay): 0 height, 1 width, 2 diagonal.
     ''' </summary>
     Public Enum SpecImgSizeFieldBasic
         enSIFB_HalfHt = SpecObjSizeDim.enSOS_height
         enSIFB_HalfWdth = SpecObjSizeDim.enSOS_width
-        enSIFB_HalfDiag = SpecObjSizeDim.enSOS_width
-        enSIFB_HalfSens12 = SpecObjSizeDim.enSOS_height
     End Enum
 
     ''' <summary>

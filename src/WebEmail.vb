@@ -105,7 +105,7 @@ Module WebEmail '4/4/09 7/5/12
         szLens = szLens & vbNewLine
 
         ' The sensor line prints nColHgt and nColArea as they stand after this call, area scan as
-        ' both joined by x, e.g. 8.8x6.6mm.
+        ' both joined by x, height first, e.g. 6.6x8.8mm for 2/3 inch.
         PrintData.getSensorDims(nColHgt, nColArea)
         If Requirements.ReqsGetSpecImgIsLineScan() = False Then
             szLens = szLens & "     Sensor:      " & VB6.Format(nColHgt, "0.0x") & VB6.Format(nColArea, "0.0") & "mm"

@@ -301,17 +301,17 @@ Public Class EnumValuesTests
 
     ''' <summary>
     ''' The quote's sensor line (Email_CurrReqs through PrintData.getSensorDims) for two standard area
-    ''' sensors: width x height, as the sensor is sold.
+    ''' sensors: height x width, as a custom sensor gives it.
     ''' </summary>
     <Fact>
-    Public Sub QuoteSensorLine_GivesTheStandardSensorsWidthByHeight()
+    Public Sub QuoteSensorLine_GivesTheStandardSensorsHeightByWidth()
         Requirements.SetupImgFormats()
         Requirements.ReqsDefault()
         Try
             Requirements.ReqsSetSpecImgSizeTypeVal(CShort(ValteLixConsts.SpecImgSize.enSIS_c_0_5))
-            Assert.Contains("Sensor:      6.4x4.8mm", WebEmail.Email_CurrReqs(ValteLixConsts.CyneTiaLensType.enLT_Mivanex))
+            Assert.Contains("Sensor:      4.8x6.4mm", WebEmail.Email_CurrReqs(ValteLixConsts.CyneTiaLensType.enLT_Mivanex))
             Requirements.ReqsSetSpecImgSizeTypeVal(CShort(ValteLixConsts.SpecImgSize.enSIS_e_0_666))
-            Assert.Contains("Sensor:      8.8x6.6mm", WebEmail.Email_CurrReqs(ValteLixConsts.CyneTiaLensType.enLT_Mivanex))
+            Assert.Contains("Sensor:      6.6x8.8mm", WebEmail.Email_CurrReqs(ValteLixConsts.CyneTiaLensType.enLT_Mivanex))
         Finally
             Requirements.ReqsDefault()
         End Try

@@ -336,6 +336,40 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>
+    ''' The standard vignetting drawing's sensor (Systems.getVigFOVDrgInfo) is that of the custom
+    ''' sensor of the same size: an area sensor height then width, a line sensor its length then 0.
+    ''' </summary>
+    <Fact>
+    Public Sub VignettingSensor_StandardIsTheCustomSensorOfItsSize()
+        Dim lSystem As Integer
+        Dim tStd As SystemStandardVignet.VignetFOVData_Standard
+        Dim tCust As SystemStandardVignet.VignetFOVData_Standard
+
+        DataLoad()
+        Systems.SystemsFindBest()
+        lSystem = Systems.FindSystemForItem(1)
+
+        ' 1/2 inch, 4.8 x 6.4 mm (the custom sizes are kept as halves)
+        Requirements.ReqsSetSpecImgSizeTypeVal(CShort(ValteLixConsts.SpecImgSize.enSIS_c_0_5))
+        tStd = Systems.getVigFOVDrgInfo(lSystem)
+        Requirements.ReqsSetSpecImgSizeCustHeight(2.4!)
+        Requirements.ReqsSetSpecImgSizeCustWidth(3.2!)
+        Requirements.ReqsSetSpecImgSizeTypeVal(CShort(ValteLixConsts.SpecImgSize.enSIS_a_Cust))
+        tCust = Systems.getVigFOVDrgInfo(lSystem)
+        Assert.Equal(4.8!, tStd.sDim, 3)
+        Assert.Equal(New Single() {tCust.sDim, tCust.sDim2}, New Single() {tStd.sDim, tStd.sDim2})
+
+        ' the 8k line sensor, 57.3 mm
+        Requirements.ReqsSetSpecImgSizeLineSensor(True)
+        Requirements.ReqsSetSpecImgSizeCustWidth(28.672!)
+        tCust = Systems.getVigFOVDrgInfo(lSystem)
+        Requirements.ReqsSetSpecImgSizeTypeVal(CShort(ValteLixConsts.SpecImgSize.enSIS_j_ls8k_7u))
+        tStd = Systems.getVigFOVDrgInfo(lSystem)
+        Assert.Equal(0!, tStd.sDim2)
+        Assert.Equal(New Single() {tCust.sDim, tCust.sDim2}, New Single() {tStd.sDim, tStd.sDim2})
+    End Sub
+
+    ''' <summary>
     ''' In the main window's normal display mode (not F2's demo modes) a click on the Mivanex
     ''' configurator's toolbar moves neither window.
     ''' </summary>
