@@ -133,6 +133,8 @@ Partial Public Class frmMivanexConfiguration
 
         'Change the configuration to the new lens selection
         SystemMivanexConfiguration.ConfigMakeNew()
+        ' The coaxial light's scheme and item picks start from their defaults, as at start-up.
+        SystemMivanexConfigIllum532.ResetMivanexCoaxOptionsToDefault532()
 
         ' This reinitialises from data for mlSystem after the new configuration is made. Reversing
         ' the two calls would let ConfigMakeNew run on the freshly initialised state.

@@ -6,9 +6,9 @@ Partial Public Class frmMivanexConfiguration
     ''' <summary>
     ''' Fills the quantity, cost, weight, length and 3D model columns of one parts-list row from the
     ''' part number. As in the mag.x parts list, the row shows the unit cost and weight, while the
-    ''' running totals grow by nQuantity times them. sz3DModel returns the part's model file ("" for
-    ''' none), which is recorded once for the "All Files" download of the totals row. A part missing
-    ''' from the price or parts list counts as 0.
+    ''' running totals grow by nQuantity times them. sz3DModel returns the part's model file as the
+    ''' server holds it (Model3DFileName, "" for none), which is recorded once for the "All Files"
+    ''' download of the totals row. A part missing from the price or parts list counts as 0.
     ''' </summary>
     Private Sub UpdateResGridFindCostWeightLengthLink(ByVal szPartNo As String, ByVal szText() As String, _
             ByRef sz3DModel As String, ByVal nQuantity As Integer, _
@@ -25,7 +25,7 @@ Partial Public Class frmMivanexConfiguration
         szText(RES_COLS_MIVANEX.RC8_Weight) = Format(tPart.sMivanexWeight, "0g")
         szText(RES_COLS_MIVANEX.RC9_Length) = Format(SystemMivanexConfiguration.partLength(tPart), "0mm")
 
-        sz3DModel = Trim(PartsList.PartListModel3D(szPartNo))
+        sz3DModel = Models3DSingle.Model3DFileName(Trim(PartsList.PartListModel3D(szPartNo)))
         If sz3DModel = "" Then
             szText(RES_COLS_MIVANEX.RC9_SOLIDMODEL) = ""
         Else

@@ -89,11 +89,12 @@ Public Class MagXTests
     End Function
 
     ''' <summary>
-    ''' Clicks the part's "Download" link in the configurator's grid and returns the file name the
-    ''' download dialog asks the server for, joined as frmDownload.StartNextDownload joins it; the
-    ''' dialog is closed before a download starts.
+    ''' Clicks the part's "Download" link in a configurator's parts grid (part number in column
+    ''' nColPart, link in nColModel) and returns the file name the download dialog asks the server
+    ''' for, joined as frmDownload.StartNextDownload joins it; the dialog is closed before a
+    ''' download starts.
     ''' </summary>
-    Private Shared Function ModelFileRequested(ByVal frm As frmMagXConfiguration, ByVal szPart As String) As String
+    Friend Shared Function ModelFileRequested(ByVal grd As DataGridView, ByVal nColPart As Integer, ByVal nColModel As Integer, ByVal szPart As String) As String
         Dim szFile As String = ""
         Dim tmr As New System.Windows.Forms.Timer
         Dim nRow As Integer
@@ -114,12 +115,13 @@ Public Class MagXTests
                                      End If
                                  Next
                              End Sub
-        For nRow = 0 To frm.grdCostsNet.RowCount - 1
-            If CStr(frm.grdCostsNet.Rows(nRow).Cells(SystemMagXConfiguration.RES_COLS_MAGX.enCC1_PARTCODE).Value) = szPart Then Exit For
+        For nRow = 0 To grd.RowCount - 1
+            If CStr(grd.Rows(nRow).Cells(nColPart).Value) = szPart Then Exit For
         Next
+        grd.CurrentCell = grd.Rows(nRow).Cells(nColModel)
         tmr.Start()
         GetType(DataGridView).GetMethod("OnCellClick", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic) _
-            .Invoke(frm.grdCostsNet, New Object() {New DataGridViewCellEventArgs(SystemMagXConfiguration.RES_COLS_MAGX.enCC4_SOLIDMODEL, nRow)})
+            .Invoke(grd, New Object() {New DataGridViewCellEventArgs(nColModel, nRow)})
         tmr.Dispose()
         Return szFile
     End Function
@@ -294,7 +296,7 @@ Public Class MagXTests
                                       Assert.Contains(szCA, lstAfter)
                                       szCAChosen = szCA
                                       ' its 3D model: the name asked of the server is one the stand-in serves
-                                      szModel = ModelFileRequested(frm, szCA)
+                                      szModel = ModelFileRequested(frm.grdCostsNet, SystemMagXConfiguration.RES_COLS_MAGX.enCC1_PARTCODE, SystemMagXConfiguration.RES_COLS_MAGX.enCC4_SOLIDMODEL, szCA)
                                       Assert.True(File.Exists(Path.Combine(Path.Combine(Path.Combine(UpdateAndModelsTests.StandInFolder(), "models3d"), "magx"), szModel)), "the server is asked for " & szModel)
                                       aszSteps.Add("5")
 

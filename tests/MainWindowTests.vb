@@ -90,6 +90,8 @@ Public Class MainWindowTests
             End Try
             mbCoax532Done = True
         End If
+        ' the coaxial light's defaults, as Old_Main's set-up leaves them
+        SystemMivanexConfigIllum532.ResetMivanexCoaxOptionsToDefault532()
         SystemStandardSetup.SLS_SearchParamsInit()
     End Sub
 
@@ -393,7 +395,8 @@ Public Class MainWindowTests
 
     ''' <summary>
     ''' The Mivanex configurator's New: after a 7:1 zoom and coaxial light were chosen, the parts
-    ''' list holds the parts of the options New shows (fixed magnification, no illumination).
+    ''' list holds the parts of the options New shows (fixed magnification, no illumination), and
+    ''' coaxial light chosen then lists the parts it lists on the configurator's first opening.
     ''' </summary>
     <Fact>
     Public Sub MivanexConfiguratorNew_PartsFollowTheOptionsShown()
@@ -401,18 +404,20 @@ Public Class MainWindowTests
         Dim lSystem As Integer = ResultClick(frm, PART_LENS_MIVANEX_04_06)
         Dim frmConfig As New frmMivanexConfiguration
         Dim lstParts As New List(Of String)
+        Dim lstCoaxFirst As New List(Of String)
         Dim exDialog As Exception = Nothing
 
         AddHandler frmConfig.Shown, Sub(sender As Object, e As EventArgs)
                                         Try
-                                            frmConfig.lstConfigTypeZM_Br1.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM.ZOOM7
                                             frmConfig.lstConfigTypeLighting.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX
+                                            lstCoaxFirst = MivanexPartsListed(frmConfig)
+                                            frmConfig.lstConfigTypeZM_Br1.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM.ZOOM7
                                             frmConfig.tlbbuNewConfig.PerformClick()
                                             Assert.Equal(SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM.FIXED, CType(frmConfig.lstConfigTypeZM_Br1.SelectedIndex, SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM))
                                             Assert.Equal(SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.NONE, CType(frmConfig.lstConfigTypeLighting.SelectedIndex, SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING))
-                                            For Each row As DataGridViewRow In frmConfig.grdPartsList.Rows
-                                                lstParts.Add(CStr(row.Cells(4).Value))
-                                            Next
+                                            lstParts = MivanexPartsListed(frmConfig)
+                                            frmConfig.lstConfigTypeLighting.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX
+                                            Assert.Equal(lstCoaxFirst, MivanexPartsListed(frmConfig))
                                         Catch ex As Exception
                                             exDialog = ex
                                         End Try
@@ -424,6 +429,43 @@ Public Class MainWindowTests
         Assert.Contains(PART_MIVANEX_LFM_BASIC, lstParts)
         Assert.DoesNotContain(SystemMivanexConfiguration.OPTM_GR3_ZOOMMOD_7_1_MANUAL, lstParts)
         Assert.DoesNotContain(SystemMivanexConfiguration.OPTM_GR4_LFMOD_COAXILLUM, lstParts)
+    End Sub
+
+    ''' <summary>
+    ''' The part numbers in the Mivanex configurator's parts grid, in its order.
+    ''' </summary>
+    Private Shared Function MivanexPartsListed(ByVal frmConfig As frmMivanexConfiguration) As List(Of String)
+        Dim lstParts As New List(Of String)
+
+        For Each row As DataGridViewRow In frmConfig.grdPartsList.Rows
+            lstParts.Add(CStr(row.Cells(4).Value))
+        Next
+        Return lstParts
+    End Function
+
+    ''' <summary>
+    ''' A part's "Download" in the Mivanex configurator's parts grid asks the server for a model
+    ''' file that the stand-in serves.
+    ''' </summary>
+    <Fact>
+    Public Sub MivanexConfiguratorDownload_AsksForAFileTheServerHolds()
+        Dim frm As frmMain = MainWindowOpen()
+        Dim lSystem As Integer = ResultClick(frm, PART_LENS_MIVANEX_04_06)
+        Dim frmConfig As New frmMivanexConfiguration
+        Dim szModel As String = ""
+        Dim exDialog As Exception = Nothing
+
+        AddHandler frmConfig.Shown, Sub(sender As Object, e As EventArgs)
+                                        Try
+                                            szModel = MagXTests.ModelFileRequested(frmConfig.grdPartsList, 4, 9, PART_MIVANEX_LFM_BASIC)
+                                        Catch ex As Exception
+                                            exDialog = ex
+                                        End Try
+                                        frmConfig.Close()
+                                    End Sub
+        frmConfig.Display(lSystem)
+        If exDialog IsNot Nothing Then Throw exDialog
+        Assert.True(File.Exists(Path.Combine(Path.Combine(Path.Combine(UpdateAndModelsTests.StandInFolder(), "models3d"), "mivanex"), szModel)), "the server is asked for " & szModel)
     End Sub
 
 End Class
