@@ -69,7 +69,6 @@ Friend Class frmMagXConfiguration
                 chkGr2_0LightSource, chkGr2_1FiberGuide, chkGr2_2FiberAdapter, chkGr2_3IllumTube)
         SystemMagXConfiguration.SetupCtrlsGr3ListFilters(lstGr3FilterPair)
         SystemMagXConfiguration.SetupCtrlsGr4ListMoverAct(lstGr4MoverAct)
-        SystemMagXConfiguration.SetupCtrlsGr4ListMoverAuto(lstGr4MoverAuto)
         szCACurr = SystemMagXConfiguration.Gr5CATypePartCodeSelected(Requirements.ReqsGetLINOCameraAdapter())
         SystemMagXConfiguration.Gr5CASubsetPrep(mlSystem)
         SystemMagXConfiguration.Gr5CATypePartCodeSet(Requirements.ReqsGetLINOCameraAdapter(), szCACurr)
@@ -122,8 +121,9 @@ Friend Class frmMagXConfiguration
 
     ''' <summary>
     ''' Shows the module's options in the controls and enables each group as the base unit allows.
-    ''' The mount list is built again because its rows depend on the base unit. Run with the state
-    ''' at 1, so that the selections made here are not taken as user changes.
+    ''' The mount and autofocus lists are built again because their rows depend on the base unit
+    ''' and the actuator. Run with the state at 1, so that the selections made here are not taken
+    ''' as user changes.
     ''' </summary>
     Private Sub UpdateCtrls()
         Dim szBaseUnit As String = SystemMagXConfiguration.Gr1BaseUnit
@@ -158,6 +158,7 @@ Friend Class frmMagXConfiguration
         '*** Gr4 movers: list row = actuator, autofocus
         lstGr4MoverAct.SelectedIndex = SystemMagXConfiguration.Gr4MoverActuator
         lstGr4MoverAct.Enabled = SystemMagXConfiguration.RuleBaseUnitAllowGr4MoverAct(szBaseUnit)
+        SystemMagXConfiguration.SetupCtrlsGr4ListMoverAuto(lstGr4MoverAuto)
         lstGr4MoverAuto.SelectedIndex = SystemMagXConfiguration.Gr4MoverAutofocus
         lstGr4MoverAuto.Enabled = SystemMagXConfiguration.RuleBaseUnitGr4AutoIsSelectable()
 

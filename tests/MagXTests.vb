@@ -19,6 +19,7 @@ Public Class MagXTests
     Private Const PART_FIBER_ADAPTER_9MM As String = "G192-043-000"
     Private Const PART_FILTER_POLARIZ As String = "G192-080-919"
     Private Const PART_MOVER_PIEZO As String = "4401-535-822-01"
+    Private Const PART_AUTOFOCUS_PIEZO As String = "2421-004-274-00"
     Private Const PART_X95_CARRIER As String = "G192-080-912"
     Private Const PART_DARKFIELD As String = "G192-044-901"
 
@@ -285,6 +286,8 @@ Public Class MagXTests
                                       frm.lstGr4MoverAct.SelectedIndex = SystemMagXConfiguration.OrderGr4MoverAct.ORDER_MOVE_ACT_1_PIEZO
                                       lstAfter = PartsShown(frm)
                                       Assert.Contains(PART_MOVER_PIEZO, lstAfter)
+                                      ' the autofocus row offers the piezo actuator's autofocus
+                                      Assert.StartsWith(PART_AUTOFOCUS_PIEZO, frm.lstGr4MoverAuto.GetItemText(frm.lstGr4MoverAuto.Items(1)))
                                       aszSteps.Add("4")
 
                                       ' 5 camera adapter: another part of the same adapter type
