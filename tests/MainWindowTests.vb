@@ -23,6 +23,8 @@ Public Class MainWindowTests
     ' the Mivanex zoom and lower module parts of fixed magnification without illumination
     Private Const PART_MIVANEX_APERTURE_SET As String = "35-07-20-000"
     Private Const PART_MIVANEX_LFM_BASIC As String = "35-01-00-000"
+    ' the coaxial light's LED illuminator
+    Private Const PART_MIVANEX_COAX_LED As String = "35-07-50-000"
 
     ''' <summary>The coaxial light options may be set up only once a run.</summary>
     Private Shared mbCoax532Done As Boolean = False
@@ -82,17 +84,21 @@ Public Class MainWindowTests
         SystemMagXConfiguration.Gr5CATypesAllPartCodeSetDefNew()
         SystemMivanexConfiguration.Mivanex_PartDescDictionarySetup()
         SystemMivanexConfiguration.ConfigMakeNew()
+        Coax532SetUp()
+        SystemStandardSetup.SLS_SearchParamsInit()
+    End Sub
+
+    ''' <summary>
+    ''' Sets up the coaxial light options once a run, as Old_Main does (a second set-up stops half
+    ''' way on a repeated key and leaves the LED chain empty), then gives the configuration made
+    ''' before this call their defaults, as Old_Main's set-up leaves them.
+    ''' </summary>
+    Friend Shared Sub Coax532SetUp()
         If Not mbCoax532Done Then
-            Try
-                SystemMivanexConfigIllum532.InitMivanexLightOptionsCoax532()
-            Catch ex As ArgumentException
-                ' set up already in this run, by another test class (its keys are added only once)
-            End Try
+            SystemMivanexConfigIllum532.InitMivanexLightOptionsCoax532()
             mbCoax532Done = True
         End If
-        ' the coaxial light's defaults, as Old_Main's set-up leaves them
         SystemMivanexConfigIllum532.ResetMivanexCoaxOptionsToDefault532()
-        SystemStandardSetup.SLS_SearchParamsInit()
     End Sub
 
     ''' <summary>
@@ -394,30 +400,19 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>
-    ''' The Mivanex configurator's New: after a 7:1 zoom and coaxial light were chosen, the parts
-    ''' list holds the parts of the options New shows (fixed magnification, no illumination), and
-    ''' coaxial light chosen then lists the parts it lists on the configurator's first opening.
+    ''' Opens the Mivanex configurator, as the main window does, on the 0.4x/0.6x Mivanex result
+    ''' clicked in the results grid, runs actShown once it is shown, closes it and throws what
+    ''' actShown threw.
     ''' </summary>
-    <Fact>
-    Public Sub MivanexConfiguratorNew_PartsFollowTheOptionsShown()
+    Private Shared Sub MivanexConfiguratorUse(ByVal actShown As Action(Of frmMivanexConfiguration))
         Dim frm As frmMain = MainWindowOpen()
         Dim lSystem As Integer = ResultClick(frm, PART_LENS_MIVANEX_04_06)
         Dim frmConfig As New frmMivanexConfiguration
-        Dim lstParts As New List(Of String)
-        Dim lstCoaxFirst As New List(Of String)
         Dim exDialog As Exception = Nothing
 
         AddHandler frmConfig.Shown, Sub(sender As Object, e As EventArgs)
                                         Try
-                                            frmConfig.lstConfigTypeLighting.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX
-                                            lstCoaxFirst = MivanexPartsListed(frmConfig)
-                                            frmConfig.lstConfigTypeZM_Br1.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM.ZOOM7
-                                            frmConfig.tlbbuNewConfig.PerformClick()
-                                            Assert.Equal(SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM.FIXED, CType(frmConfig.lstConfigTypeZM_Br1.SelectedIndex, SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM))
-                                            Assert.Equal(SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.NONE, CType(frmConfig.lstConfigTypeLighting.SelectedIndex, SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING))
-                                            lstParts = MivanexPartsListed(frmConfig)
-                                            frmConfig.lstConfigTypeLighting.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX
-                                            Assert.Equal(lstCoaxFirst, MivanexPartsListed(frmConfig))
+                                            actShown(frmConfig)
                                         Catch ex As Exception
                                             exDialog = ex
                                         End Try
@@ -425,10 +420,6 @@ Public Class MainWindowTests
                                     End Sub
         frmConfig.Display(lSystem)
         If exDialog IsNot Nothing Then Throw exDialog
-        Assert.Contains(PART_MIVANEX_APERTURE_SET, lstParts)
-        Assert.Contains(PART_MIVANEX_LFM_BASIC, lstParts)
-        Assert.DoesNotContain(SystemMivanexConfiguration.OPTM_GR3_ZOOMMOD_7_1_MANUAL, lstParts)
-        Assert.DoesNotContain(SystemMivanexConfiguration.OPTM_GR4_LFMOD_COAXILLUM, lstParts)
     End Sub
 
     ''' <summary>
@@ -444,27 +435,44 @@ Public Class MainWindowTests
     End Function
 
     ''' <summary>
+    ''' The Mivanex configurator's New: after a 7:1 zoom and coaxial light were chosen, the parts
+    ''' list holds the parts of the options New shows (fixed magnification, no illumination), and
+    ''' coaxial light chosen then lists the parts it lists on the configurator's first opening.
+    ''' </summary>
+    <Fact>
+    Public Sub MivanexConfiguratorNew_PartsFollowTheOptionsShown()
+        Dim lstParts As New List(Of String)
+
+        MivanexConfiguratorUse(Sub(frmConfig As frmMivanexConfiguration)
+                                   Dim lstCoaxFirst As List(Of String)
+                                   frmConfig.lstConfigTypeLighting.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX
+                                   lstCoaxFirst = MivanexPartsListed(frmConfig)
+                                   Assert.Contains(PART_MIVANEX_COAX_LED, lstCoaxFirst)
+                                   frmConfig.lstConfigTypeZM_Br1.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM.ZOOM7
+                                   frmConfig.tlbbuNewConfig.PerformClick()
+                                   Assert.Equal(SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM.FIXED, CType(frmConfig.lstConfigTypeZM_Br1.SelectedIndex, SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_ZOOM))
+                                   Assert.Equal(SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.NONE, CType(frmConfig.lstConfigTypeLighting.SelectedIndex, SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING))
+                                   lstParts = MivanexPartsListed(frmConfig)
+                                   frmConfig.lstConfigTypeLighting.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX
+                                   Assert.Equal(lstCoaxFirst, MivanexPartsListed(frmConfig))
+                               End Sub)
+        Assert.Contains(PART_MIVANEX_APERTURE_SET, lstParts)
+        Assert.Contains(PART_MIVANEX_LFM_BASIC, lstParts)
+        Assert.DoesNotContain(SystemMivanexConfiguration.OPTM_GR3_ZOOMMOD_7_1_MANUAL, lstParts)
+        Assert.DoesNotContain(SystemMivanexConfiguration.OPTM_GR4_LFMOD_COAXILLUM, lstParts)
+    End Sub
+
+    ''' <summary>
     ''' A part's "Download" in the Mivanex configurator's parts grid asks the server for a model
     ''' file that the stand-in serves.
     ''' </summary>
     <Fact>
     Public Sub MivanexConfiguratorDownload_AsksForAFileTheServerHolds()
-        Dim frm As frmMain = MainWindowOpen()
-        Dim lSystem As Integer = ResultClick(frm, PART_LENS_MIVANEX_04_06)
-        Dim frmConfig As New frmMivanexConfiguration
         Dim szModel As String = ""
-        Dim exDialog As Exception = Nothing
 
-        AddHandler frmConfig.Shown, Sub(sender As Object, e As EventArgs)
-                                        Try
-                                            szModel = MagXTests.ModelFileRequested(frmConfig.grdPartsList, 4, 9, PART_MIVANEX_LFM_BASIC)
-                                        Catch ex As Exception
-                                            exDialog = ex
-                                        End Try
-                                        frmConfig.Close()
-                                    End Sub
-        frmConfig.Display(lSystem)
-        If exDialog IsNot Nothing Then Throw exDialog
+        MivanexConfiguratorUse(Sub(frmConfig As frmMivanexConfiguration)
+                                   szModel = MagXTests.ModelFileRequested(frmConfig.grdPartsList, 4, 9, PART_MIVANEX_LFM_BASIC)
+                               End Sub)
         Assert.True(File.Exists(Path.Combine(Path.Combine(Path.Combine(UpdateAndModelsTests.StandInFolder(), "models3d"), "mivanex"), szModel)), "the server is asked for " & szModel)
     End Sub
 

@@ -15,8 +15,6 @@ Public Class SettingsAndProjectFileTests
     Private Const NOTES As String = "Line one, ""2/3"" sensor" & vbCrLf & "Line two 100%"
 
     Private ReadOnly mszFolder As String
-    ''' <summary>The coaxial light options may be set up only once a run.</summary>
-    Private Shared mbCoax532Done As Boolean = False
 
     Public Sub New()
         mszFolder = Path.Combine(Path.GetTempPath(), "ValteLixTests_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
@@ -30,14 +28,7 @@ Public Class SettingsAndProjectFileTests
         SystemMagXConfiguration.Gr5CATypesAllPartCodeSetDefNew()
         SystemMivanexConfiguration.Mivanex_PartDescDictionarySetup()
         SystemMivanexConfiguration.ConfigMakeNew()
-        If Not mbCoax532Done Then
-            Try
-                SystemMivanexConfigIllum532.InitMivanexLightOptionsCoax532()
-            Catch ex As ArgumentException
-                ' set up already in this run, by another test class (its keys are added only once)
-            End Try
-            mbCoax532Done = True
-        End If
+        MainWindowTests.Coax532SetUp()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
