@@ -425,6 +425,13 @@ Module FormFormat
         ' Draw string
         g.DrawString(strTitle, tab_font, brush_background, rec_text_back, sf)
 
+        ' Release the drawing objects created for this header
+        If Not (tab_font Is selectedTab.Font) Then tab_font.Dispose()
+        sf.Dispose()
+        brush_text.Dispose()
+        brush_background.Dispose()
+        brush_bottom.Dispose()
+
     End Sub
 
 #End Region
@@ -524,7 +531,7 @@ Module FormFormat
                 ' A zero nColHeadHeightPix leaves the grid's existing header height sizing
                 ' unchanged.
                 .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.DisableResizing
-                .ColumnHeadersHeight = 30
+                .ColumnHeadersHeight = nColHeadHeightPix
             End If
 
             ' Set row header alignment
