@@ -101,6 +101,7 @@ Module LensOM
             sMagMax = tLens.sMagMax
             ' Ten steps give up to 11 rows. For example, min -1 and max 0 give a step of 0.1.
             sMagStep = (sMagMax - sMagMin) / 10
+            If sMagStep = 0 Then sMagStep = 1
             szTmp = szTmp & "Mag" & vbTab & "EFL" & vbTab & "HH'" & vbTab & "H'd" & vbTab & "Length" & vbCrLf
             '== display at eqispaced intervals
             szTmp = szTmp & "  equispaced magnifications from min to max:" & vbCrLf
@@ -691,6 +692,7 @@ Public Function getOMLensHEFLOffset(ByRef tLens As LensData) As Single
         End If
         szFileName = szAppPath & "CCD5sp.txt"
         '
+        Try
         If Dir(szFileName) <> "" Then
 
             FileOpen(LENSES_FILE_NOS, szFileName, OpenMode.Input)
@@ -714,7 +716,9 @@ Public Function getOMLensHEFLOffset(ByRef tLens As LensData) As Single
             Loop
 
         End If
-        FileClose(LENSES_FILE_NOS)
+        Finally
+            FileClose(LENSES_FILE_NOS)
+        End Try
 
     End Sub
     '
