@@ -164,7 +164,7 @@ Module Models3DMultiple
         If mszModels3DBackupPath Is Nothing Then mszModels3DBackupPath = ""
         If mszModels3DBackupPath.Trim = "" Then
             Dim c() As Char = "\"
-            mszModels3DBackupPath = mszModels3DPath.TrimEnd(c)
+            mszModels3DBackupPath = Model3DFilePathLocal().TrimEnd(c)
             mszModels3DBackupPath = FolderCorrectEnd(mszModels3DBackupPath & FILES3D_PC_FOLDER_NAME_BACKUP)
         End If
         Return mszModels3DBackupPath
@@ -181,8 +181,8 @@ Module Models3DMultiple
         szI = ""
         'these are local ie. on the user's PC
         Dim szPath3DModels As String = Model3DFilePathLocal()
-        ' Must follow the call above, because the backup path is built from mszModels3DPath, which
-        ' Model3DFilePathLocal fills from the saved setting on first use.
+        ' The backup path is built from the local models path, which Model3DFilePathLocal fills
+        ' from the saved setting on first use.
         Dim szPath3DModelsBackup As String = Model3DFilePathLocalBackup(file3DFamily)
         Try
             If Not My.Computer.FileSystem.DirectoryExists(szPath3DModels) Then My.Computer.FileSystem.CreateDirectory(szPath3DModels)
