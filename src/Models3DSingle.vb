@@ -220,6 +220,7 @@ Module Models3DSingle
             client.DownloadFileAsync(uri, mszPathFileLocal)
         Catch ex As Exception
             zzDownloadFileByWebClient = False
+            MsgBox("Unable to download " & mszFile & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Information, "Download Failed")
         End Try
     End Function
 
@@ -245,15 +246,19 @@ Module Models3DSingle
     End Sub
 
     ''' <summary>
-    ''' Success is judged only from progress events. If none arrived, mnBytesInFile stays 0 and the
-    ''' download is reported as failed. The local file is deleted only when the failure flag was
-    ''' set.
+    ''' Success is judged from progress events and the completion status. If no progress event
+    ''' arrived, mnBytesInFile stays 0 and the download is reported as failed. The local file is
+    ''' deleted only when the failure flag was set.
     ''' </summary>
     Private Sub zzclient_DownloadCompleted(ByVal sender As Object, ByVal e As AsyncCompletedEventArgs)
         Dim b As Boolean
+        If e.Error IsNot Nothing OrElse e.Cancelled Then mbFailedDownload = True
         If mbFailedDownload Or mnBytesInFile <= 0 Then
             If mbFailedDownload Then
-                System.IO.File.Delete(mszPathFileLocal)
+                Try
+                    System.IO.File.Delete(mszPathFileLocal)
+                Catch ex As Exception
+                End Try
             End If
             b = (MsgBox("Unable to download " & mszFile & vbCrLf & vbCrLf & "Do you want to try alternative method", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Download Failed") = MsgBoxResult.Yes)
             If b Then
@@ -268,8 +273,8 @@ Module Models3DSingle
     Private Function DownloadFileByShell(ByVal szPathFileRemote As String) As Boolean
         Dim lRet As Long
         lRet = ShellExecute(0, "open", szPathFileRemote, "", "", 1)
-        ' ShellExecute returns a value above 32 on success and a small error code on failure.
-        If lRet < 32 Then ' error occured
+        ' ShellExecute returns a value above 32 on success and an error code of 32 or less on failure.
+        If lRet <= 32 Then ' error occured
             MsgBox("unable to download " & szPathFileRemote, vbInformation)
         End If
     End Function
