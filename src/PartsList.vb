@@ -219,10 +219,10 @@ Module PartsList
     Public Function PartsListNos() As Integer
         Try
             ' This is the highest index, not a count, and callers loop 0 To this value inclusive.
-            ' When nothing has been loaded the array is Nothing, and the Catch returns 0.
+            ' When nothing has been loaded the array is Nothing, and the Catch returns -1.
             Return mtPartList.GetUpperBound(0)
         Catch
-            Return 0
+            Return -1
         End Try
     End Function
 
@@ -648,10 +648,10 @@ Module PartsList
 
                     ' With the "open" verb, the file opens in the program associated with .pdf. A
                     ' show value of 1 asks for a normal window. ShellExecute returns a value above
-                    ' 32 on success and a smaller error code on failure.
+                    ' 32 on success and an error code of 32 or less on failure.
                     nResp = ShellExecute(0, "open", szPathFile, "", "", 1)
 
-                    If nResp < 32 Then
+                    If nResp <= 32 Then
                         ' something has gone wrong
                         MsgBox("unable to load " & mtPartList(nItem).szPDF & " from " & szDir, vbInformation)
                     End If
@@ -753,7 +753,7 @@ Module PartsList
 
             nResp = ShellExecute(0, "open", szDir & szField, "", "", 1)
 
-            If nResp < 32 Then
+            If nResp <= 32 Then
                 ' something has gone wrong
                 MsgBox("unable to load " & szField & " from " & szDir, vbInformation)
             End If
@@ -861,7 +861,8 @@ Module PartsList
             Catch
                 ' Any exception in the loop lands here, not only a duplicate key. A non-numeric
                 ' type field or a Split/CInt failure gets the same message.
-                MsgBox(mtPartList(nPos).szPartCode & ": duplicate item in file partslist5.txt")
+                FileClose(freeIndex)
+                MsgBox(If(nPos >= 0, mtPartList(nPos).szPartCode, "") & ": duplicate item in file partslist5.txt")
                 Exit Sub
             End Try
 
@@ -945,7 +946,7 @@ Module PartsList
             ' Indexes continue from the main file's records, so this must run after
             ' PartsListDataRead. The code keys in mcolParts must not repeat any code from
             ' partslist5.txt.
-            nPos = mtPartList.Count - 1 ' continue after the records read from the main parts file.
+            nPos = PartsListNos() ' continue after the records read from the main parts file.
             Try
                 FileOpen(freeIndex, szDir, OpenMode.Input)
 
@@ -997,7 +998,8 @@ Module PartsList
                 FileClose(nColz)
                 mbHasPartData = True
             Catch
-                MsgBox(mtPartList(nPos).szPartCode & ": duplicate item in file partslistMivanex53.txt")
+                FileClose(freeIndex)
+                MsgBox(If(nPos >= 0, mtPartList(nPos).szPartCode, "") & ": duplicate item in file partslistMivanex53.txt")
                 Exit Sub
             End Try
         End If
