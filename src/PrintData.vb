@@ -358,6 +358,7 @@ Module PrintData
 
                     Case CyneTiaLensType.enLT_Mivanex
                         PrintPage02Mivanex(objGraphics, rectMargin, lSystem, szFontName, sFontSize, penBorder, szPageNos)
+                        PenDispose(penBorder)
                         e.HasMorePages = True
                 End Select
 
@@ -409,6 +410,7 @@ Module PrintData
         If fontTest.Name = szFontNameTest Then
             szFontName = szFontNameTest
         End If
+        fontTest.Dispose()
     End Sub
 
     Private Sub PenDispose(ByRef borderPen As Pen)
@@ -1440,6 +1442,7 @@ Module PrintData
                       Brushes.Bisque)
 
         schemPen.Dispose()
+        fontSchem.Dispose()
 
     End Sub
 
@@ -3268,6 +3271,7 @@ Module PrintData
                                                            mcolourRalvefenPale, _
                                                            Drawing2D.LinearGradientMode.BackwardDiagonal)
         PrintRectFill(objGraphics, rectFoot, brushFill)
+        brushFill.Dispose()
 
         PrintRect(objGraphics, rectFoot, penBorder)
 
