@@ -247,6 +247,7 @@ Partial Module RelCost
 
 ' A read error ends the load silently. Entries added before the error remain available to GetCost.
 NoPricingFile_Camera:
+        FileClose(nFile)
     End Sub
 
     '   ======================================================================================
@@ -308,6 +309,7 @@ NoPricingFile_Camera:
 ' Any read error, including a last record with fewer than four fields, ends up here and clears the
 ' flag. Prices added before the error stay in mcolCost.
 NoPricingFile:
+        FileClose(nFile)
         mbHasCostData = False
     End Sub
 
@@ -744,9 +746,9 @@ NoPricingFile:
             '           model
             '           assume one partno per tube
             szModel = Trim(PartsList.PartListModel3D(szPartNos))
-            ' Each tube adds its price times its unit count, so 2 units at 15 add 30. A part with
-            ' no price adds 0.
-            sImportCost += GetCost(szPartNos) * CInt(exttubes(i).nUnits)
+            ' Each tube's row shows its price times its unit count, so 2 units at 15 show 30. A
+            ' part with no price shows 0.
+            sImportCost = GetCost(szPartNos) * CInt(exttubes(i).nUnits)
 
             '           output cost
             szParts(0) = "Extension Tube"
@@ -1181,7 +1183,7 @@ NoPricingFile:
             '           output cost
             szDesc &= szDescActualPartNos _
                     & vbTab & "Extension Tube" & vbTab & CInt(exttubes(i).nUnits) & "x" _
-                    & vbTab & GetCurrSymb() & sCost & vbCrLf
+                    & vbTab & GetCurrSymb() & (GetCost(szPartNos) * CInt(exttubes(i).nUnits)) & vbCrLf
         Next i
 
         Return (CStr(sCost))
