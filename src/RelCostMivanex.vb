@@ -44,6 +44,7 @@ Module RelCostMivanex
         'Open cost file
         If sz = PRICES_FILE Then
             FileOpen(nFh, szFileSrch, OpenMode.Input, OpenAccess.Default, OpenShare.Default, -1)
+            Try
 
             'CAD:first line does not give us what we need for multiple currencies
             szLine = LineInput(nFh)
@@ -65,7 +66,9 @@ Module RelCostMivanex
 
                 AddCostForItem(szCurrency, a)
             Loop
-            FileClose(nFh)
+            Finally
+                FileClose(nFh)
+            End Try
             mbHasCostData = True
         End If
 
