@@ -115,8 +115,8 @@ ByVal TargetWidth As Integer) As Drawing.Image
 
         Dim objCompPic As System.Drawing.Image = Nothing
 
-        ' The image that the other overload loads is dropped here, because its objCompPic
-        ' parameter is ByVal.
+        ' The image that the other overload loads is released there and never reaches here,
+        ' because its objCompPic parameter is ByVal.
         Return MX_DrawChkResourcePresent(szDrgKey, objCompPic)
 
     End Function
@@ -132,6 +132,7 @@ ByVal TargetWidth As Integer) As Drawing.Image
         objCompPic = CType((My.Resources.ResourceManager.GetObject(szDrgKey)), Drawing.Image)
 
         If objCompPic IsNot Nothing Then
+            objCompPic.Dispose()
             Return True         ' got it, return
         Else
             Return False        ' failed, done
