@@ -455,11 +455,17 @@ Partial Module SystemMagXConfiguration
                     End If
                     MX_DrawStoreSubGraphicsCoords(sPartno, lDelXstart, lDelYscaleStart, lDelYNoScaleStart)
                     nCurrentHt = MX_DrawGetDrgDim(sPartno).lHeight
+                    bItemAbove = True
                 End If
             End If
             If bAdaptAtfOrAuto Then
-                lDelYscaleStart = lDelYscaleStart + nCurrentHt
-                lDelYNoScaleStart = lDelYNoScaleStart + PIC_GAP_VERT_TEXT_2L
+                If bItemAbove Then
+                    lDelYscaleStart = lDelYscaleStart + nCurrentHt
+                    lDelYNoScaleStart = lDelYNoScaleStart + PIC_GAP_VERT_TEXT_2L
+                Else
+                    lDelYscaleStart = 0
+                    lDelYNoScaleStart = nYStart + nCol2Tops
+                End If
                 If RuleBaseUnitNeedsAdapterATFKit() Then
                     sPartno = MAGX_BASE_UNIT_ROT_ATF_KIT
                     MX_DrawStoreSubGraphicsCoords(sPartno, lDelXstart, lDelYscaleStart + nAtfKitOffset, lDelYNoScaleStart)
