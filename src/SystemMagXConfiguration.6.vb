@@ -406,8 +406,9 @@ Partial Module SystemMagXConfiguration
         ' CNV_INDEX_LIST_TO_VBCOL performs the conversion, so callers pass list positions, never
         ' Collection indexes.
         Dim nItemInVBCollection As Integer = nItemInList + CNV_INDEX_LIST_TO_VBCOL
-        ' A position past the end returns an empty part code instead of raising an error.
-        If nItemInVBCollection <= colToChk.Count() Then
+        ' A position outside the list, such as -1 for no selection, returns an empty part code
+        ' instead of raising an error.
+        If nItemInVBCollection >= 1 AndAlso nItemInVBCollection <= colToChk.Count() Then
             GetPartCodeForListItem = colToChk.Item(nItemInVBCollection)
         Else
             GetPartCodeForListItem = ""
