@@ -34,10 +34,15 @@ Partial Module SystemMagXConfiguration
         rRectPict = picDrawing.ClientRectangle
         ' A Bitmap cannot be created with zero or negative size. On this exit, bitmapPartsDrg and
         ' the picture keep their previous values.
-        If rRectPict.Width <= 0 Or rRectPict.Height <= 0 Then Exit Sub
+        If rRectPict.Width <= 0 Or rRectPict.Height <= 0 Then
+            objFont.Dispose()
+            Exit Sub
+        End If
 
         ' A new bitmap is made on each call at the current client size, so a resized box gets a
         ' matching image.
+        Dim imgPrev As Image = picDrawing.Image
+        Dim bmpPrev As Bitmap = bitmapPartsDrg
         bitmapPartsDrg = New Bitmap(rRectPict.Width, rRectPict.Height)
         objGraphicsPartsDrg = System.Drawing.Graphics.FromImage(bitmapPartsDrg)
         ' A new bitmap starts transparent, and white gives the drawing its paper background.
@@ -57,8 +62,10 @@ Partial Module SystemMagXConfiguration
             nYPosnObjective, nYPosnBaseUnit, nYPosnSuspension, objGraphicsPartsDrg, br, objFont)
 
         ' The bitmap stays in use by the box and is also returned through bitmapPartsDrg. Only the
-        ' Graphics and the font are disposed below.
+        ' Graphics, the font and the replaced images are disposed below.
         picDrawing.Image = bitmapPartsDrg
+        If imgPrev IsNot Nothing Then imgPrev.Dispose()
+        If bmpPrev IsNot Nothing AndAlso bmpPrev IsNot imgPrev Then bmpPrev.Dispose()
 
         '*** release resources
         objFont.Dispose()
