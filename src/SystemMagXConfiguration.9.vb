@@ -304,7 +304,7 @@ Partial Module SystemMagXConfiguration
         Dim sCost As Single = RelCost.GetCost(szPartNos)
 
         ' Without a drawing resource, the part is swapped for the default picture. From here on,
-        ' the dims lookup and both text labels use the default key. Only the caption and cost keep
+        ' the dims lookup and the part number label use the default key. Only the caption and cost keep
         ' the requested part.
         If Not MX_DrawChkResourcePresent(szItemKey) Then
             szPartNos = MAGX_DEFAULT_PIC
@@ -410,7 +410,7 @@ Partial Module SystemMagXConfiguration
         lXOffsetText = CInt(lXOffsetAbsolute + (DrgInfo.lWidth / 2 * sSF))
         MX_DrawText(szPartNos, objGraphicsPartsDrg, objFont, objBrush, lXOffsetText, lYAxisTextList, StringAlignment.Center)
         lYAxisTextList = lYAxisTextList + lYFontSize
-        MX_DrawText(MagX_PartDesc(szPartNos), objGraphicsPartsDrg, objFont, objBrush, lXOffsetText, lYAxisTextList, StringAlignment.Center)
+        MX_DrawText(szCaption, objGraphicsPartsDrg, objFont, objBrush, lXOffsetText, lYAxisTextList, StringAlignment.Center)
         ' A third line is drawn only for non-blank extra text, two line heights below the first.
         If Not (szExtraLine.Trim = "") Then
             Dim lYAxisTextList_NOTUSED As Long = lYAxisTextList + lYFontSize
