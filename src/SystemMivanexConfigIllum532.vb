@@ -127,7 +127,7 @@ Module SystemMivanexConfigIllum532
                 ' Any out-of-range entry stops decoding. Picks applied before it are kept.
                 If nItemPosn < 0 Or nItemPosn > nBranchLenMAX Then Exit Sub
                 nItemChoice = szItemCodeDetails(1)
-                nChoicesMax = tCoaxOptions0.tCoaxOptions(nItemPosn).nItemChoicesNos
+                nChoicesMax = tCoaxOptions0.tCoaxOptions(nItemPosn).nItemChoicesNos - 1
                 If nItemChoice < 0 Or nItemChoice > nChoicesMax Then Exit Sub
                 SysLightCoax532ItemChoice(j, nItemPosn) = nItemChoice               ' j is branch btw 0, 1, 2
             End If
