@@ -663,14 +663,20 @@ Partial Module SystemMivanexConfiguration
     Public Sub AccessoryListChkMirrorPrismOGLvl4( _
             ByRef listAccessLvl4 As List(Of SystemMivanexConfiguration.MivanexAccessory))
         Dim eCurrHand As MIVANEX_ACCESS_HANDEDNESS = MIVANEX_ACCESS_HANDEDNESS.NONE
+        Dim nCtr As Integer
 
         If AccessoryListContains(listAccessLvl4, OPTM_ACCESSORY_MIRROR_CUBE_CUST_MICROOG) Then
             If (AccessoryListContains(listAccessLvl4, OPTM_ACCESSORY_MIRROR_CUBE_ADAPTER)) Then
                 AccessoryListRemoveAll(listAccessLvl4, OPTM_ACCESSORY_MIRROR_CUBE_ADAPTER)
             End If
-            ' Handedness is read from the first entry left after the adapter is removed. The list
+            ' Handedness is read from the first custom cube entry. The list
             ' cannot be empty here because it holds the custom cube.
-            eCurrHand = listAccessLvl4.Item(0).nHand
+            For nCtr = 0 To listAccessLvl4.Count - 1
+                If (listAccessLvl4.Item(nCtr).szPartCode = OPTM_ACCESSORY_MIRROR_CUBE_CUST_MICROOG) Then
+                    eCurrHand = listAccessLvl4.Item(nCtr).nHand
+                    Exit For
+                End If
+            Next nCtr
             AccessoryListRemoveAll(listAccessLvl4, OPTM_ACCESSORY_MIRROR_CUBE_CUST_MICROOG)
             ' The adapter always gets no handedness.
             AccessoryListAdd(listAccessLvl4, OPTM_ACCESSORY_MIRROR_CUBE_ADAPTER, MIVANEX_ACCESS_HANDEDNESS.NONE, True)
