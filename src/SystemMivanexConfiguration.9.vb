@@ -170,8 +170,8 @@ Module SystemMivanexConfiguration
             szSection = MX_SysTextPrepLight(nTextAmount, MIVANEX_SYS_LIGHT.COAXIAL)
             ' An empty section adds neither a separator nor a letter, so a light with no parts
             ' leaves the text unchanged.
-            If Not (szSys = "") And Not (szSection = "") Then
-                szSys &= vbNewLine & vbNewLine
+            If Not (szSection = "") Then
+                If Not (szSys = "") Then szSys &= vbNewLine & vbNewLine
                 szSection = Chr(65 + nSection) & ") " & szSection
                 nSection += 1
             End If
@@ -182,8 +182,8 @@ Module SystemMivanexConfiguration
         'RING LIGHT
         If HasSysGotLighting() And Not (SysLightUserSuppliedKit(MIVANEX_SYS_LIGHT.RING)) Then
             szSection = MX_SysTextPrepLight(nTextAmount, MIVANEX_SYS_LIGHT.RING)
-            If Not (szSys = "") And Not (szSection = "") Then
-                szSys &= vbNewLine & vbNewLine
+            If Not (szSection = "") Then
+                If Not (szSys = "") Then szSys &= vbNewLine & vbNewLine
                 szSection = Chr(65 + nSection) & ") " & szSection
                 nSection += 1
             End If
