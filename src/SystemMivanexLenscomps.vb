@@ -83,6 +83,7 @@ Module SystemMivanexLensComps
 				szCompMess = szCompMess & vbTab & " ok" & vbCrLf
 			Else
 				szCompMess = szCompMess & vbTab & " BADMATCH :-(" & vbCrLf & vbCrLf
+				tLCNew(i).sNA = 0
 			End If
 
 		Next
