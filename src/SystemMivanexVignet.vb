@@ -166,6 +166,9 @@ Partial Module SystemMivanexVignet
             nXRect = CInt(nXRect + nWidthRect + 10)
         Next
         sY += FOV_HGT
+        objFont.Dispose()
+        objFontSmall.Dispose()
+        objPen.Dispose()
     End Sub
 
 
@@ -274,6 +277,7 @@ Partial Module SystemMivanexVignet
         ' objBrush is the shared Brushes.Black and must not be disposed with the fonts.
         objFont.Dispose()
         objFontSmall.Dispose()
+        objPen.Dispose()
         objGraphicsFOV.Dispose()
     End Sub
 
@@ -366,6 +370,7 @@ Partial Module SystemMivanexVignet
             bForPrintout, rectPictOuter, rectPictMid, stringFormat, bTextOverDrg)
 
         End If
+        stringFormat.Dispose()
 
         If bForPrintout Then
         Else
@@ -440,7 +445,7 @@ Partial Module SystemMivanexVignet
         nHgt = CInt((nBottom - nTop) * vigUsrZoomMagFac)
         nTop = nBottom - nHgt
         nWdth = 0 + 3
-        Dim rect3 As Rectangle = New Rectangle(0, nTop, nWdth, nHgt)
+        Dim rect3 As Rectangle = New Rectangle(rectPictOuter.Left, nTop, nWdth, nHgt)
         Return (rect3)
 
     End Function
@@ -770,9 +775,11 @@ Partial Module SystemMivanexVignet
             ' The screen uses a faint hatch as the background; the printout uses a solid fill.
             Dim brushHatch1 As New Drawing2D.HatchBrush(Drawing2D.HatchStyle.BackwardDiagonal, Color.FromArgb(25, 0, 0, 0), Color.FromArgb(255, 255, 255, 255))
             objGraphicsFOV.FillRectangle(brushHatch1, rectPictInner)
+            brushHatch1.Dispose()
         Else
             Dim brushSolid As New SolidBrush(SystemMivanexConfiguration.MIVANEX_GREEN_LITE)
             objGraphicsFOV.FillRectangle(brushSolid, rectPictInner)
+            brushSolid.Dispose()
         End If
         Dim brushAqua As New SolidBrush(SystemMivanexConfiguration.MIVANEX_BLUE_LITE)
         Dim penGrey2 As New System.Drawing.Pen(System.Drawing.Color.DarkGray, 2)
@@ -788,6 +795,7 @@ Partial Module SystemMivanexVignet
                     Dim hbrushAqua53 As Drawing2D.HatchBrush
                     hbrushAqua53 = New Drawing2D.HatchBrush(Drawing2D.HatchStyle.Percent30, Color.FromArgb(80, 0, 0, 0), SystemMivanexConfiguration.MIVANEX_BLUE_LITE)
                     objGraphicsFOV.FillEllipse(hbrushAqua53, rectCirc)
+                    hbrushAqua53.Dispose()
                     ' On screen the tube-circle outline is dotted; on a printout it stays solid.
                     penRed.DashStyle = Drawing2D.DashStyle.Dot
                 Else
@@ -832,7 +840,11 @@ Partial Module SystemMivanexVignet
                 objGraphicsFOV.DrawEllipse(penGrey2, rectCirc)
                 objGraphicsFOV.DrawRectangle(objPen, rectSensor)
             End If
+            hbrushSalmon.Dispose()
         End If
+        brushAqua.Dispose()
+        penGrey2.Dispose()
+        penRed.Dispose()
     End Sub
 
     ''' <summary>
@@ -890,6 +902,7 @@ Partial Module SystemMivanexVignet
 
         pen3 = New Pen(color1, 4)
         objGraphicsFOV.DrawLine(pen3, cnvX(0), cnvY(0), sStartCoord, sStartCoord2)
+        pen3.Dispose()
 
         Return (sFracModulated)
     End Function
@@ -1225,6 +1238,7 @@ Partial Module SystemMivanexVignet
         sYTextTop = sYBoxTop
         sXTextMid = CSng(sXBoxLeft + rectPictMid.Width / 2)
         objGraphicsFOV.DrawString(szMsg, objFontSmall, objBrush, sXTextMid, sYTextTop, stringFormat)
+        stringFormat.Dispose()
     End Sub
 
     ''' <summary>
