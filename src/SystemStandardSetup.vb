@@ -297,6 +297,8 @@ Friend Module SystemStandardSetup
                 StandardLensSubTypesColour = Color.DarkGreen
             Case StandardSubTypes.INSPECX_L
                 StandardLensSubTypesColour = Color.Orange
+            Case StandardSubTypes.D_FINE_HR
+                StandardLensSubTypesColour = Color.Crimson
             Case StandardSubTypes.MACRO
                 StandardLensSubTypesColour = Color.MediumSpringGreen
             Case StandardSubTypes.FINAL_SPECIALS
@@ -360,10 +362,11 @@ Friend Module SystemStandardSetup
 
         szCurrLensPartCode = INICode.ReadFromINIString( _
            szSECTION_NAME, szKEY_STD_CURR_LENS, szCurrLensPartCode)
-        ' SLS_CurrLensSet returns True only when the lens changes, so the saved camera adapter is
-        ' applied only in that case. It also needs mcolStandardLensesALL to be filled first;
+        ' The saved camera adapter is applied whenever the saved part number is a standard lens,
+        ' whether or not the lens changes. This needs mcolStandardLensesALL to be filled first;
         ' otherwise no part number is found.
-        If SLS_CurrLensSet(szCurrLensPartCode) = True Then
+        SLS_CurrLensSet(szCurrLensPartCode)
+        If mcolStandardLensesALL.Contains(szCurrLensPartCode) Then
             GetCameraAdaptersForLens(mnCurrLens)
 
             Const szKEY_CAMERA_ADAPT As String = "STDSetupCamAdapt"
@@ -553,10 +556,9 @@ Friend Module SystemStandardSetup
            szSECT_STD_CAMERA_DATA, szKEY_CAMERA_DATA_USE_CAMERA_DATA, INICode.INIBoolToIntStr(mtReqs.bCD_ActivatedCameraData))
 
         With mtReqs.DCamera
-            ' This test goes through the SLS getter, which reads the main form's flag while the
-            ' current sensor is in use. STDCD_HasData above, by contrast, is always written from
-            ' this module's copy.
-            If ReqsGetCD_UsingSpecificCameraDataSLS() Then
+            ' This test uses this module's copy, the same flag written to STDCD_HasData above, so
+            ' the details are written whenever that flag is saved as set.
+            If mtReqs.bCD_UsingSpecificCameraData Then
                 Const szKEY_CAMERA_MAKER As String = "STDCDMaker"
                 INICode.WriteToINIString( _
                    szSECT_STD_CAMERA_DATA, szKEY_CAMERA_MAKER, .Maker)
