@@ -173,6 +173,7 @@ Partial Module Systems
                     StringAlignment.Center)
             End If
         End With
+        objFormat.Dispose()
     End Sub
 
     Private Sub SchematicSelDraw_AllLines(ByVal objGraphicsSch As Graphics, tSystem As SystemData, _
@@ -327,16 +328,16 @@ Partial Module Systems
         'retains the same location - the tip of the arrow head
         '-------------------------------------------------------------------------------
         nX2 = nX1 : nY2 = nY1
-        ' The tip stays at (nX1, nY1), and a stub of nWidth + 2 px runs from it in the named
-        ' direction, carrying the arrow cap at the tip. For example, width 5 LEFT at (101, 90)
-        ' draws from (101, 90) to (94, 90). A direction outside these four cases leaves a
+        ' The tip stays at (nX1, nY1), and a stub of nWidth + 2 px runs back from it, opposite the
+        ' named direction, carrying the arrow cap at the tip. For example, width 5 LEFT at (101, 90)
+        ' draws from (101, 90) to (108, 90). A direction outside these four cases leaves a
         ' zero-length line.
         Select Case dirn
             Case ARROW_DIRN.UP : nY2 += CInt(nWidth + 2)
             Case ARROW_DIRN.DOWN : nY2 -= CInt(nWidth + 2)
 
-            Case ARROW_DIRN.RIGHT : nX2 += CInt(nWidth + 2)
-            Case ARROW_DIRN.LEFT : nX2 -= CInt(nWidth + 2)
+            Case ARROW_DIRN.RIGHT : nX2 -= CInt(nWidth + 2)
+            Case ARROW_DIRN.LEFT : nX2 += CInt(nWidth + 2)
         End Select
         objGraphics.SmoothingMode = SmoothingMode.AntiAlias
         objPen.Color = colour
