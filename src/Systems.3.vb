@@ -613,7 +613,7 @@ Partial Module Systems
 						End If
 						
 						szSecCmtPT = ""
-						Call DrawEleGraphic(szDrgKey, szCaption, szSecCmtPT, szPartNos, sFocusCst, nItem, lXCuml, lXOffset, lYMid, objGraphicsPartsDrg, objBrush, objFont, False)
+						Call DrawEleGraphic(szDrgKey, szCaption, szPartNos, szSecCmtPT, sFocusCst, nItem, lXCuml, lXOffset, lYMid, objGraphicsPartsDrg, objBrush, objFont, False)
 						
 					Case ValteLixConsts.CyneTiaFocusType.NECROMANT_FOCUS_CLAMP ' 5
 						szDrgKey = SYSDRG_KEY_FCLAMP_FOCUSER
