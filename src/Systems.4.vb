@@ -167,7 +167,7 @@ Partial Module Systems
         ' If either picture is missing, only the item key gets a placeholder and the prism is not
         ' drawn.
         If (objImage Is Nothing Or objImagePrism Is Nothing) Then
-            DrawEeleGraphicNoPic(szItemKey, lWidth, lHeight, lXMid, lYMid, _
+            DrawEeleGraphicNoPic(szItemKey, lWidth, lHeight, lXMid - 40, lYMid, _
                         objGraphicsPartsDrg, objBrush, objFont)
         Else
             With objImagePrism
@@ -207,6 +207,8 @@ Partial Module Systems
             objGraphicsPartsDrg.DrawImage(objImage, lXTopLeft, lYTopLeft, lWI, lHeight)
 
         End If
+        If (Not objImage Is Nothing) Then objImage.Dispose()
+        If (Not objImagePrism Is Nothing) Then objImagePrism.Dispose()
 
     End Sub
 
@@ -256,8 +258,9 @@ Partial Module Systems
                 objImage.RotateFlip(RotateFlipType.RotateNoneFlipX)
                 objGraphicsPartsDrg.DrawImage(objImage, lXTopLeft, lYTopLeft, lWidth, lHeight)
             End If
+            objImage.Dispose()
         Else
-            DrawEeleGraphicNoPic(szItemKey, lWidth, lHeight, lXMid, lYMid, _
+            DrawEeleGraphicNoPic(szItemKey, lWidth, lHeight, lXMid - 40, lYMid, _
                         objGraphicsPartsDrg, objBrush, objFont)
         End If
 
@@ -327,6 +330,7 @@ Partial Module Systems
                 objImage.RotateFlip(RotateFlipType.RotateNoneFlipX)
                 objGraphicsPartsDrg.DrawImage(objImage, lXTopLeft, lYMid - lH)
             End If
+            objImage.Dispose()
         Else
             ' lWidth is still 0 here, so the placeholder's left edge lands at lXOffset + lXCuml.
             ' The ByRef Long argument copies 80 back into this Integer, so the spacing and
