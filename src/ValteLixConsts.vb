@@ -1052,7 +1052,7 @@ Module ValteLixConsts
                         End If
                         sTubeValsMax = VB6.CopyArray(sTubeValsMin)
                     Case CyneTiaFocusType.enFT_SmartFocus
-                        If bdDFineHRM54 Then
+                        If bdDFineHRM54 And Not bCameraAdapterM72M90M95M35TFLM48TFLII Then
                             sTubeValsMin(1) = 15
                             sTubeValsMin(2) = 24
                             sTubeValsMin(3) = 48
@@ -2060,7 +2060,7 @@ Module ValteLixConsts
             Case v5_3notes.dFineHRModule.dFM_2PR
                 Return "0703-130-823-00"
             Case Else
-                Return False
+                Return ""
         End Select
     End Function
     Public Function zGetPrismModulePartNos(ByVal bLensHasPrism As Boolean, ByVal bLensHasPrismAlt As Boolean, ByVal szLensName As String) As String
@@ -2076,7 +2076,7 @@ Module ValteLixConsts
             If bLensHasPrismAlt Then
                 Return "0703-130-825-00"
             Else
-                Return False
+                Return ""
             End If
         End If
     End Function

@@ -258,6 +258,25 @@ Public Class EnumValuesTests
     End Sub
 
     ''' <summary>
+    ''' Smart Focus for a d.fine HR M54 lens on an M72 camera adapter: the one tube on offer is the
+    ''' M72 tube, and its length is that tube's 24 mm.
+    ''' </summary>
+    <Fact>
+    Public Sub SmartFocusTubeOnM72_IsTheM72TubeWithItsLength()
+        Dim nLensType As Short = ValteLixConsts.CyneTiaLensType.enLT_CCDLargeFormat
+        Dim nCameraAdapter As Short = ValteLixConsts.CyneTiaCameraAdapt.enCA_M72
+        Dim nFocusType As Short = ValteLixConsts.CyneTiaFocusType.enFT_SmartFocus
+        Dim sTubeLenMin(6), sTubeLenMax(6) As Single
+        Dim szTubeName(6), szTubeDrgKeys(6) As String
+
+        Assert.Equal(1S, ValteLixConsts.GetExtTubeOptionsNos(nLensType, nCameraAdapter, nFocusType, False, True))
+        ValteLixConsts.GetExtTubeVals(nLensType, nCameraAdapter, nFocusType, False, sTubeLenMin, sTubeLenMax, True)
+        ValteLixConsts.GetExtTubePartNos(nLensType, nCameraAdapter, nFocusType, False, szTubeName, szTubeDrgKeys, True)
+        Assert.Equal("2408-009-135-00", szTubeName(1))
+        Assert.Equal(24.0!, sTubeLenMin(1))
+    End Sub
+
+    ''' <summary>
     ''' The saved camera adapter: C-Mount, F-Mount and S-Mount bodies have a fixed flange, the
     ''' others take a custom body depth; M72, M95 and M90 are the restricted threads.
     ''' </summary>
