@@ -44,13 +44,12 @@ Module WebEmail '4/4/09 7/5/12
         If Trim(szSubject) = "" Then
             szWebEmailAddress = "mailto:" & Customisation.CustCompanyEmailAddress()
         Else
-            szWebEmailAddress = "mailto:" & Customisation.CustCompanyEmailAddress() & "?subject=" & szSubject
+            szWebEmailAddress = "mailto:" & Customisation.CustCompanyEmailAddress() & "?subject=" & System.Uri.EscapeDataString(szSubject)
         End If
 
-        ' Line breaks and tabs are percent-encoded so they survive in the mailto link, e.g.
-        ' vbNewLine becomes %0D%0A.
-        szBody = Replace(szBody, vbNewLine, "%0D%0A")
-        szBody = Replace(szBody, vbTab, "%09")
+        ' Line breaks, tabs and the link's own signs are percent-encoded so they survive in the
+        ' mailto link, e.g. vbNewLine becomes %0D%0A and & becomes %26.
+        szBody = System.Uri.EscapeDataString(szBody)
         If Trim(szSubject) = "" Then
             szWebEmailAddress = szWebEmailAddress & "?body=" & szBody
         Else
