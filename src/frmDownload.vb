@@ -87,6 +87,9 @@ Public Class frmDownload
     Private mszFileInList As String
     Private mnBytesInFile As Long = 0
     Private mModel3DInfo As Models3DMultiple.Model3DInfo
+    Private mwcFile As WebClient = Nothing
+    Private mbCancelled As Boolean = False
+    Private mszFileLocal As String
     ''' <summary>
     ''' Downloads run one at a time: each finished download calls this again, so mnFile advances
     ''' from -1 through every model and then runs the summary branch once. The Start button is
@@ -132,12 +135,14 @@ Public Class frmDownload
                     sz3DFileDirRemote = mszRemotePath & szFileName
                 End If
                 Dim sz3DFileDirLocal As String = Models3DMultiple.Model3DFilePathLocal() & szFileName
+                mszFileLocal = sz3DFileDirLocal
                 lblCurrDownloadResults.Text = m3DModels(mnFile).szPartName & " " & Chr(9) & m3DModels(mnFile).szPartDesc
                 Models3DSingle.setSecurityProtocol()
                 Dim wcFile As WebClient = Models3DSingle.getWebClientWithCredentials()
                 AddHandler wcFile.DownloadProgressChanged, New DownloadProgressChangedEventHandler(AddressOf client_ProgressChanged)
                 AddHandler wcFile.DownloadFileCompleted, New AsyncCompletedEventHandler(AddressOf client_DownloadCompleted)
                 Dim oUri As Uri = New Uri(sz3DFileDirRemote)
+                mwcFile = wcFile
                 Try
                     wcFile.DownloadFileAsync(oUri, sz3DFileDirLocal)
                 Catch ex As Exception
@@ -196,6 +201,9 @@ Public Class frmDownload
 
     Private Sub client_ProgressChanged(ByVal sender As Object, ByVal e As Net.DownloadProgressChangedEventArgs)
         Dim lTotalSize As Double
+        If (mbCancelled) Then
+            Exit Sub
+        End If
         Try
             Dim lBytesRead As Double = Double.Parse(e.BytesReceived.ToString)
             lTotalSize = Double.Parse(e.TotalBytesToReceive.ToString)
@@ -214,9 +222,14 @@ Public Class frmDownload
     End Sub
 
     Private Sub client_DownloadCompleted(ByVal sender As Object, ByVal e As AsyncCompletedEventArgs)
+        ' A cancelled file is cut short, so it is removed as failed files are.
+        If (mbCancelled) Then
+            File.Delete(mszFileLocal)
+            Exit Sub
+        End If
         ' Failed files count too, so the total bar reaches its maximum after the last attempt.
         prgFilesTotal.Value += 1
-        If (mnBytesInFile <= 0) Then
+        If (mnBytesInFile <= 0) OrElse (e.Error IsNot Nothing) OrElse e.Cancelled Then
             FailedDownload()
         Else
         End If
@@ -244,6 +257,13 @@ Public Class frmDownload
 
     Private Sub comCancel_Click(sender As Object, e As EventArgs) Handles comCancel.Click
         Me.Close()
+    End Sub
+
+    Private Sub frmDownload_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        mbCancelled = True
+        If (mwcFile IsNot Nothing) Then
+            mwcFile.CancelAsync()
+        End If
     End Sub
 
     Private Sub frmDownload_Load(sender As Object, e As EventArgs) Handles Me.Load
