@@ -721,12 +721,13 @@ Partial Friend Class frmMain
                 sFile = Systems.GetSysDataLensPartNos(nCurrSys)
                 sLensName = Systems.GetSysDataLensName(nCurrSys)
                 nLensFamily = Systems.GetSysDataLensFamily(nCurrSys)
+                If mchildFrmPreviewPDF Is Nothing Then mchildFrmPreviewPDF = New frmPDFPreview()
                 mchildFrmPreviewPDF.Display(sFile, sFile, sLensName, nLensFamily, Me)
             Else
 
                 ' With no selection the preview is given empty names and family -1 rather than
                 ' being closed.
-                mchildFrmPreviewPDF.Display("", "", "", -1, Me)
+                If Not mchildFrmPreviewPDF Is Nothing Then mchildFrmPreviewPDF.Display("", "", "", -1, Me)
             End If
         End If
     End Sub

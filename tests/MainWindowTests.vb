@@ -297,6 +297,24 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>
+    ''' The datasheet preview ticked while no result is listed opens on the first result clicked.
+    ''' </summary>
+    <Fact>
+    Public Sub PreviewTickedBeforeAnyResult_ShowsTheClickedResultsDatasheet()
+        Dim frm As frmMain = MainWindowOpen()
+
+        frm.chkResLensFlag_Standard.Checked = False
+        frm.chkPDFPreview.Checked = True
+        Try
+            frm.chkResLensFlag_Standard.Checked = True
+            ResultClick(frm, PART_LENS_APO_RODAGON_90)
+            Assert.StartsWith("Apo-Rodagon-N 90:", Application.OpenForms.OfType(Of frmPDFPreview)().Single().lblFile.Text)
+        Finally
+            frm.chkPDFPreview.Checked = False
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Prints the next page of the print run onto a blank sheet of 850 x 1100 through the print
     ''' document's PrintPage event; returns how many of the points sampled every 5 pixels are inked.
     ''' (Under Mono with no printer the preview dialog stops before it asks for a page.)
