@@ -130,6 +130,8 @@ Partial Public Class frmMivanexConfiguration
             ' selections.
             If (nItemChoice <> SystemMivanexConfiguration.SysLightCoax532ItemChoicesAll(nSysLightCoax532Scheme, nItem)) Then
 
+                SystemMivanexConfigBackup.SysBackup(SystemMivanexConfigBackup.MIVANEX_SYSCONFIG_BACKUP_EVENTS.CHANGE_SYS_LIGHT_COAX532)
+
                 SystemMivanexConfiguration.SysLightCoax532ItemChoicesAll(nSysLightCoax532Scheme, nItem) = nItemChoice
                 SystemMivanexConfiguration.SysLightPartsStandardRefresh(nLight)
 

@@ -494,4 +494,33 @@ Public Class MainWindowTests
         Assert.True(File.Exists(Path.Combine(Path.Combine(Path.Combine(UpdateAndModelsTests.StandInFolder(), "models3d"), "mivanex"), szModel)), "the server is asked for " & szModel)
     End Sub
 
+    ''' <summary>
+    ''' The Mivanex configurator's Undo after a coaxial light item's choice was changed in its grid
+    ''' brings back the earlier choice and its parts.
+    ''' </summary>
+    <Fact>
+    Public Sub MivanexConfiguratorUndo_BringsBackTheCoaxItemChoice()
+        MivanexConfiguratorUse(Sub(frmConfig As frmMivanexConfiguration)
+                                   Dim nScheme As SystemMivanexConfigIllum532.MIVANEX_SYS_LIGHT_SOURCE_FORMAT_COAX_532
+                                   Dim nItem As Integer = 0
+                                   Dim nChoice0, nChoice1 As Integer
+                                   Dim lstParts0 As List(Of String)
+                                   frmConfig.lstConfigTypeLighting.SelectedIndex = SystemMivanexConfiguration.MIVANEX_CONFIG_TYPE_LIGHTING.COAX
+                                   nScheme = SystemMivanexConfiguration.SysLightCoax532Scheme
+                                   Do Until SystemMivanexConfigIllum532.IsValidItemChoice532(nScheme, nItem, 1)
+                                       nItem += 1
+                                   Loop
+                                   nChoice0 = SystemMivanexConfiguration.SysLightCoax532ItemChoicesAll(nScheme, nItem)
+                                   nChoice1 = If(nChoice0 = 0, 1, 0)
+                                   lstParts0 = MivanexPartsListed(frmConfig)
+                                   ' grid column 1 is choice 0
+                                   frmConfig.grdSysLightCoax532.CurrentCell = frmConfig.grdSysLightCoax532(nChoice1 + 1, nItem)
+                                   Assert.Equal(nChoice1, SystemMivanexConfiguration.SysLightCoax532ItemChoicesAll(nScheme, nItem))
+                                   Assert.NotEqual(lstParts0, MivanexPartsListed(frmConfig))
+                                   frmConfig.tlbbuUndo.PerformClick()
+                                   Assert.Equal(nChoice0, SystemMivanexConfiguration.SysLightCoax532ItemChoicesAll(nScheme, nItem))
+                                   Assert.Equal(lstParts0, MivanexPartsListed(frmConfig))
+                               End Sub)
+    End Sub
+
 End Class
