@@ -100,7 +100,7 @@ Partial Public Class frmMivanexConfiguration
         szLightNote = szLightNote & "so we so are happy to provide mounting information. "
         szLightNote = szLightNote & "This is because lighting can be the hardest part of the optical system and every application is different."
         lblSysLight_NoteCoax.Text = "However, we are happy to supply mounting information for customers that want to have something more specific for their application.  This is because lighting can be the hardest part of the optical system and every application is different."
-        lblSysLight_NoteCoax.Text = szLightNote
+        lblSysLight_NoteRing.Text = szLightNote
         SystemMivanexConfiguration.SetupCtrlsLightRing(lstSysLight_FiberSourceRing)
 
         'Setup steppers
