@@ -295,8 +295,8 @@ Module CameraData
                     ' This opens the file with the handler registered for its type. A show value
                     ' of 1 is a normal window.
                     nRetcode = ShellExecute(0, "open", szFile, "", "", 1)
-                    ' ShellExecute returns values below 32 as error codes.
-                    If nRetcode < 32 Then
+                    ' ShellExecute returns values of 32 or less as error codes.
+                    If nRetcode <= 32 Then
                         MsgBox("unable to load " & .DataSheet & " from " & szDataSheetFolder, MsgBoxStyle.Information)
                     End If
                 Else

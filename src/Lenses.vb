@@ -1841,7 +1841,7 @@ Module Lenses
             szPathFileLoc = szPath & szPDFNo
             lRet = ShellExecute(0, "open", szPath & szPDFNo, "", "", 1)
             ' ShellExecute returns a value above 32 on success, and 32 or less is an error code.
-            If lRet < 32 Then
+            If lRet <= 32 Then
                 MsgBox("Unable to load " & szPDFNo & " from " & szPath, MsgBoxStyle.Information)
             End If
 
