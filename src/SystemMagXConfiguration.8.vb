@@ -398,14 +398,15 @@ Partial Module SystemMagXConfiguration
 
     ''' <summary>
     ''' nItemInList is converted to the one-based Collection position. It reads the subset prepared
-    ''' by Gr5CASubsetPrep, and nCAType is not read. A position past the end returns "".
+    ''' by Gr5CASubsetPrep, and nCAType is not read. A position outside the list, such as -1 for no
+    ''' selection, returns "".
     ''' </summary>
     Public Function GetPartCodeForListItemGr5CAType(ByVal nCAType As CyneTiaCameraAdapt, ByVal nItemInList As Integer) As String
         Dim nsInCol As Integer
         Dim szPartCodeForItem As String
         nsInCol = nItemInList + CNV_INDEX_LIST_TO_VBCOL
         With mcolGr5CATypesTempSubsett
-            If (nsInCol <= .Count) Then
+            If (nsInCol >= 1 AndAlso nsInCol <= .Count) Then
                 szPartCodeForItem = .Item(nsInCol)
             Else
                 szPartCodeForItem = ""
