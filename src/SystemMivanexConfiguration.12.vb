@@ -316,6 +316,7 @@ Partial Module SystemMivanexConfiguration
                 lHeightPx = .Height
                 lWidthPx = .Width
             End With
+            oGraphic.Dispose()
             Return True
         Else
             ' Parts with no graphic are always 175 pixels wide, except the lighting parts that set

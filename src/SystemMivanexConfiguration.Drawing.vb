@@ -187,6 +187,7 @@ Partial Module SystemMivanexConfiguration
                 End Select
                 objGraphicsPartsDrg.DrawImage(bmpTurned, tRect)
                 bmpTurned.Dispose()
+                objCompPic.Dispose()
             End If
         End If
 

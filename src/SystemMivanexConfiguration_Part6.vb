@@ -272,6 +272,7 @@ Partial Module SystemMivanexConfiguration
         penBlue.LineJoin = Drawing2D.LineJoin.Round
 
         ' A new bitmap replaces the one passed in on every redraw.
+        Dim imgPrev As Image = picDrawing.Image
         bitmapPartsDrg = New Bitmap(picDrawing.ClientRectangle.Width, picDrawing.ClientRectangle.Height) ' Create the bitmap
         Dim objGraphicsPartsDrg As Graphics = Graphics.FromImage(bitmapPartsDrg) ' Get drawing surface
         objGraphicsPartsDrg.Clear(System.Drawing.Color.White)
@@ -287,8 +288,10 @@ Partial Module SystemMivanexConfiguration
         'System code
         MX_DrawSystem(lSystem, objGraphicsPartsDrg, brushLines, fontLabel, fontSmall, penBlue, pictFill, drgPlace, True)
         ' The bitmap goes to the picture box and back to the caller through bitmapPartsDrg. Only
-        ' the graphics object, fonts and pen are disposed below, after all drawing is done.
+        ' the graphics object, fonts, pen and the replaced image are disposed below, after all
+        ' drawing is done.
         picDrawing.Image = bitmapPartsDrg
+        If imgPrev IsNot Nothing Then imgPrev.Dispose()
 
         fontLabel.Dispose()
         fontSmall.Dispose()
