@@ -17,10 +17,10 @@ Partial Friend Class frmMain
     Private Sub SchematicSelDraw2008(ByVal nSys As Integer)
         Dim rectClient As Rectangle = picSchematic.ClientRectangle
         Dim objGraphics As Graphics
-        Dim objFont As New Font("Arial", 8.0!, FontStyle.Regular)
-        Dim objFontHead As New Font("Arial", 8.0!, FontStyle.Bold)
 
         If rectClient.Width <= 0 Or rectClient.Height <= 0 Then Exit Sub
+        Dim objFont As New Font("Arial", 8.0!, FontStyle.Regular)
+        Dim objFontHead As New Font("Arial", 8.0!, FontStyle.Bold)
         m_BitmapSch = New Bitmap(rectClient.Width, rectClient.Height)
         objGraphics = Graphics.FromImage(m_BitmapSch)
         objGraphics.Clear(picSchematic.BackColor)
@@ -39,10 +39,10 @@ Partial Friend Class frmMain
     Private Sub SystemSelSysDraw2008(ByVal nSys As Integer, ByVal pic As PictureBox, ByVal nScroll As Integer, ByVal nScrollH As Integer)
         Dim rectClient As Rectangle = pic.ClientRectangle
         Dim objGraphics As Graphics
-        Dim objFont As New Font("Arial", 7.0!, FontStyle.Regular)
         Dim bitmapPrint As Bitmap
 
         If rectClient.Width <= 0 Or rectClient.Height <= 0 Then Exit Sub
+        Dim objFont As New Font("Arial", 7.0!, FontStyle.Regular)
         m_BitmapPartsDrg = New Bitmap(rectClient.Width, rectClient.Height)
         objGraphics = Graphics.FromImage(m_BitmapPartsDrg)
         objGraphics.Clear(Color.White)
