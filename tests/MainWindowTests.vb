@@ -1,5 +1,5 @@
 ''' <summary>
-''' The main window's jobs as a user drives them (issue 9): a value typed into an entry box and the
+''' The main window's jobs as a user drives them: a value typed into an entry box and the
 ''' box left, Undo, a lens-type box ticked, a result row clicked, the Quote request and the printed
 ''' page. The window is the program's own main window (frmMain's default instance, which the modules
 ''' draw on) with its handlers joined as the program joins them; events are raised on its controls.

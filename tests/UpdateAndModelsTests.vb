@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 15: the update check's version comparison (VersionCheck.IsNewerVersion) and the remote
+''' The update check's version comparison (VersionCheck.IsNewerVersion) and the remote
 ''' and local paths the program builds for a part's 3D model (Models3DSingle, Models3DMultiple,
 ''' PartsList.Parts3DModelFile). The download server is the stand-in folder stubs/downloads: its
 ''' files are looked up on disc at the address the program would ask for, nothing is fetched.
