@@ -20,16 +20,16 @@ Module RelCostMivanex
         Dim nFh As Int16
         Dim szFileSrch As String
         Dim szLine As String
-        Dim szKeyPartNo As String
-        Dim szPartNo As String
+        Dim szFamily As String
+        Dim szDescription As String
         Dim sz As String
-        Dim szCurrency As String
+        Dim szPartNo As String
 
         'NB: should be no liens of text in this file but text amy appear, this may need modification for this
 
-        szKeyPartNo = ""
+        szFamily = ""
+        szDescription = ""
         szPartNo = ""
-        szCurrency = ""
         sz = ""
         nFh = CShort(FreeFile())
 
@@ -57,14 +57,14 @@ Module RelCostMivanex
             ' Each record is four comma-separated fields read in this order. A record cut short
             ' raises at end of file.
             Do While Not EOF(nFh)
-                Input(nFh, szKeyPartNo)
+                Input(nFh, szFamily)
+                Input(nFh, szDescription)
                 Input(nFh, szPartNo)
-                Input(nFh, szCurrency)
                 Input(nFh, a)
-                szCurrency = szCurrency.Trim()
+                szPartNo = szPartNo.Trim()
                 i += 1
 
-                AddCostForItem(szCurrency, a)
+                AddCostForItem(szPartNo, a)
             Loop
             Finally
                 FileClose(nFh)
