@@ -67,7 +67,8 @@ Public Module SystemMagX
             ' Mode 'N' or 'O' and smartlens change option
             ' Only test smartlens holds when sensor is custom
             If ReqsGetSpecImgSizeType() <> SpecImgSize.enSIS_a_Cust Then
-                ' Mode 'N' and custom sensor size, may not be smartlens solution due to sensor changes
+                ' Mode 'N' with a standard sensor: a failure asks for a smaller sensor to be selected,
+                ' as in camera data mode
                 bTestCamera = True
             End If
         End If
