@@ -115,10 +115,6 @@ Module SystemMivanexLensComps
 			bMatch = False
 		End If
 
-		If Not bMatch Then
-			tLCNew.sNA = 0
-		End If
-
 		Return bMatch
 
 	End Function
