@@ -1019,7 +1019,7 @@ Module Lenses
     Private Function LensGridContent(ByRef nRow As Short, _
                                  ByRef nLens As Short, _
                                  ByRef nItem As Short) As String
-        Dim sMagMaxTest As Single
+        Dim sMagAfocal As Single
         Dim bAfocal As Boolean
         Dim szTemp As String = ""
         Dim nLensGrid As Integer
@@ -1099,8 +1099,8 @@ Module Lenses
                 If Not bAfocal Then
                     szTemp = Format$((mtLensData(nLensGrid).sMagMin + mtLensData(nLensGrid).sMagMax) / 2, "0.0#")
                 Else
-                    sMagMaxTest = mtLensData(nLensGrid).sMagMin
-                    If sMagMaxTest >= 10 Then
+                    sMagAfocal = mtLensData(nLensGrid).sMagMin
+                    If sMagAfocal >= 10 Then
                         szTemp = Format$(CalcMagAfocal(mtLensData(nLens)), "0")
                     Else
                         szTemp = Format$(CalcMagAfocal(mtLensData(nLens)), "0.0#")

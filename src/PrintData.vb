@@ -222,7 +222,7 @@ Module PrintData
         Dim brushBack As Brush
         Dim oldCQ As System.Drawing.Drawing2D.CompositingQuality
 
-        Dim nFontHeight As Integer
+        Dim nTextWidth As Integer
 
         ' Inflating by zero gives a copy of rectTrg, so rectTrg is left unchanged for the bottom
         ' alignment below.
@@ -234,14 +234,13 @@ Module PrintData
         ' narrowed.
         rectBox.Height = CInt(PrintDimsOfTextInRect(objGraphics, objFont, szText, rectTrg.Width).Height)
 
-        ' nFontHeight holds the single-line text width plus 1 percent.
-        nFontHeight = CInt(objDimensionsOfString.Width * 1.01)
+        nTextWidth = CInt(objDimensionsOfString.Width * 1.01)
 
         ' This only narrows, never widens. For example, a 200-wide target with text 80 wide gives
         ' a box 81 wide at X + 60.
-        If (rectBox.Width > nFontHeight) Then
-            rectBox.X = CInt(rectBox.X + (rectBox.Width - nFontHeight) / 2)
-            rectBox.Width = nFontHeight
+        If (rectBox.Width > nTextWidth) Then
+            rectBox.X = CInt(rectBox.X + (rectBox.Width - nTextWidth) / 2)
+            rectBox.Width = nTextWidth
         End If
 
         ' For bottom alignment, the box's bottom edge is lined up with rectTrg's bottom edge.

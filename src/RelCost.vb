@@ -1235,16 +1235,16 @@ NoPricingFile:
                                             As String
         Dim lens As Short
         Dim ftype As Short
-        Dim sSysDataDiameter As String = ""
-        Dim sSysDataLength As String = ""
+        Dim szLensName As String = ""
+        Dim szLensPartNos As String = ""
         Dim bHasMount As Boolean = False
         Dim sCost As Single
         Dim szPartNos As String = ""
         Dim szDescActualPartNos As String = ""
 
-        '           retro adapter
-        sSysDataDiameter = Systems.GetDataActual(lSystem, Systems.SysResCols.enSR_LensName)
-        sSysDataLength = Systems.GetDataActual(lSystem, Systems.SysResCols.enSR_PartCode)
+        '           lens name and part number for the adapter rule
+        szLensName = Systems.GetDataActual(lSystem, Systems.SysResCols.enSR_LensName)
+        szLensPartNos = Systems.GetDataActual(lSystem, Systems.SysResCols.enSR_PartCode)
 
         lens = Systems.GetSysDataLensFamily(lSystem)
         ftype = Systems.GetSysDataFocusType(lSystem)
@@ -1252,7 +1252,7 @@ NoPricingFile:
         ' priced.
         bHasMount = Systems.IsSystemReversed(lSystem)
         '           redirect cost if user has custom optics
-        If Requirements.ReqsUseLINOLensAdapt_MV52imf(lens, ftype, sSysDataDiameter, sSysDataLength, bHasMount) Then
+        If Requirements.ReqsUseLINOLensAdapt_MV52imf(lens, ftype, szLensName, szLensPartNos, bHasMount) Then
             szPartNos = Systems.SysCaptionLensAdapterPartNos(lSystem)
             '           remove all fs1s part no
             szDescActualPartNos = Customisation.CustomPartNos_UIOnly(szPartNos)
