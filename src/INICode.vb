@@ -165,7 +165,7 @@ Module INICode
 #Region "Requirements (Recall)"
 
     ''' <summary>
-    ''' The requirements of the last session (J7 Recall, and start-up), then the mag.x, Mivanex and
+    ''' The requirements of the last session (Recall, and start-up), then the mag.x, Mivanex and
     ''' standard lens setups. A missing key keeps the current value. The requirements come first:
     ''' INIMagXRead takes the camera adapter from them.
     ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Modal dialog "setup from basics" (J19): the free working distance, the object size and the
+''' Modal dialog "setup from basics": the free working distance, the object size and the
 ''' sensor of a standard lens search. It opens on the current requirements and edits the state in
 ''' SystemStandardBasic; the caller applies it with BLS_SetSpecsForStandardLenses when Display
 ''' returns True.

@@ -1,5 +1,5 @@
 ''' <summary>
-''' mag.x configurator (J22): the options of one mag.x system in groups 1 to 7, its drawing and its
+''' mag.x configurator: the options of one mag.x system in groups 1 to 7, its drawing and its
 ''' parts and cost grid with the 3D model links. The options live in SystemMagXConfiguration; each
 ''' change sets the module property, syncs the lists with the rules for the base unit, redraws and
 ''' refills the grid. Display returns True once an option has been changed.

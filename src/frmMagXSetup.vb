@@ -1,5 +1,5 @@
 ''' <summary>
-''' mag.x Setup (J21): choose a mag.x lens, then one of the camera adapters that fit it; the adapter
+''' mag.x Setup: choose a mag.x lens, then one of the camera adapters that fit it; the adapter
 ''' list is filled again whenever the lens changes. OK returns the lens as an index into the lens
 ''' data (as LensGet takes it) and the adapter as a CyneTiaCameraAdapt value; the main window then
 ''' puts them in the requirements (SetSpecsForMagX).

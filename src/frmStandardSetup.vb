@@ -1,5 +1,5 @@
 ''' <summary>
-''' Modal dialog for setting up one standard lens (J20 "for one lens"): the lens, its camera
+''' Modal dialog for setting up one standard lens ("for one lens"): the lens, its camera
 ''' adapter, the magnification (retro if the lens can be reversed) and, optionally, a sensor other
 ''' than the main window's. The choices live in SystemStandardSetup; the caller applies them with
 ''' SLS_SetSpecsForStandardLenses when Display returns True.

@@ -1,7 +1,7 @@
 ''' <summary>
-''' mag.x: the Setup dialog (frmMagXSetup, J21) with what the main window then does
-''' (CheckChangeSensorDims, SetSpecsForMagX, the search), the configurator (frmMagXConfiguration,
-''' J22) whose option groups 1 to 7 each change the parts list, and MX_SplitCost, which turns one
+''' mag.x: the Setup dialog (frmMagXSetup) with what the main window then does
+''' (CheckChangeSensorDims, SetSpecsForMagX, the search), the configurator (frmMagXConfiguration)
+''' whose option groups 1 to 7 each change the parts list, and MX_SplitCost, which turns one
 ''' costed line into a grid row. The dialogs are shown, so a display is needed (Xvfb under Mono);
 ''' the dialog tests read the shipped lens data (CCD5*.txt beside the test assembly, mag.x lenses
 ''' in CCD53afocal.txt).

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The Setup button's dialogs: frmStandardSetup (J20, one standard lens) and frmBasicSetup (J19,
+''' The Setup button's dialogs: frmStandardSetup (one standard lens) and frmBasicSetup (set-up
 ''' from basics). OK followed by what the main window then does (SLS_ / BLS_SetSpecsForStandardLenses)
 ''' puts the choices in the requirements; Cancel on the standard lens dialog leaves them as they
 ''' were. The dialogs are shown, so a display is needed (Xvfb under Mono); the standard lens tests
