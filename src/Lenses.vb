@@ -909,7 +909,7 @@ Module Lenses
 
     ''' <summary>
     ''' This is the status text for a lens inside a system. The system's d.fine HR module takes
-    ''' precedence over the lens's own prism flag: AREA_STANDALONE and PRISM_STANDALONE name the
+    ''' precedence over the lens's own prism flag: dFM_1AS (area) and dFM_2PR (prism) name the
     ''' module, and only other systems fall back to the prism requirement flag.
     ''' </summary>
     Public Function LensStatusInSys(tSystem As Systems.SystemData) As String
@@ -1725,7 +1725,6 @@ Module Lenses
         Dim szPartsNo As String = ""
         Dim szPath As String = ""
         Dim szFileWithPath As String = ""
-        Dim szFileNav As String = ""
 
         szLensFileNav = ""
 
@@ -1742,7 +1741,7 @@ Module Lenses
             szFileWithPath = szPath & szFile
 
             If Not (Dir$(szFileWithPath) = "") Then
-                szLensFileNav = szPath & szFile
+                szLensFileNav = szFileWithPath
                 browserToUse.Navigate(szFileWithPath)
                 browserToUse.Visible = True
                 Return True
@@ -1756,7 +1755,7 @@ Module Lenses
             szFileWithPath = szPath & szFile
 
             If Not (Dir$(szFileWithPath) = "") Then
-                szLensFileNav = szPath & szFile
+                szLensFileNav = szFileWithPath
                 browserToUse.Navigate(szFileWithPath)
                 browserToUse.Visible = True
                 Return True

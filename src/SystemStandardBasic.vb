@@ -36,9 +36,9 @@ Module SystemStandardBasic
         BLS_ObjSize = Calcs.CnvHalfHeightToDispSize(ReqsGetSpecObjSizeVal())
         BLS_ImgSizeType = ReqsGetSpecImgSizeType()
         BLS_ImgLineSensor = ReqsGetSpecImgIsLineScan()
-        nDim = 0
+        nDim = SpecImgSizeFieldBasic.enSIFB_HalfHt
         BLS_ImgHeightCust = Calcs.CnvHalfHeightToDispSize(GetSpecImgSizeCustForDisplay(nDim))
-        nDim = 1
+        nDim = SpecImgSizeFieldBasic.enSIFB_HalfWdth
         BLS_ImgWidthCust = Calcs.CnvHalfHeightToDispSize(GetSpecImgSizeCustForDisplay(nDim))
     End Sub
 

@@ -3086,7 +3086,7 @@ Module ValteLixConsts
 
     ''' <summary>
     ''' Column of a sensor size (Requirements.GetSpecImgSizeStandardForDisplay and
-    ''' GetSpecImgSizeCustForDisplay): 0 height, 1 width, 2 diagonal.
+    ''' GetSpecImgSizeCustForDisplay): 0 height, 1 width.
     ''' </summary>
     Public Enum SpecImgSizeFieldBasic
         enSIFB_HalfHt = SpecObjSizeDim.enSOS_height

@@ -109,8 +109,8 @@ Partial Friend Class frmMain
 #Region "Flags and entry boxes"
 
     Private Sub CheckLensFlagChanged(ByVal nFlag As LensFlags, ByVal nState As CheckState)
-        If StateMachine.SMGet() = 1 Then Exit Sub
-        StateMachine.SMSet(1)
+        If StateMachine.SMGet() = StateMachine.STATE_UPDATE Then Exit Sub
+        StateMachine.SMSet(StateMachine.STATE_UPDATE)
 
         Undo.BackupReqs(22)
         If nFlag = LensFlags.enLFg_06MivanexSWIR Then
@@ -120,18 +120,18 @@ Partial Friend Class frmMain
         End If
         UpdateResults()
 
-        StateMachine.SMSet(0)
+        StateMachine.SMSet(StateMachine.STATEREADY)
     End Sub
 
     Private Sub CheckFocusTypeFlagChanged(ByVal nFocusType As CyneTiaFocusType, ByVal nState As CheckState)
-        If StateMachine.SMGet() = 1 Then Exit Sub
-        StateMachine.SMSet(1)
+        If StateMachine.SMGet() = StateMachine.STATE_UPDATE Then Exit Sub
+        StateMachine.SMSet(StateMachine.STATE_UPDATE)
 
         Undo.BackupReqs(23)
         ReqsSetUseFocusType(nFocusType, nState = CheckState.Checked)
         UpdateResults()
 
-        StateMachine.SMSet(0)
+        StateMachine.SMSet(StateMachine.STATEREADY)
     End Sub
 
     ' Enter and leaving a box both commit it, so each Change routine acts only on a value that differs
@@ -149,74 +149,74 @@ Partial Friend Class frmMain
     Private Sub ChangeSpecCongVal()
         Dim sVal As Single = CSng(Val(txtSpecCongVal.Text))
 
-        If StateMachine.SMGet() = 1 Then Exit Sub
+        If StateMachine.SMGet() = StateMachine.STATE_UPDATE Then Exit Sub
         If sVal > 0 And sVal <> ReqsGetSpecCongVal() Then
-            StateMachine.SMSet(1)
+            StateMachine.SMSet(StateMachine.STATE_UPDATE)
             Undo.BackupReqs(3)
             ReqsSetSpecCongVal(sVal)
             SliderBkup(3)
             UpdateResults()
-            StateMachine.SMSet(0)
+            StateMachine.SMSet(StateMachine.STATEREADY)
         End If
         ShowSpecCongVal()
     End Sub
 
     ''' <summary>
-    ''' Object type 0 is a size, shown full but kept as a half size; any other type is a
+    ''' Object type enSOT_size is a size, shown full but kept as a half size; any other type is a
     ''' magnification.
     ''' </summary>
     Private Sub ChangeSpecObjSizeVal()
         Dim sVal As Single = CSng(Val(txtSpecObjSizeVal.Text))
 
-        If StateMachine.SMGet() = 1 Then Exit Sub
-        If ReqsGetSpecObjType() = 0 Then
+        If StateMachine.SMGet() = StateMachine.STATE_UPDATE Then Exit Sub
+        If ReqsGetSpecObjType() = SpecObjType.enSOT_size Then
             sVal = Calcs.CnvDispSizeToHalfHeight(sVal)
             If sVal > 0 And sVal <> ReqsGetSpecObjSizeVal() Then
-                StateMachine.SMSet(1)
+                StateMachine.SMSet(StateMachine.STATE_UPDATE)
                 Undo.BackupReqs(7)
                 ReqsSetSpecObjSizeVal(sVal)
                 SliderBkup(7)
                 UpdateResults()
-                StateMachine.SMSet(0)
+                StateMachine.SMSet(StateMachine.STATEREADY)
             End If
         ElseIf sVal <> 0 And sVal <> ReqsGetSpecObjSize_Mag() Then
-            StateMachine.SMSet(1)
+            StateMachine.SMSet(StateMachine.STATE_UPDATE)
             Undo.BackupReqs(9)
             ReqsSetSpecObjSize_Mag(sVal)
             SliderBkup(9)
             UpdateResults()
-            StateMachine.SMSet(0)
+            StateMachine.SMSet(StateMachine.STATEREADY)
         End If
         ShowSpecObjSizeVal()
     End Sub
 
     Private Sub ChangeSpecImgSizeCustHeight()
-        ChangeSpecImgSizeCust(0, txtSpecImgSizeCustHeight)
+        ChangeSpecImgSizeCust(SpecImgSizeFieldBasic.enSIFB_HalfHt, txtSpecImgSizeCustHeight)
     End Sub
 
     Private Sub ChangeSpecImgSizeCustWidth()
-        ChangeSpecImgSizeCust(1, txtSpecImgSizeCustWidth)
+        ChangeSpecImgSizeCust(SpecImgSizeFieldBasic.enSIFB_HalfWdth, txtSpecImgSizeCustWidth)
     End Sub
 
     ''' <summary>
-    ''' The custom sensor is entered as full height or width and kept as half sizes; nDim 0 is the
-    ''' height, 1 the width.
+    ''' The custom sensor is entered as full height or width and kept as half sizes; nDim is the
+    ''' SpecImgSizeFieldBasic column, height or width.
     ''' </summary>
     Private Sub ChangeSpecImgSizeCust(ByVal nDim As Short, ByVal txtBox As TextBox)
         Dim sVal As Single = Calcs.CnvDispSizeToHalfHeight(CSng(Val(txtBox.Text)))
 
-        If StateMachine.SMGet() = 1 Then Exit Sub
+        If StateMachine.SMGet() = StateMachine.STATE_UPDATE Then Exit Sub
         If sVal > 0 And sVal <> GetSpecImgSizeCustForDisplay(nDim) Then
-            StateMachine.SMSet(1)
+            StateMachine.SMSet(StateMachine.STATE_UPDATE)
             Undo.BackupReqs(12)
-            If nDim = 0 Then
+            If nDim = SpecImgSizeFieldBasic.enSIFB_HalfHt Then
                 ReqsSetSpecImgSizeCustHeight(sVal)
             Else
                 ReqsSetSpecImgSizeCustWidth(sVal)
             End If
             ReqsSetSpecImgSizeDimRefresh()
             UpdateResults()
-            StateMachine.SMSet(0)
+            StateMachine.SMSet(StateMachine.STATEREADY)
         End If
         SyncCustImgDimCtrls()
     End Sub
@@ -227,13 +227,13 @@ Partial Friend Class frmMain
     Private Sub ChangeSpecCofCCustomVal()
         Dim sVal As Single = CSng(Val(txtSpecCofCCustom.Text) * CNV_UM_to_MM)
 
-        If StateMachine.SMGet() = 1 Then Exit Sub
+        If StateMachine.SMGet() = StateMachine.STATE_UPDATE Then Exit Sub
         If sVal > 0 And sVal <> ReqsGetSpecCircOfConf() Then
-            StateMachine.SMSet(1)
+            StateMachine.SMSet(StateMachine.STATE_UPDATE)
             Undo.BackupReqs(20)
             ReqsSetSpecCircOfConf(sVal)
             UpdateResults()
-            StateMachine.SMSet(0)
+            StateMachine.SMSet(StateMachine.STATEREADY)
         End If
         ShowSpecCofCCustom(Me.txtSpecCofCCustom.Enabled)
     End Sub
@@ -241,14 +241,14 @@ Partial Friend Class frmMain
     Private Sub ChangeCameraBodyCustVal()
         Dim sVal As Single = CSng(Val(txtLINOCameraBodyCustVal.Text))
 
-        If StateMachine.SMGet() = 1 Then Exit Sub
+        If StateMachine.SMGet() = StateMachine.STATE_UPDATE Then Exit Sub
         If sVal >= 0 And sVal <> GetCameraBodyCustLen() Then
-            StateMachine.SMSet(1)
+            StateMachine.SMSet(StateMachine.STATE_UPDATE)
             Undo.BackupReqs(21)
             SetCameraBodyCustLenVal(sVal)
             SyncCtrlsForCustCameraBody()
             UpdateResults()
-            StateMachine.SMSet(0)
+            StateMachine.SMSet(StateMachine.STATEREADY)
         End If
         SyncCtrlsForCustCameraBody()
     End Sub

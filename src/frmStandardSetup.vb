@@ -50,8 +50,8 @@ Public Class frmStandardSetup
         ' The custom sensor's full height and width are shown with "Custom" only; the module keeps
         ' half sizes, as the main window's requirements do.
         pnlSensorCust.Visible = (ReqsGetSpecImgSizeTypeSLS() = SpecImgSize.enSIS_a_Cust)
-        txtSpecImgSizeCustHeight.Text = Format(CnvHalfHeightToDispSize(GetSpecImgSizeCustForDisplaySLS(0)), "0.0#mm")
-        txtSpecImgSizeCustWidth.Text = Format(CnvHalfHeightToDispSize(GetSpecImgSizeCustForDisplaySLS(1)), "0.0#mm")
+        txtSpecImgSizeCustHeight.Text = Format(CnvHalfHeightToDispSize(GetSpecImgSizeCustForDisplaySLS(SpecImgSizeFieldBasic.enSIFB_HalfHt)), "0.0#mm")
+        txtSpecImgSizeCustWidth.Text = Format(CnvHalfHeightToDispSize(GetSpecImgSizeCustForDisplaySLS(SpecImgSizeFieldBasic.enSIFB_HalfWdth)), "0.0#mm")
         txtCameraBodyCustLen.Text = VB6.Format(GetCameraBodyCustLenSLS(), "0.0#mm")
         cmbShowCurves.SelectedIndex = SLS_ShowCurvesOptionsGet()
         PlotMagFWDStandard.PlotStandardMagFWD(picStandardMagFWD, m_BitmapPlot)
