@@ -70,9 +70,9 @@ Partial Module SystemMivanexConfiguration
         Public Sub New(ByVal bDef As Boolean)
             Dim nLight As MIVANEX_SYS_LIGHT
             ' Two branches, indexed by MIVANEX_BRANCH_1 and MIVANEX_BRANCH_2, each with its own lists.
-            ReDim tBranch(1)
-            tBranch(0) = New MivanexConfigBranch(True)
-            tBranch(1) = New MivanexConfigBranch(True)
+            ReDim tBranch(MIVANEX_BRANCH_2)
+            tBranch(MIVANEX_BRANCH_1) = New MivanexConfigBranch(True)
+            tBranch(MIVANEX_BRANCH_2) = New MivanexConfigBranch(True)
             ' One slot per light, indexed by MIVANEX_SYS_LIGHT.
             ReDim nSysLightFormat(MIVANEX_SYS_LIGHT.RING)
             ReDim tListSysLightPartsStandard(MIVANEX_SYS_LIGHT.RING)

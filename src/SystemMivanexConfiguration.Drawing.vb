@@ -237,11 +237,11 @@ Partial Module SystemMivanexConfiguration
 
         ' Regions give way to every shown item of the branches drawn
         For nItem = 0 To mtListDrawItemsBr1.Count - 1
-            If mtListDrawItemsBr1(nItem).bShow Then MX_TextRegionsAnalyse(0, nItem, mtListDrawItemsBr1, tRectRegion)
+            If mtListDrawItemsBr1(nItem).bShow Then MX_TextRegionsAnalyse(MIVANEX_BRANCH_1, nItem, mtListDrawItemsBr1, tRectRegion)
         Next
         If Not ConfigTypeLayout = MIVANEX_CONFIG_TYPE_LAYOUT.OCT0_SINGLE Then
             For nItem = 0 To mtListDrawItemsBr2.Count - 1
-                If mtListDrawItemsBr2(nItem).bShow Then MX_TextRegionsAnalyse(1, nItem, mtListDrawItemsBr2, tRectRegion)
+                If mtListDrawItemsBr2(nItem).bShow Then MX_TextRegionsAnalyse(MIVANEX_BRANCH_2, nItem, mtListDrawItemsBr2, tRectRegion)
             Next
         End If
 

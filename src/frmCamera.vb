@@ -224,12 +224,12 @@ Public Class frmCamera
 		Dim oAstudyitems() As Models3DMultiple.Model3DInfo
 
 		If e.RowIndex >= 0 And e.ColumnIndex = CameraDataCols.enCDC_Select Then
-			' Takes the value three columns left of the Select column, not the row index, so the
-			' chosen camera survives re-sorting.
-			mnSelIndex = grdCameraType.Rows(e.RowIndex).Cells(CameraDataCols.enCDC_Select - 3).Value
+			' Takes the camera number column, not the row index, so the chosen camera survives
+			' re-sorting.
+			mnSelIndex = grdCameraType.Rows(e.RowIndex).Cells(CameraDataCols.enCDC_SysNos).Value
 			mbUpdate = True
 			Me.Close()
-		ElseIf e.RowIndex >= 0 And e.ColumnIndex = 13 Then
+		ElseIf e.RowIndex >= 0 And e.ColumnIndex = CameraDataCols.enCDC_3DStep Then
 			nPart = CameraNosCurrent()
 
 			ReDim oAstudyitems(0)
