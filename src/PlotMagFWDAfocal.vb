@@ -915,7 +915,7 @@ Module PlotMagFWDAfocal
         sFWDCl = invCnvY(nY)
         For Each tPoint In mtPlotPoints
             If tPoint.nLensFamily = nLensType Then
-                dDist = Math.Sqrt(CDbl(tPoint.nX - nX) ^ 2 + CDbl(tPoint.nY - nY) ^ 2)
+                dDist = Math.Sqrt((tPoint.nX - nX) ^ 2 + (tPoint.nY - nY) ^ 2)
                 If dDist <= PLOT_HIT_RADIUS Then
                     alLens.Add(tPoint.nLens)
                     alDist.Add(dDist)

@@ -333,11 +333,11 @@ Partial Module Systems
         ' draws from (101, 90) to (108, 90). A direction outside these four cases leaves a
         ' zero-length line.
         Select Case dirn
-            Case ARROW_DIRN.UP : nY2 += CInt(nWidth + 2)
-            Case ARROW_DIRN.DOWN : nY2 -= CInt(nWidth + 2)
+            Case ARROW_DIRN.UP : nY2 += nWidth + 2
+            Case ARROW_DIRN.DOWN : nY2 -= nWidth + 2
 
-            Case ARROW_DIRN.RIGHT : nX2 -= CInt(nWidth + 2)
-            Case ARROW_DIRN.LEFT : nX2 += CInt(nWidth + 2)
+            Case ARROW_DIRN.RIGHT : nX2 -= nWidth + 2
+            Case ARROW_DIRN.LEFT : nX2 += nWidth + 2
         End Select
         objGraphics.SmoothingMode = SmoothingMode.AntiAlias
         objPen.Color = colour
