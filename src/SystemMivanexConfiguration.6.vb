@@ -284,8 +284,7 @@ Partial Module SystemMivanexConfiguration
         mszInitSysPartNos = ""
         ' The stored initial part numbers are cleared together with the configuration, so the new
         ' configuration starts with nothing to compare against.
-        Dim tNewCfg As New MivanexConfig(True)
-        ConfigDefn = tNewCfg
+        ConfigDefn = New MivanexConfig(True)
     End Sub
 
     Public Sub Mivanex_PartDescDictionarySetup()
