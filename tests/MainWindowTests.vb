@@ -18,6 +18,7 @@ Public Class MainWindowTests
     ' (shipped CCD5.txt, partslist5.txt, prices.txt)
     Private Const PART_LENS_APO_RODAGON_90 As String = "0703-066-000-20"
     Private Const PART_FOCUSER_MODULAR As String = "2408-009-000-42"
+    Private Const PART_LENS_ROGONAR_S_100 As String = "0703-068-000-20"
     ' the Mivanex 0.4x lower lens with the 0.6x camera tube (CCD53AfocalMivanex.txt), no SWIR alternative
     Private Const PART_LENS_MIVANEX_04_06 As String = "35-00-11-000/35-08-02-000"
     ' the Mivanex zoom and lower module parts of fixed magnification without illumination
@@ -163,15 +164,18 @@ Public Class MainWindowTests
     End Function
 
     ''' <summary>
-    ''' Clicks the row header of the first result that uses the lens szPartNos; returns its system.
+    ''' Clicks the row header of the first result that uses the lens szPartNos (on the focuser
+    ''' nFocusType, where one is given); returns its system.
     ''' </summary>
-    Private Shared Function ResultClick(ByVal frm As frmMain, ByVal szPartNos As String) As Integer
+    Private Shared Function ResultClick(ByVal frm As frmMain, ByVal szPartNos As String, _
+                                        Optional ByVal nFocusType As ValteLixConsts.CyneTiaFocusType? = Nothing) As Integer
         Dim lItem As Integer
         Dim lSystem As Integer
 
         For lItem = 1 To CInt(Systems.TotalSystemsGood())
             lSystem = Systems.FindSystemForItem(lItem)
-            If Systems.GetSysDataLensPartNos(lSystem).Trim() = szPartNos Then
+            If Systems.GetSysDataLensPartNos(lSystem).Trim() = szPartNos AndAlso _
+               (Not nFocusType.HasValue OrElse Systems.GetSysDataFocusType(lSystem) = nFocusType.Value) Then
                 ' system n is on grid row n + 1 (row 0 is the theory, row 1 a gap)
                 EventRaise(frm.grdResNET, "OnRowHeaderMouseClick", _
                            New DataGridViewCellMouseEventArgs(-1, lItem + 1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
@@ -294,6 +298,24 @@ Public Class MainWindowTests
         Assert.Contains("1x...." & PART_LENS_APO_RODAGON_90 & " [Apo-Rodagon-N 90]", szBody)
         Assert.Contains("FWD: " & WebEmail.pseudo_tab & "500.0mm", szBody)
         Assert.Contains("Adapter: " & WebEmail.pseudo_tab & "C-Mount", szBody)
+    End Sub
+
+    ''' <summary>
+    ''' A result with two extension tubes (Rogonar-S 100 on Smart Focus): each tube's cost row
+    ''' shows its own price.
+    ''' </summary>
+    <Fact>
+    Public Sub ResultWithTwoTubesClicked_EachTubeRowShowsItsOwnPrice()
+        Dim frm As frmMain = MainWindowOpen()
+        Dim lstCosts As New List(Of String)
+
+        ResultClick(frm, PART_LENS_ROGONAR_S_100, ValteLixConsts.CyneTiaFocusType.enFT_SmartFocus)
+        For Each row As DataGridViewRow In frm.grdCostsNET.Rows
+            lstCosts.Add(CStr(row.Cells(RelCost.CostCols.enCC1_PARTCODE).FormattedValue).Trim() & " " & _
+                         CStr(row.Cells(RelCost.CostCols.enCC3_COST).FormattedValue).Trim())
+        Next
+        Assert.Contains("2408-021-109-00 $95", lstCosts)
+        Assert.Contains("2408-021-110-00 $120", lstCosts)
     End Sub
 
     ''' <summary>
