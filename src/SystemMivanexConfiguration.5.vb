@@ -267,10 +267,9 @@ Partial Module SystemMivanexConfiguration
         Dim tListAccess As List(Of MivanexAccessory)
         Dim bExistsCube, bExistsAdapter As Boolean
         tListAccess = mListAccessLvl(MIVANEX_LEVEL.LVL4_LENS_FORMER)
-        ' A missing or empty level-4 list is never refreshed. The cube and adapter are added here
-        ' only to a list that already holds something.
+        ' A missing level-4 list is never refreshed. An empty one gets the cube and adapter when
+        ' they become suitable.
         If tListAccess Is Nothing Then Exit Sub
-        If tListAccess.Count = 0 Then Exit Sub
         bExistsCube = AccessoryListContains(mListAccessLvl(MIVANEX_LEVEL.LVL4_LENS_FORMER), OPTM_ACCESSORY_MIRROR_CUBE_CUST_VALVITO)
         bExistsAdapter = AccessoryListContains(mListAccessLvl(MIVANEX_LEVEL.LVL4_LENS_FORMER), OPTM_ACCESSORY_MIRROR_CUBE_ADAPTER)
         ' The cube and adapter are added or removed independently, so neither ends up listed

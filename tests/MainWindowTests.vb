@@ -21,6 +21,8 @@ Public Class MainWindowTests
     Private Const PART_LENS_ROGONAR_S_100 As String = "0703-068-000-20"
     ' the Mivanex 0.4x lower lens with the 0.6x camera tube (CCD53AfocalMivanex.txt), no SWIR alternative
     Private Const PART_LENS_MIVANEX_04_06 As String = "35-00-11-000/35-08-02-000"
+    ' the Mivanex 2x microscope objective with the 0.5x camera tube, a result for 34 mm and 4.8 mm
+    Private Const PART_LENS_MIVANEX_2X_05 As String = "28-21-02-001/35-08-01-000"
     ' the Mivanex zoom and lower module parts of fixed magnification without illumination
     Private Const PART_MIVANEX_APERTURE_SET As String = "35-07-20-000"
     Private Const PART_MIVANEX_LFM_BASIC As String = "35-01-00-000"
@@ -440,13 +442,14 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>
-    ''' Opens the Mivanex configurator, as the main window does, on the 0.4x/0.6x Mivanex result
-    ''' clicked in the results grid, runs actShown once it is shown, closes it and throws what
-    ''' actShown threw.
+    ''' Opens the Mivanex configurator, as the main window does, on the Mivanex result szPartNos
+    ''' (0.4x/0.6x unless given) clicked in the results grid, runs actShown once it is shown, closes
+    ''' it and throws what actShown threw.
     ''' </summary>
-    Private Shared Sub MivanexConfiguratorUse(ByVal actShown As Action(Of frmMivanexConfiguration))
+    Private Shared Sub MivanexConfiguratorUse(ByVal actShown As Action(Of frmMivanexConfiguration), _
+                                              Optional ByVal szPartNos As String = PART_LENS_MIVANEX_04_06)
         Dim frm As frmMain = MainWindowOpen()
-        Dim lSystem As Integer = ResultClick(frm, PART_LENS_MIVANEX_04_06)
+        Dim lSystem As Integer = ResultClick(frm, szPartNos)
         Dim frmConfig As New frmMivanexConfiguration
         Dim exDialog As Exception = Nothing
 
@@ -543,6 +546,32 @@ Public Class MainWindowTests
                                    Assert.Equal(nChoice0, SystemMivanexConfiguration.SysLightCoax532ItemChoicesAll(nScheme, nItem))
                                    Assert.Equal(lstParts0, MivanexPartsListed(frmConfig))
                                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The Mivanex configurator opened on a microscope objective result after a result with another
+    ''' lower lens offers the objective's custom mirror cube and its adapter among the level-4
+    ''' accessories.
+    ''' </summary>
+    <Fact>
+    Public Sub MivanexConfiguratorOnObjectiveAfterOtherLens_OffersTheCustomMirrorCube()
+        Dim frm As frmMain
+        Dim lstOptions As New List(Of String)
+
+        MivanexConfiguratorUse(Sub(frmConfig As frmMivanexConfiguration)
+                               End Sub)
+        frm = Global.ValteLix.My.MyProject.Forms.frmMain
+        frm.txtSpecCongVal.Text = "34"
+        EventRaise(frm.txtSpecCongVal, "OnLeave", EventArgs.Empty)
+        frm.txtSpecObjSizeVal.Text = "4.8"
+        EventRaise(frm.txtSpecObjSizeVal, "OnLeave", EventArgs.Empty)
+        MivanexConfiguratorUse(Sub(frmConfig As frmMivanexConfiguration)
+                                   For Each tAccessory In SystemMivanexConfiguration.AccessoryListOptions(SystemMivanexConfiguration.MIVANEX_LEVEL.LVL4_LENS_FORMER)
+                                       lstOptions.Add(tAccessory.szPartCode)
+                                   Next
+                               End Sub, PART_LENS_MIVANEX_2X_05)
+        Assert.Contains(SystemMivanexConfiguration.OPTM_ACCESSORY_MIRROR_CUBE_CUST_VALVITO, lstOptions)
+        Assert.Contains(SystemMivanexConfiguration.OPTM_ACCESSORY_MIRROR_CUBE_ADAPTER, lstOptions)
     End Sub
 
 End Class
