@@ -140,16 +140,17 @@ Module CameraData
                     '   copy camera CSV files
                     CopyCameraFileCSVs(szCSVPathOld, szCSVPathNew)
 
-                    '   establish new camera_datasheets folder name
-                    szPathDatasheetsNew = BkupFolderName(szCSVPathNew)
-
                     ' From here on, a failure reports the datasheet paths instead of the CSV
                     ' paths.
                     szMsg = "Unable to copy camera datasheet file[s] to selected sub folder"
                     szError = szMsg & ": " & vbCrLf
                     szError &= "Current path: " & szPathDatasheetsOld & vbCrLf
                     szError &= "Desired path: " & szPathDatasheetsNew & vbCrLf & vbCrLf
-                    .CopyDirectory(szPathDatasheetsOld, szPathDatasheetsNew)
+                    '   an existing camera_datasheets folder moves to a backup folder, as an existing
+                    '   CSV file is renamed, so the datasheets copied follow the CSV files copied
+                    If .DirectoryExists(szPathDatasheetsNew) Then .MoveDirectory(szPathDatasheetsNew, BkupFolderName(szCSVPathNew))
+                    ' A camera folder without datasheets has none to copy.
+                    If .DirectoryExists(szPathDatasheetsOld) Then .CopyDirectory(szPathDatasheetsOld, szPathDatasheetsNew)
 
                     '   Set 'global' variable we're using
                     CameraFilePathCSVsSet(szCSVPathNew)
@@ -250,7 +251,7 @@ Module CameraData
     '-------------------------------------------------------------------------
     Public Function CameraFilesPathDataSheets() As String
         ' This always points at camera_datasheets under the current CSV path, never at a BkupN
-        ' folder chosen during a move.
+        ' backup folder.
         CameraFilesPathDataSheets = CameraFilePathCSVs() & DIR_DATASHEETS_FOLDER
     End Function
 

@@ -185,6 +185,9 @@ Public Class ListsAndOptionsTests
         Directory.CreateDirectory(Path.Combine(szOld, "camera_datasheets"))
         File.WriteAllText(Path.Combine(szOld, "CameraTest.csv"), "test")
         File.WriteAllText(Path.Combine(Path.Combine(szOld, "camera_datasheets"), "CameraTest.pdf"), "test")
+        ' The new folder has datasheets of its own already.
+        Directory.CreateDirectory(Path.Combine(szNew, "camera_datasheets"))
+        File.WriteAllText(Path.Combine(Path.Combine(szNew, "camera_datasheets"), "CameraStale.pdf"), "test")
         CameraData.CameraFilePathCSVsSet(szOld)
         Try
             szINIPath = INICode.INIFilePath()
@@ -215,6 +218,22 @@ Public Class ListsAndOptionsTests
             Assert.Equal(szCameraPath, CameraData.CameraFilePathCSVs())
             Assert.True(File.Exists(Path.Combine(szNew, "CameraTest.csv")))
             Assert.True(File.Exists(Path.Combine(Path.Combine(szNew, "camera_datasheets"), "CameraTest.pdf")))
+            Assert.False(File.Exists(Path.Combine(Path.Combine(szNew, "camera_datasheets"), "CameraStale.pdf")))
+            Assert.True(File.Exists(Path.Combine(Path.Combine(szNew, "Bkup1camera_datasheets"), "CameraStale.pdf")))
+
+            ' A camera folder without datasheets moves too. (A message box that a failed move shows
+            ' is closed, so the failure is seen here.)
+            Directory.Delete(Path.Combine(szNew, "camera_datasheets"), True)
+            Using tmrMsgClose As New Timer With {.Interval = 500}
+                AddHandler tmrMsgClose.Tick, Sub(sender As Object, e As EventArgs)
+                                                 For Each frmOpen As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                     If frmOpen.Modal Then frmOpen.Close()
+                                                 Next
+                                             End Sub
+                tmrMsgClose.Start()
+                CameraData.CameraFilePathCSVsSetAsDefault(szOld)
+            End Using
+            Assert.Equal(Models3DMultiple.FolderCorrectEnd(szOld), CameraData.CameraFilePathCSVs())
         Finally
             CameraData.CameraFilePathCSVsSet(szCameraPathWas)
             If szSavedWas = "" Then
