@@ -899,7 +899,7 @@ eh:
             With .Columns
                 For nCol = 0 To nColMax
                     aszRowContent(nCol) = szOut(nCol, 0)
-                    If nRow = 0 Then
+                    If .Count <= nCol Then
                         szColName = "colSelSys" & CStr(nCol)
                         .Add(szColName, aszRowContent(nCol))
                     End If

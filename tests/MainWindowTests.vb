@@ -549,6 +549,27 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>
+    ''' The Mivanex set-up shows the selected system in the four columns of its grid, also after
+    ''' the standard sensors are shown.
+    ''' </summary>
+    <Fact>
+    Public Sub MivanexSetup_SelectedSystemGridKeepsItsFourColumns()
+        Dim frmSetup As New frmMivanexSetup
+        Dim lstColumns As New List(Of Integer)
+        Dim nLens As Integer
+
+        DataLoad()
+        AddHandler frmSetup.Shown, Sub(sender As Object, e As EventArgs)
+                                       lstColumns.Add(frmSetup.grdSelSystem.ColumnCount)
+                                       frmSetup.chkBoxShowStandardSensors.Checked = True
+                                       lstColumns.Add(frmSetup.grdSelSystem.ColumnCount)
+                                       frmSetup.Close()
+                                   End Sub
+        frmSetup.Display(nLens)
+        Assert.Equal(New List(Of Integer) From {4, 4}, lstColumns)
+    End Sub
+
+    ''' <summary>
     ''' The Mivanex configurator opened on a microscope objective result after a result with another
     ''' lower lens offers the objective's custom mirror cube and its adapter among the level-4
     ''' accessories.
