@@ -264,7 +264,7 @@ Module CameraData
         CameraPDFPreview = ""
         ' Returns "" when out of range or no datasheet is named, the full path when shown, and
         ' "missed - no pdf" when the file is absent. Callers can tell these apart.
-        If nPart <= TotalCameras() And nPart >= 0 Then
+        If nPart <= TotalCameras() And nPart >= 1 Then
             With GetCamera(nPart)
                 szDataSheetFolder = CameraFilesPathDataSheets()
                 szDataSheet = .DataSheet
@@ -288,7 +288,7 @@ Module CameraData
         Dim nRetcode As Integer
         Dim sCameraApp As CSApplication = New CSApplication
         Dim szDataSheetFolder As String
-        If nPart <= TotalCameras() And nPart >= 0 Then
+        If nPart <= TotalCameras() And nPart >= 1 Then
             With GetCamera(nPart)
                 szDataSheetFolder = CameraFilesPathDataSheets()
                 Dim szFile As String = szDataSheetFolder & Trim(.DataSheet)
