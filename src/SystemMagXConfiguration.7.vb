@@ -250,6 +250,8 @@ Partial Module SystemMagXConfiguration
             szaParts = Split(szDescIn, vbTab)
             szPartNos(nItem) = szaParts(0)
             szItemName(nItem) = szaParts(1)
+            ' The cost field is the currency symbol and the unit cost.
+            sCost(nItem) = CSng(Mid(MX_SplitCostCleanup(szaParts(3)), Len(RelCost.GetCurrSymb()) + 1))
 
             nItem = nItem + 1
         End If
